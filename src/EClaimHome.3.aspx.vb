@@ -72,7 +72,7 @@ Partial Class Insurance_EClaimHome
                 individualcode = "T"
             End If
 
-            Dim EClaimBLL As New Cylaza.Sysatro.CAS.Domain.EClaimBLL
+            Dim EClaimBLL As New Cylaza.Mediware.CAS.Domain.EClaimBLL
             Dim dtLock As New DataTable
             ' The lock is checked by slno and module. DgCount keeps its default of 0 when no row
             ' comes back, and a DBNull LockCount also counts as 0. Any positive count stops the
@@ -89,7 +89,7 @@ Partial Class Insurance_EClaimHome
 
 
             Dim objClassInvoices As New ClassInvoices
-            Dim DiagnoBLL As New Cylaza.Sysatro.CAS.Domain.DiagnoLinkBLL
+            Dim DiagnoBLL As New Cylaza.Mediware.CAS.Domain.DiagnoLinkBLL
 
             If module1 = "IPC" Then
                 DtOpData = DiagnoBLL.LoadIPInvoices(index)

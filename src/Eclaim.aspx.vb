@@ -152,7 +152,6 @@ Partial Class Insurance_EClaimHome
     Dim Tdte As Date
     Dim mode As String
     Dim isChecked As Boolean
-    Dim SelectedCount As Long
     Dim Stextn As String
     Dim Checked As Boolean
     Dim SelectCount As Integer
@@ -185,12 +184,6 @@ Partial Class Insurance_EClaimHome
     Private payerid As String
     Dim Confac As String
     Dim TopUpfalg As String
-    Private tRBills As Integer
-    Private texbills As Integer
-    Private tBBills As Integer
-    Private tGBills As Integer
-    Private tLPAmt As Double
-    Private tLCAmt As Double
     ''' <summary>
     ''' These strings start as Nothing, not "". Joining them with &amp; treats Nothing as "", but
     ''' calling a string method on them before assignment throws.

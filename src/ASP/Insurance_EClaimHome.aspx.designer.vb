@@ -17,7 +17,6 @@ Partial Public Class insurance_eclaim_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents dgCeedSearch As Global.System.Web.UI.WebControls.DataGrid
 
     '''<summary>
     '''divSearch control.
@@ -26,7 +25,6 @@ Partial Public Class insurance_eclaim_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents divSearch As Global.System.Web.UI.HtmlControls.HtmlGenericControl
 
     '''<summary>
     '''IPOtherItems control.
@@ -35,7 +33,6 @@ Partial Public Class insurance_eclaim_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents IPOtherItems As Global.System.Web.UI.HtmlControls.HtmlGenericControl
 
     <DebuggerNonUserCode()>
     Private Sub __BuildControl__control279(ByVal ctrl As TableItemStyle)

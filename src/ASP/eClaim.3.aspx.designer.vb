@@ -13,7 +13,6 @@ Partial Public Class insurance_eclaim_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents UpdatePanel2 As Global.System.Web.UI.UpdatePanel
 
     '''<summary>
     '''updateProgress1 control.
@@ -22,7 +21,6 @@ Partial Public Class insurance_eclaim_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents updateProgress1 As Global.System.Web.UI.UpdateProgress
 
     '''<summary>
     '''imgPhoto control.
@@ -31,7 +29,6 @@ Partial Public Class insurance_eclaim_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents imgPhoto As Global.System.Web.UI.HtmlControls.HtmlImage
 
     '''<summary>
     '''txtPtNo control.
@@ -40,7 +37,6 @@ Partial Public Class insurance_eclaim_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents txtPtNo As Global.System.Web.UI.WebControls.Label
 
     '''<summary>
     '''hidptno control.
@@ -49,7 +45,6 @@ Partial Public Class insurance_eclaim_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents hidptno As Global.System.Web.UI.HtmlControls.HtmlInputHidden
 
     '''<summary>
     '''lblPatientId control.
@@ -58,7 +53,6 @@ Partial Public Class insurance_eclaim_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents lblPatientId As Global.System.Web.UI.HtmlControls.HtmlGenericControl
 
     '''<summary>
     '''txtPtName control.
@@ -67,7 +61,6 @@ Partial Public Class insurance_eclaim_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents txtPtName As Global.System.Web.UI.WebControls.Label
 
     '''<summary>
     '''lblPatientName control.
@@ -76,7 +69,6 @@ Partial Public Class insurance_eclaim_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents lblPatientName As Global.System.Web.UI.HtmlControls.HtmlGenericControl
 
     '''<summary>
     '''lblInsurSchemeName control.
@@ -85,7 +77,6 @@ Partial Public Class insurance_eclaim_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents lblInsurSchemeName As Global.System.Web.UI.HtmlControls.HtmlGenericControl
 
     '''<summary>
     '''lblInsuranceSchemeStat control.
@@ -94,7 +85,6 @@ Partial Public Class insurance_eclaim_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents lblInsuranceSchemeStat As Global.System.Web.UI.HtmlControls.HtmlGenericControl
 
     '''<summary>
     '''Div3 control.
@@ -103,7 +93,6 @@ Partial Public Class insurance_eclaim_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents Div3 As Global.System.Web.UI.HtmlControls.HtmlGenericControl
 
     '''<summary>
     '''txtage control.
@@ -112,7 +101,6 @@ Partial Public Class insurance_eclaim_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents txtage As Global.System.Web.UI.WebControls.Label
 
     '''<summary>
     '''lblPatientAge control.
@@ -121,7 +109,6 @@ Partial Public Class insurance_eclaim_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents lblPatientAge As Global.System.Web.UI.HtmlControls.HtmlGenericControl
 
     '''<summary>
     '''lblTPA control.
@@ -130,7 +117,6 @@ Partial Public Class insurance_eclaim_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents lblTPA As Global.System.Web.UI.WebControls.Label
 
     '''<summary>
     '''lblpatientTPA control.
@@ -139,7 +125,6 @@ Partial Public Class insurance_eclaim_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents lblpatientTPA As Global.System.Web.UI.HtmlControls.HtmlGenericControl
 
     '''<summary>
     '''lblinscompany control.
@@ -148,7 +133,6 @@ Partial Public Class insurance_eclaim_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents lblinscompany As Global.System.Web.UI.WebControls.Label
 
     '''<summary>
     '''lblpatientInsurance control.
@@ -157,7 +141,6 @@ Partial Public Class insurance_eclaim_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents lblpatientInsurance As Global.System.Web.UI.HtmlControls.HtmlGenericControl
 
     '''<summary>
     '''lblpolicyname control.
@@ -166,7 +149,6 @@ Partial Public Class insurance_eclaim_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents lblpolicyname As Global.System.Web.UI.WebControls.Label
 
     '''<summary>
     '''lbldoctor control.
@@ -175,7 +157,6 @@ Partial Public Class insurance_eclaim_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents lbldoctor As Global.System.Web.UI.WebControls.Label
 
     '''<summary>
     '''lblspeciality control.
@@ -184,7 +165,6 @@ Partial Public Class insurance_eclaim_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents lblspeciality As Global.System.Web.UI.WebControls.Label
 
     '''<summary>
     '''LblDocName control.
@@ -193,7 +173,6 @@ Partial Public Class insurance_eclaim_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents LblDocName As Global.System.Web.UI.HtmlControls.HtmlGenericControl
 
     '''<summary>
     '''Label11 control.
@@ -202,7 +181,6 @@ Partial Public Class insurance_eclaim_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents Label11 As Global.System.Web.UI.WebControls.Label
 
     '''<summary>
     '''txtInvNo control.
@@ -211,7 +189,6 @@ Partial Public Class insurance_eclaim_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents txtInvNo As Global.System.Web.UI.WebControls.Label
 
     '''<summary>
     '''Label12 control.
@@ -220,7 +197,6 @@ Partial Public Class insurance_eclaim_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents Label12 As Global.System.Web.UI.WebControls.Label
 
     '''<summary>
     '''txtInvDate control.
@@ -229,7 +205,6 @@ Partial Public Class insurance_eclaim_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents txtInvDate As Global.System.Web.UI.WebControls.Label
 
     '''<summary>
     '''Label1 control.
@@ -238,7 +213,6 @@ Partial Public Class insurance_eclaim_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents Label1 As Global.System.Web.UI.WebControls.Label
 
     '''<summary>
     '''txtsex control.
@@ -247,7 +221,6 @@ Partial Public Class insurance_eclaim_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents txtsex As Global.System.Web.UI.WebControls.Label
 
     '''<summary>
     '''Label3 control.
@@ -256,7 +229,6 @@ Partial Public Class insurance_eclaim_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents Label3 As Global.System.Web.UI.WebControls.Label
 
     '''<summary>
     '''txtmobile control.
@@ -265,7 +237,6 @@ Partial Public Class insurance_eclaim_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents txtmobile As Global.System.Web.UI.WebControls.Label
 
     '''<summary>
     '''Label4 control.
@@ -274,7 +245,6 @@ Partial Public Class insurance_eclaim_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents Label4 As Global.System.Web.UI.WebControls.Label
 
     '''<summary>
     '''txtemail control.
@@ -283,7 +253,6 @@ Partial Public Class insurance_eclaim_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents txtemail As Global.System.Web.UI.WebControls.Label
 
     '''<summary>
     '''Label6 control.
@@ -292,7 +261,6 @@ Partial Public Class insurance_eclaim_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents Label6 As Global.System.Web.UI.WebControls.Label
 
     '''<summary>
     '''lblreceiverid control.
@@ -301,7 +269,6 @@ Partial Public Class insurance_eclaim_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents lblreceiverid As Global.System.Web.UI.WebControls.Label
 
     '''<summary>
     '''Label7 control.
@@ -310,7 +277,6 @@ Partial Public Class insurance_eclaim_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents Label7 As Global.System.Web.UI.WebControls.Label
 
     '''<summary>
     '''lblpayerid control.
@@ -319,7 +285,6 @@ Partial Public Class insurance_eclaim_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents lblpayerid As Global.System.Web.UI.WebControls.Label
 
     '''<summary>
     '''Label16 control.
@@ -328,7 +293,6 @@ Partial Public Class insurance_eclaim_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents Label16 As Global.System.Web.UI.WebControls.Label
 
     '''<summary>
     '''txtgross control.
@@ -337,7 +301,6 @@ Partial Public Class insurance_eclaim_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents txtgross As Global.System.Web.UI.WebControls.Label
 
     '''<summary>
     '''Label18 control.
@@ -346,7 +309,6 @@ Partial Public Class insurance_eclaim_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents Label18 As Global.System.Web.UI.WebControls.Label
 
     '''<summary>
     '''txtPtpay control.
@@ -355,7 +317,6 @@ Partial Public Class insurance_eclaim_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents txtPtpay As Global.System.Web.UI.WebControls.Label
 
     '''<summary>
     '''Label10 control.
@@ -364,7 +325,6 @@ Partial Public Class insurance_eclaim_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents Label10 As Global.System.Web.UI.WebControls.Label
 
     '''<summary>
     '''txtCredit control.
@@ -373,7 +333,6 @@ Partial Public Class insurance_eclaim_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents txtCredit As Global.System.Web.UI.WebControls.Label
 
     '''<summary>
     '''lblMsg control.
@@ -382,7 +341,6 @@ Partial Public Class insurance_eclaim_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents lblMsg As Global.System.Web.UI.WebControls.Label
 
     '''<summary>
     '''hidAdvance control.
@@ -391,7 +349,6 @@ Partial Public Class insurance_eclaim_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents hidAdvance As Global.System.Web.UI.HtmlControls.HtmlInputHidden
 
     '''<summary>
     '''hidModule control.
@@ -400,7 +357,6 @@ Partial Public Class insurance_eclaim_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents hidModule As Global.System.Web.UI.HtmlControls.HtmlInputHidden
 
     '''<summary>
     '''hidSlno control.
@@ -409,7 +365,6 @@ Partial Public Class insurance_eclaim_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents hidSlno As Global.System.Web.UI.HtmlControls.HtmlInputHidden
 
     <System.Diagnostics.DebuggerNonUserCode()>
     Private Sub __BuildControl__control16(ByVal __ctrl As Control)

@@ -6,38 +6,6 @@ Namespace ASP
 Partial Public Class insurance_eclaim_aspx
     Inherits Global.Insurance_EClaimHome
 
-    Protected WithEvents hidSplit As HtmlInputHidden
-
-    Protected WithEvents hidErrorpath As HtmlInputHidden
-
-    Protected WithEvents hidSender As HtmlInputHidden
-
-    Protected WithEvents hidPayer As HtmlInputHidden
-
-    Protected WithEvents hidzpayer As HtmlInputHidden
-
-    Protected WithEvents hidReceiver As HtmlInputHidden
-
-    Protected WithEvents hidRefno As HtmlInputHidden
-
-    Protected WithEvents hidRetsubno As HtmlInputHidden
-
-    Protected WithEvents AppSearch As HtmlGenericControl
-
-    Protected WithEvents divSelection As HtmlGenericControl
-
-    Protected WithEvents spnHide As HtmlGenericControl
-
-    Protected WithEvents txtFile As HtmlInputText
-
-    Protected WithEvents ChkDirect As CheckBox
-
-    Protected WithEvents ChkCeed As CheckBox
-
-    Protected WithEvents chkZero As CheckBox
-
-    Protected WithEvents trXml As HtmlTableRow
-
     <DebuggerNonUserCode()>
     Private Function __BuildControlhidSplit() As HtmlInputHidden
         Dim ctrl As New HtmlInputHidden()

@@ -16,7 +16,6 @@ Partial Public Class insurance_eclaim_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents hdnmod As Global.System.Web.UI.HtmlControls.HtmlInputHidden
 
     '''<summary>
     '''hdn_table control.
@@ -25,7 +24,6 @@ Partial Public Class insurance_eclaim_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents hdn_table As Global.System.Web.UI.HtmlControls.HtmlInputHidden
 
     '''<summary>
     '''hdnerrorlogbill control.
@@ -34,7 +32,6 @@ Partial Public Class insurance_eclaim_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents hdnerrorlogbill As Global.System.Web.UI.HtmlControls.HtmlInputHidden
 
     '''<summary>
     '''hdnbillno control.
@@ -43,7 +40,6 @@ Partial Public Class insurance_eclaim_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents hdnbillno As Global.System.Web.UI.HtmlControls.HtmlInputHidden
 
     '''<summary>
     '''btndeltransblck control.
@@ -52,7 +48,6 @@ Partial Public Class insurance_eclaim_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents btndeltransblck As Global.System.Web.UI.HtmlControls.HtmlInputButton
 
     '''<summary>
     '''btnfillgrid control.
@@ -61,7 +56,6 @@ Partial Public Class insurance_eclaim_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents btnfillgrid As Global.System.Web.UI.HtmlControls.HtmlInputButton
 
     '''<summary>
     '''divView control.
@@ -70,7 +64,6 @@ Partial Public Class insurance_eclaim_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents divView As Global.System.Web.UI.HtmlControls.HtmlGenericControl
 
     '''<summary>
     '''divDIsplay control.
@@ -79,7 +72,6 @@ Partial Public Class insurance_eclaim_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents divDIsplay As Global.System.Web.UI.HtmlControls.HtmlGenericControl
 
     '''<summary>
     '''Span8 control.
@@ -88,7 +80,6 @@ Partial Public Class insurance_eclaim_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents Span8 As Global.System.Web.UI.HtmlControls.HtmlGenericControl
 
     '''<summary>
     '''txtSubFrom control.
@@ -97,7 +88,6 @@ Partial Public Class insurance_eclaim_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents txtSubFrom As Global.System.Web.UI.HtmlControls.HtmlInputText
 
     '''<summary>
     '''Span9 control.
@@ -106,7 +96,6 @@ Partial Public Class insurance_eclaim_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents Span9 As Global.System.Web.UI.HtmlControls.HtmlGenericControl
 
     '''<summary>
     '''txtSubTo control.
@@ -115,7 +104,6 @@ Partial Public Class insurance_eclaim_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents txtSubTo As Global.System.Web.UI.HtmlControls.HtmlInputText
 
     '''<summary>
     '''txtRefNo control.
@@ -124,7 +112,6 @@ Partial Public Class insurance_eclaim_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents txtRefNo As Global.System.Web.UI.HtmlControls.HtmlInputText
 
     '''<summary>
     '''rdobtndha control.
@@ -133,7 +120,6 @@ Partial Public Class insurance_eclaim_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents rdobtndha As Global.System.Web.UI.WebControls.RadioButton
 
     '''<summary>
     '''rdobtnceed control.
@@ -142,7 +128,6 @@ Partial Public Class insurance_eclaim_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents rdobtnceed As Global.System.Web.UI.WebControls.RadioButton
 
     '''<summary>
     '''Span10 control.
@@ -151,7 +136,6 @@ Partial Public Class insurance_eclaim_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents Span10 As Global.System.Web.UI.HtmlControls.HtmlGenericControl
 
     '''<summary>
     '''chkSubPharmOnly control.
@@ -160,7 +144,6 @@ Partial Public Class insurance_eclaim_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents chkSubPharmOnly As Global.System.Web.UI.WebControls.CheckBox
 
     '''<summary>
     '''trSubPharmOnly control.
@@ -169,7 +152,6 @@ Partial Public Class insurance_eclaim_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents trSubPharmOnly As Global.System.Web.UI.HtmlControls.HtmlGenericControl
 
     '''<summary>
     '''rbtnSubInclude control.
@@ -178,7 +160,6 @@ Partial Public Class insurance_eclaim_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents rbtnSubInclude As Global.System.Web.UI.WebControls.RadioButton
 
     '''<summary>
     '''rbtnSubExclude control.
@@ -187,7 +168,6 @@ Partial Public Class insurance_eclaim_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents rbtnSubExclude As Global.System.Web.UI.WebControls.RadioButton
 
     '''<summary>
     '''Label9 control.
@@ -196,7 +176,6 @@ Partial Public Class insurance_eclaim_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents Label9 As Global.System.Web.UI.WebControls.Label
 
     '''<summary>
     '''txtsubtpa control.
@@ -205,7 +184,6 @@ Partial Public Class insurance_eclaim_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents txtsubtpa As Global.System.Web.UI.HtmlControls.HtmlInputText
 
     '''<summary>
     '''Hidsubtpacode control.
@@ -214,7 +192,6 @@ Partial Public Class insurance_eclaim_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents Hidsubtpacode As Global.System.Web.UI.HtmlControls.HtmlInputHidden
 
     '''<summary>
     '''trSubTpa control.
@@ -223,7 +200,6 @@ Partial Public Class insurance_eclaim_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents trSubTpa As Global.System.Web.UI.HtmlControls.HtmlGenericControl
 
     '''<summary>
     '''Label29 control.
@@ -232,7 +208,6 @@ Partial Public Class insurance_eclaim_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents Label29 As Global.System.Web.UI.WebControls.Label
 
     '''<summary>
     '''txtsubinsurance control.
@@ -241,7 +216,6 @@ Partial Public Class insurance_eclaim_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents txtsubinsurance As Global.System.Web.UI.HtmlControls.HtmlInputText
 
     '''<summary>
     '''Hidsubinccode control.
@@ -250,7 +224,6 @@ Partial Public Class insurance_eclaim_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents Hidsubinccode As Global.System.Web.UI.HtmlControls.HtmlInputHidden
 
     '''<summary>
     '''btnsaveuno control.
@@ -259,7 +232,6 @@ Partial Public Class insurance_eclaim_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents btnsaveuno As Global.System.Web.UI.HtmlControls.HtmlInputButton
 
     '''<summary>
     '''btnSubSearch control.
@@ -268,7 +240,6 @@ Partial Public Class insurance_eclaim_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents btnSubSearch As Global.System.Web.UI.WebControls.Button
 
     '''<summary>
     '''btnsubclear control.
@@ -277,7 +248,6 @@ Partial Public Class insurance_eclaim_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents btnsubclear As Global.System.Web.UI.WebControls.Button
 
     '''<summary>
     '''btnSubClose control.
@@ -286,7 +256,6 @@ Partial Public Class insurance_eclaim_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents btnSubClose As Global.System.Web.UI.WebControls.Button
 
     <System.Diagnostics.DebuggerNonUserCode()>
     Private Function __BuildControlhdnmod() As HtmlInputHidden
@@ -345,7 +314,6 @@ Partial Public Class insurance_eclaim_aspx
         CType(ctrl, IAttributeAccessor).SetAttribute("type", "button")
         ctrl.ID = "btndeltransblck"
         CType(ctrl, IAttributeAccessor).SetAttribute("style", "display: none")
-        AddHandler ctrl.ServerClick, AddressOf btndeltransblck_Click
         result = ctrl
         Return result
     End Function
@@ -359,7 +327,6 @@ Partial Public Class insurance_eclaim_aspx
         CType(ctrl, IAttributeAccessor).SetAttribute("type", "button")
         ctrl.ID = "btnfillgrid"
         CType(ctrl, IAttributeAccessor).SetAttribute("style", "display: none")
-        AddHandler ctrl.ServerClick, AddressOf btnfillgrid_Click
         result = ctrl
         Return result
     End Function
@@ -721,7 +688,6 @@ Partial Public Class insurance_eclaim_aspx
         CType(ctrl, IAttributeAccessor).SetAttribute("class", "NewButton")
         CType(ctrl, IAttributeAccessor).SetAttribute("title", "Save")
         ctrl.Value = "Save"
-        AddHandler ctrl.ServerClick, AddressOf btnsaveuno_Click
         result = ctrl
         Return result
     End Function

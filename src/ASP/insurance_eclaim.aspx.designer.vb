@@ -16,7 +16,6 @@ Partial Public Class insurance_eclaim_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents div5 As Global.System.Web.UI.HtmlControls.HtmlGenericControl
 
     '''<summary>
     '''btnShowInvDet control.
@@ -25,7 +24,6 @@ Partial Public Class insurance_eclaim_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents btnShowInvDet As Global.System.Web.UI.HtmlControls.HtmlInputButton
 
     '''<summary>
     '''Label21 control.
@@ -34,7 +32,6 @@ Partial Public Class insurance_eclaim_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents Label21 As Global.System.Web.UI.WebControls.Label
 
     '''<summary>
     '''txtPolicyno control.
@@ -43,7 +40,6 @@ Partial Public Class insurance_eclaim_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents txtPolicyno As Global.System.Web.UI.HtmlControls.HtmlInputText
 
     '''<summary>
     '''Label22 control.
@@ -52,7 +48,6 @@ Partial Public Class insurance_eclaim_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents Label22 As Global.System.Web.UI.WebControls.Label
 
     '''<summary>
     '''txtCardno control.
@@ -61,7 +56,6 @@ Partial Public Class insurance_eclaim_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents txtCardno As Global.System.Web.UI.HtmlControls.HtmlInputText
 
     '''<summary>
     '''Label23 control.
@@ -70,7 +64,6 @@ Partial Public Class insurance_eclaim_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents Label23 As Global.System.Web.UI.WebControls.Label
 
     '''<summary>
     '''txtClaimno control.
@@ -79,7 +72,6 @@ Partial Public Class insurance_eclaim_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents txtClaimno As Global.System.Web.UI.HtmlControls.HtmlInputText
 
     '''<summary>
     '''Label24 control.
@@ -88,7 +80,6 @@ Partial Public Class insurance_eclaim_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents Label24 As Global.System.Web.UI.WebControls.Label
 
     '''<summary>
     '''txtApprno control.
@@ -97,7 +88,6 @@ Partial Public Class insurance_eclaim_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents txtApprno As Global.System.Web.UI.HtmlControls.HtmlInputText
 
     '''<summary>
     '''lblDiagnosis control.
@@ -106,7 +96,6 @@ Partial Public Class insurance_eclaim_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents lblDiagnosis As Global.System.Web.UI.HtmlControls.HtmlGenericControl
 
     '''<summary>
     '''Div6 control.
@@ -115,7 +104,6 @@ Partial Public Class insurance_eclaim_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents Div6 As Global.System.Web.UI.HtmlControls.HtmlGenericControl
 
     '''<summary>
     '''DivLoadDiagnosis control.
@@ -124,7 +112,6 @@ Partial Public Class insurance_eclaim_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents DivLoadDiagnosis As Global.System.Web.UI.HtmlControls.HtmlGenericControl
 
     '''<summary>
     '''DivLoadDiagnosisHead control.
@@ -133,7 +120,6 @@ Partial Public Class insurance_eclaim_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents DivLoadDiagnosisHead As Global.System.Web.UI.HtmlControls.HtmlGenericControl
 
     '''<summary>
     '''divDiagnosis control.
@@ -142,7 +128,6 @@ Partial Public Class insurance_eclaim_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents divDiagnosis As Global.System.Web.UI.HtmlControls.HtmlGenericControl
 
     '''<summary>
     '''div4 control.
@@ -151,7 +136,6 @@ Partial Public Class insurance_eclaim_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents div4 As Global.System.Web.UI.HtmlControls.HtmlGenericControl
 
     '''<summary>
     '''btnShowDenial control.
@@ -160,7 +144,6 @@ Partial Public Class insurance_eclaim_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents btnShowDenial As Global.System.Web.UI.HtmlControls.HtmlInputButton
 
     <System.Diagnostics.DebuggerNonUserCode()>
     Private Function __BuildControldiv5() As HtmlGenericControl

@@ -1,0 +1,4 @@
+Namespace Cylaza.Mediware.CAS.Core
+    Public Class EclaimSaveDETAILSDto
+    End Class
+End Namespace

@@ -1,0 +1,2 @@
+Public Class AppSettings
+End Class

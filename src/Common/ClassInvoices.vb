@@ -1,0 +1,2 @@
+Public Class ClassInvoices
+End Class
