@@ -28,6 +28,13 @@ Public Class PageLoadTests
     End Sub
 
     <Fact>
+    Public Sub ClinicalModeSkipsTheRightsCheckWhenTheClinicalUserKeyIsSet()
+        Dim page = PageClient.SignedIn("NURSE", "NORIGHTS").Open("?DModule=CLINICAL&UserCode=U2")
+        Assert.Empty(page.Messages())
+        Assert.Equal("0.00", page.Value("hdnDecimal"))
+    End Sub
+
+    <Fact>
     Public Sub UserWithRightsRowOpensThePage()
         Db.Execute("Insert Into Grouprights (Grp_Id, Cmodule, Nsubmenu_Id, Nadd) Values ('TGRP', 'INS', '12', 1) On Conflict Do Nothing")
         Dim page = PageClient.SignedIn("NURSE", "TGRP").Open("?Module=INS&Nsubmenuid=12")
