@@ -1,5 +1,3 @@
-Imports System.Xml
-
 Partial Class Insurance_EClaimHome
     Inherits System.Web.UI.Page
 

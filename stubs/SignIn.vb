@@ -1,5 +1,3 @@
-Imports System.Web.SessionState
-
 ' Stand-in for the hospital system's sign-in: it takes the user from the query string (UserCode,
 ' UserName, HoCode, grpID), puts it into the session as the real sign-in does, and sends the user
 ' on to ReturnUrl (the e-claim page by default). Without a UserCode it shows a plain form.

@@ -1,7 +1,3 @@
-Imports System.Globalization
-Imports System.IO
-Imports System.Web.UI
-
 ''' <summary>General helpers shared by the hospital system's pages.</summary>
 Public Class GenFunction
     ''' <summary>Appends the message and the exception to ~/ReportFolder/ErrorLog.txt.</summary>

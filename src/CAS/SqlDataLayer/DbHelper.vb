@@ -1,6 +1,3 @@
-Imports System.Configuration
-Imports Npgsql
-
 Namespace Cylaza.Mediware.CAS.SqlDataLayer
     ''' <summary>
     ''' Runs SQL on the e-claim database (connection string "EClaim" in web.config). Values are
@@ -33,6 +30,17 @@ Namespace Cylaza.Mediware.CAS.SqlDataLayer
             Using con = Open(), cmd = Command(con, sql, values)
                 Return cmd.ExecuteNonQuery()
             End Using
+        End Function
+
+        ''' <summary>
+        ''' The page hands in SQL written for Oracle. PostgreSQL refuses two things in it, and only those
+        ''' are changed: the (+) outer-join mark is dropped (the schema's foreign keys make the joined row
+        ''' always present, so the inner join gives the same rows), and a derived table
+        ''' ("Select Slno from (...)") gets the alias PostgreSQL requires.
+        ''' </summary>
+        Public Shared Function FromOracle(sql As String) As String
+            sql = sql.Replace("(+)", "")
+            Return Regex.Replace(sql, "^(\s*Select\s+[\w.,\s]+?\s+from\s*\()(.*)\)\s*$", "$1$2) Derived", RegexOptions.IgnoreCase Or RegexOptions.Singleline)
         End Function
 
         Public Shared Function Scalar(sql As String, ParamArray values() As Object) As Object
