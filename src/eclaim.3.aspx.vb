@@ -611,6 +611,7 @@ Partial Class Insurance_EClaimHome
                         Dim crd As Double = IIf(IsDBNull(dtIpc.Rows(Z).Item("Credit")), 0, dtIpc.Rows(Z).Item("Credit"))
                         Dim pp As Double = IIf(IsDBNull(dtIpc.Rows(Z).Item("PtPay")), 0, dtIpc.Rows(Z).Item("PtPay"))
                         Dim ptmp As String = Moduleslno.Substring(0, 4)
+                        modid = "IPC-" + Moduleslno2 + "-" + ptmp + "-" + Moduleslno1
 
                         Dim Pname As String = IIf(IsDBNull(dtIpc.Rows(Z).Item("Ptname")), "", dtIpc.Rows(Z).Item("Ptname"))
                         Dim Insslno As String = IIf(IsDBNull(dtIpc.Rows(Z).Item("Ins_Slno")), "", dtIpc.Rows(Z).Item("Ins_Slno"))

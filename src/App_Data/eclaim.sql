@@ -30,3 +30,278 @@ Create Table Grouprights (
     Npdf Integer Not Null Default 0,
     Primary Key (Grp_Id, Cmodule, Nsubmenu_Id)
 );
+
+-- The hospital (one row per MH code when several hospitals share the database).
+Create Table Hospital (
+    Mh_Code Varchar(10) Primary Key,
+    Hoc_Name Varchar(100) Not Null,
+    Hoc_Address Varchar(200),
+    Hoc_Phone Varchar(30),
+    Hoc_Senderid Varchar(30),      -- provider ID on the e-claim
+    Hoc_Pharmsenderid Varchar(30), -- provider ID of the pharmacy, for pharmacy-only claims
+    Opc_Concode Varchar(20),       -- item code of the consultation, claimed with the doctor's concept code
+    Hoc_Licence Varchar(200)
+);
+
+-- TPAs, insurance companies, which TPA serves which company, and the networks (policies).
+Create Table Tpamaster (
+    Tp_Code Varchar(10) Primary Key,
+    Tpa_Name Varchar(100) Not Null,
+    Tpc_Receiverid Varchar(30)
+);
+Create Table Insurancemaster (
+    In_Code Varchar(10) Primary Key,
+    Inc_Desc Varchar(100) Not Null,
+    Inc_Payerid Varchar(30),
+    Inc_Receiverid Varchar(30),
+    Eclaimformnorequired Varchar(1)
+);
+Create Table Tpadetl (
+    Tp_Code Varchar(10) Not Null References Tpamaster,
+    In_Code Varchar(10) Not Null References Insurancemaster,
+    Primary Key (Tp_Code, In_Code)
+);
+Create Table Policymaster (
+    Po_Code Varchar(10) Primary Key,
+    Poc_Name Varchar(100) Not Null,
+    In_Code Varchar(10) References Insurancemaster,
+    Tp_Code Varchar(10) References Tpamaster,
+    Mh_Code Varchar(10),
+    Poc_Status Char(1) Not Null Default 'Y',
+    Poc_Payerid Varchar(30)
+);
+
+-- Patients and their insurance.
+Create Table Pattype (
+    Pt_Code Varchar(10) Primary Key,
+    Ptc_Desc Varchar(50) Not Null
+);
+Create Table Patient (
+    Pt_No Varchar(20) Primary Key,
+    Ptc_Ptname Varchar(100) Not Null,
+    Pt_Code Varchar(10) Not Null References Pattype, -- the page joins Pattype with (+): every patient has a type
+    Ptc_Civilcardno Varchar(30),
+    Ptc_Sex Varchar(10),
+    Ptd_Dob Date,
+    Ptc_Mobile Varchar(30),
+    Ptc_Email Varchar(100)
+);
+Create Table Patinsurance (
+    Ins_Slno Varchar(20) Primary Key,
+    Pt_No Varchar(20) Not Null References Patient,
+    Tp_Code Varchar(10) References Tpamaster,
+    In_Code Varchar(10) Not Null References Insurancemaster,
+    Po_Code Varchar(10) Not Null References Policymaster,
+    Ins_Policyno Varchar(30),
+    Inc_Memberid Varchar(30),
+    Sc_Code Varchar(10)             -- scheme, for the ICDs it excludes
+);
+Create Table Doctor (
+    Do_Code Varchar(10) Primary Key,
+    Doc_Name Varchar(100) Not Null,
+    Doc_Moh Varchar(30),            -- clinician licence
+    Doc_Concpt Varchar(20),         -- the doctor's consultation (concept) code
+    Spc_Desc Varchar(100)
+);
+Create Table Visit (
+    Vsc_Slno Varchar(20) Primary Key,
+    Vsc_No Varchar(20) Not Null,
+    Vsd_Date Timestamp Not Null,
+    Pt_No Varchar(20) Not Null References Patient,
+    Do_Code Varchar(10) References Doctor
+);
+
+-- Bill headers: inpatient (IPC) on Disbillmast, outpatient (OPC) on Opbillmast, and receipts (OPR),
+-- billing (BIL) and pharmacy (PBL) on Billmast. Cacr R = credit; Claim S = submitted, N = not yet;
+-- Topupclaim likewise for the top-up (co-pay) insurance; Audit Y = audited, ready to claim.
+Create Table Ipadmiss (
+    Ip_No Varchar(20) Primary Key,
+    Pt_No Varchar(20) Not Null References Patient,
+    Ins_Slno Varchar(20) References Patinsurance,
+    Ipd_Date Timestamp Not Null,
+    Ipd_Disc Timestamp
+);
+Create Table Disbillmast (
+    Dmc_Slno Varchar(20) Primary Key,
+    Dm_No Varchar(20) Not Null,
+    Dmc_Cacr Char(1) Not Null Default 'R',
+    Ip_No Varchar(20) Not Null References Ipadmiss,
+    Pt_No Varchar(20) Not Null References Patient, -- joined with (+): the patient is always there
+    Do_Code Varchar(10) References Doctor,
+    Dmd_Date Timestamp Not Null,
+    Dmn_Netamt Numeric(12,2),
+    Dmn_Salestaxch Numeric(12,2),
+    Dmn_Salestaxcr Numeric(12,2),
+    Dmn_Ptpayable Numeric(12,2),
+    Dmn_Credit Numeric(12,2),
+    Dmc_Copayded_Insslno Varchar(20) References Patinsurance,
+    Dmn_Copayded_Credit Numeric(12,2),
+    Dmc_Cancel Char(1),
+    Dmc_Claim Char(1),
+    Dmc_Topupclaim Char(1) Default 'N',
+    Dmc_Audit Char(1),
+    Mh_Code Varchar(10),
+    Hremarks Varchar(500)
+);
+Create Table Opbillmast (
+    Opc_Slno Varchar(20) Primary Key,
+    Opc_No Varchar(20) Not Null,
+    Opc_Cacr Char(1) Not Null Default 'R',
+    Pt_No Varchar(20) Not Null References Patient, -- joined with (+): the patient is always there
+    Ins_Slno Varchar(20) References Patinsurance,
+    Vsc_Slno Varchar(20) References Visit,
+    Do_Code Varchar(10) References Doctor,
+    Opd_Date Timestamp Not Null,
+    Opn_Netamt Numeric(12,2),
+    Opn_Ptpay Numeric(12,2),
+    Opn_Credit Numeric(12,2),
+    Opc_Copayded_Insslno Varchar(20) References Patinsurance,
+    Opn_Copayded_Credit Numeric(12,2),
+    Opn_Cancel Char(1),
+    Opc_Claim Char(1),
+    Opc_Topupclaim Char(1) Default 'N',
+    Opc_Audit Char(1),
+    Mh_Code Varchar(10),
+    Hremarks Varchar(500),
+    Ins_Opapprovalcode Varchar(30)
+);
+Create Table Billmast (
+    Bmc_Slno Varchar(20) Primary Key,
+    Bmc_Module Varchar(3) Not Null Check (Bmc_Module In ('OPR', 'BIL', 'PBL')),
+    Bmc_No Varchar(20) Not Null,
+    Bmc_Cacr Char(1) Not Null Default 'R',
+    Pt_No Varchar(20) Not Null References Patient,
+    Ins_Slno Varchar(20) References Patinsurance,
+    Vsc_Slno Varchar(20) References Visit,
+    Do_Code Varchar(10) References Doctor,
+    Bmd_Date Timestamp Not Null,
+    Bmn_Netamt Numeric(12,2),
+    Bmn_Ptpay Numeric(12,2),
+    Bmn_Credit Numeric(12,2),
+    Bmc_Copayded_Insslno Varchar(20) References Patinsurance,
+    Bmn_Copayded_Credit Numeric(12,2),
+    Bmc_Cancel Char(1),
+    Bmc_Claim Char(1),
+    Bmc_Topupclaim Char(1) Default 'N',
+    Bmc_Audit Char(1),
+    Mh_Code Varchar(10),
+    Hremarks Varchar(500)
+);
+
+-- Every claimable bill under one set of names, for the page's header queries.
+Create View Claimbills As
+Select 'IPC'::Varchar As Module, b.Dmc_Slno As Slno, b.Dm_No As BillNo, b.Dmc_Cacr As BillMode, b.Ip_No,
+       Null::Varchar As Vsc_Slno, Null::Varchar As Visitno, Null::Timestamp As VisitDate, b.Pt_No, b.Do_Code,
+       a.Ins_Slno, b.Dmc_Copayded_Insslno As Copay_Insslno,
+       Nvl(b.Dmn_Netamt, 0) + Nvl(b.Dmn_Salestaxch, 0) + Nvl(b.Dmn_Salestaxcr, 0) As Net,
+       Nvl(b.Dmn_Ptpayable, 0) As PtPay, Nvl(b.Dmn_Credit, 0) As Credit, Nvl(b.Dmn_Copayded_Credit, 0) As Copay_Credit,
+       b.Dmd_Date As BillDate, a.Ipd_Date As StartDate, a.Ipd_Disc As EndDate, a.Ipd_Date As Admitdate,
+       b.Dmc_Cancel As Cancel, b.Dmc_Claim As Claim, b.Dmc_Topupclaim As Topupclaim, b.Dmc_Audit As Audit,
+       b.Mh_Code, b.Hremarks, Null::Varchar As Ins_Opapprovalcode
+From Disbillmast b Join Ipadmiss a On a.Ip_No = b.Ip_No
+Union All
+Select 'OPC', b.Opc_Slno, b.Opc_No, b.Opc_Cacr, Null, b.Vsc_Slno, v.Vsc_No, v.Vsd_Date, b.Pt_No, b.Do_Code,
+       b.Ins_Slno, b.Opc_Copayded_Insslno, Nvl(b.Opn_Netamt, 0), Nvl(b.Opn_Ptpay, 0), Nvl(b.Opn_Credit, 0),
+       Nvl(b.Opn_Copayded_Credit, 0), b.Opd_Date, v.Vsd_Date, Null, Null,
+       b.Opn_Cancel, b.Opc_Claim, b.Opc_Topupclaim, b.Opc_Audit, b.Mh_Code, b.Hremarks, b.Ins_Opapprovalcode
+From Opbillmast b Left Join Visit v On v.Vsc_Slno = b.Vsc_Slno
+Union All
+Select b.Bmc_Module, b.Bmc_Slno, b.Bmc_No, b.Bmc_Cacr, Null, b.Vsc_Slno, v.Vsc_No, v.Vsd_Date, b.Pt_No, b.Do_Code,
+       b.Ins_Slno, b.Bmc_Copayded_Insslno, Nvl(b.Bmn_Netamt, 0), Nvl(b.Bmn_Ptpay, 0), Nvl(b.Bmn_Credit, 0),
+       Nvl(b.Bmn_Copayded_Credit, 0), b.Bmd_Date, v.Vsd_Date, Null, Null,
+       b.Bmc_Cancel, b.Bmc_Claim, b.Bmc_Topupclaim, b.Bmc_Audit, b.Mh_Code, b.Hremarks, Null
+From Billmast b Left Join Visit v On v.Vsc_Slno = b.Vsc_Slno;
+
+-- The activity lines of every bill (Module and Mainslno name the bill). Code is the activity code
+-- claimed; Lab Y or B means the line needs a lab result.
+Create Table Billdetl (
+    Bdl_Slno Serial Primary Key,
+    Bdl_Module Varchar(3) Not Null,
+    Bdl_Mainslno Varchar(20) Not Null,
+    Bdd_Date Timestamp Not Null,
+    Bdc_Code Varchar(30),
+    Bdc_Itemcode Varchar(30),
+    Bdc_Desc Varchar(200),
+    Do_Code Varchar(10) References Doctor,
+    Bmc_Cnt Varchar(10),
+    Ins_Approvalcode Varchar(30),
+    Bdc_Claimformno Varchar(30),
+    Bdn_Eclaimtype Integer,
+    Bdn_Qty Numeric(10,2),
+    Bdn_Loose Numeric(10,2),
+    Bdn_Net Numeric(12,2),
+    Bdn_Ptpay Numeric(12,2),
+    Bdc_Lab Char(1),
+    Bdc_Labresult Varchar(500)
+);
+
+-- Refunds against a bill, and a bill's amounts converted for the claim (Org = as billed).
+Create Table Refundmast (
+    Rfc_Slno Serial Primary Key,
+    Rfc_Module Varchar(3) Not Null,
+    Rfc_Mainslno Varchar(20) Not Null,
+    Rfn_Net Numeric(12,2),
+    Rfn_Ptpay Numeric(12,2),
+    Rfn_Credit Numeric(12,2)
+);
+Create Table Conversiondetl (
+    Cvc_Module Varchar(3) Not Null,
+    Cvc_Mainslno Varchar(20) Not Null,
+    Subnet Numeric(12,2),
+    Subptpay Numeric(12,2),
+    Subcredit Numeric(12,2),
+    Orgnet Numeric(12,2),
+    Orgptpay Numeric(12,2),
+    Orgcredit Numeric(12,2),
+    Primary Key (Cvc_Module, Cvc_Mainslno)
+);
+
+-- ICD codes, the diagnoses of an admission (IP), a visit (VS) or a bill (its module), and the ICDs
+-- that a scheme does not cover.
+Create Table Icdmaster (
+    Ic_Code Varchar(20) Primary Key,
+    Icc_Desc Varchar(300) Not Null
+);
+Create Table Patdiagnosis (
+    Pdc_Slno Serial Primary Key,
+    Pdc_Reftype Varchar(3) Not Null,
+    Pdc_Refno Varchar(20) Not Null,
+    Do_Code Varchar(10),
+    Icd_Code Varchar(20) Not Null,
+    Pdn_Primary Integer Not Null Default 0
+);
+Create Table Excludeicd (
+    Sc_Code Varchar(10) Not Null,
+    Ic_Code Varchar(20) Not Null,
+    Primary Key (Sc_Code, Ic_Code)
+);
+
+-- Vital signs taken at a visit.
+Create Table Vitals (
+    Vtl_Slno Serial Primary Key,
+    Vsc_Slno Varchar(20) Not Null,
+    Pt_No Varchar(20) Not Null,
+    Opn_Sbp Integer,
+    Opn_Dbp Integer
+);
+
+-- Files attached to a bill's claim (Topup Y for the top-up claim).
+Create Table Attachment (
+    Att_Module Varchar(3) Not Null,
+    Att_Mainslno Varchar(20) Not Null,
+    Att_Topup Char(1) Not Null Default 'N',
+    Att_File Varchar(200) Not Null,
+    Primary Key (Att_Module, Att_Mainslno, Att_Topup)
+);
+
+-- Submissions, and the bills each one claimed (Module IP, OP, OPR, BIL or PBL).
+Create Table Ins_Submission (
+    Inn_Subno Integer Primary Key,
+    Mh_Code Varchar(10)
+);
+Create Table Ins_Claimstatus (
+    Ins_Subno Integer Not Null References Ins_Submission,
+    Ins_Module Varchar(3) Not Null,
+    Ins_Mainslno Varchar(20) Not Null,
+    Primary Key (Ins_Subno, Ins_Module, Ins_Mainslno)
+);

@@ -42,6 +42,15 @@ Public Class PageClient
         Return Send(request)
     End Function
 
+    ''' <summary>Form changes from name, value pairs.</summary>
+    Public Shared Function Form(ParamArray pairs() As String) As Dictionary(Of String, String)
+        Dim result As New Dictionary(Of String, String)
+        For i = 0 To pairs.Length - 1 Step 2
+            result(pairs(i)) = pairs(i + 1)
+        Next
+        Return result
+    End Function
+
     ''' <summary>Presses a submit button (Button) of the page.</summary>
     Public Function Click(button As String, Optional changes As Dictionary(Of String, String) = Nothing) As PageClient
         Dim all As New Dictionary(Of String, String)
@@ -53,7 +62,7 @@ Public Class PageClient
     ''' <summary>Calls a page method with a JSON body and gives the JSON answer.</summary>
     Public Function PageMethod(name As String, json As String) As String
         Dim request As New HttpRequestMessage(HttpMethod.Post, PagePath & "/" & name)
-        request.Content = New StringContent(json, Text.Encoding.UTF8, "application/json")
+        request.Content = New StringContent(json, System.Text.Encoding.UTF8, "application/json")
         Return http.SendAsync(request).Result.Content.ReadAsStringAsync().Result
     End Function
 
@@ -90,6 +99,31 @@ Public Class PageClient
         Dim result As String = Nothing
         Fields.TryGetValue(name, result)
         Return result
+    End Function
+
+    ''' <summary>The text of an element of the page, tags removed.</summary>
+    Public Function Text(id As String) As String
+        Dim m = Regex.Match(Html, "id=""" & id & """[^>]*>(.*?)</", RegexOptions.Singleline)
+        Return If(m.Success, HttpUtility.HtmlDecode(m.Groups(1).Value).Trim(), Nothing)
+    End Function
+
+    ''' <summary>The bills of the grid: module, bill no., date, patient no., name, net, patient pay, credit, status.</summary>
+    Public Function Grid() As List(Of String())
+        Dim rows As New List(Of String())
+        Dim start = Html.IndexOf("id=""dgEclaim""")
+        If start < 0 Then Return rows
+        For Each row As Match In Regex.Matches(Html.Substring(start, Html.IndexOf("</table>", start) - start), "<tr[^>]*>(.*?)</tr>", RegexOptions.Singleline)
+            Dim cells = Regex.Matches(row.Groups(1).Value, "<td[^>]*>(.*?)</td>", RegexOptions.Singleline).Cast(Of Match).Select(Function(c) HttpUtility.HtmlDecode(Regex.Replace(c.Groups(1).Value, "<[^>]+>", "")).Trim()).ToList()
+            Dim bill = Regex.Match(row.Groups(1).Value, "lbBillno"" value=""([^""]*)""")
+            Dim status = Regex.Match(row.Groups(1).Value, "value=""([^""]*)"" name=""[^""]*txtstatus""")
+            If status.Success Then rows.Add({cells(1), bill.Groups(1).Value, cells(3), cells(4), cells(5), cells(6), cells(7), cells(8), status.Groups(1).Value})
+        Next
+        Return rows
+    End Function
+
+    ''' <summary>The rows of the error table that Process writes: module, bill no., reason.</summary>
+    Public Function ErrorTable() As List(Of String())
+        Return Regex.Matches(Html, "<tr title='ItemClass' >(.*?)</tr>", RegexOptions.Singleline).Cast(Of Match).Select(Function(row) Regex.Matches(row.Groups(1).Value, "<td[^>]*>(.*?)</td>", RegexOptions.Singleline).Cast(Of Match).Skip(1).Take(3).Select(Function(c) Regex.Replace(c.Groups(1).Value, "<[^>]+>", "").Trim()).ToArray()).ToList()
     End Function
 
     ''' <summary>The messages the page queued with ShowError, in order.</summary>

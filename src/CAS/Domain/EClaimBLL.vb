@@ -1,5 +1,59 @@
 Namespace Cylaza.Mediware.CAS.Domain
     Public Class EClaimBLL
+        ' The hospital row: the one of the session's MH code when several hospitals share the database.
+        Private Const HospitalRow As String = " From Hospital Where (@p0 <> 'Y' Or Mh_Code = @p1) Order By Mh_Code Limit 1"
+
+        ' The activity lines of a bill, under the names the page reads; the Where clause goes on after it.
+        Private Const LineColumns As String = "d.Bdl_Module As ""Type"", d.Bdl_Slno As Slno, d.Bdd_Date As InvDate, d.Bdc_Code As Itemdesc, d.Bdc_Itemcode As Itemcode, " &
+            "o.Doc_Moh, d.Bmc_Cnt, d.Ins_Approvalcode, d.Bdc_Desc As Servdesc, o.Doc_Name, o.Doc_Concpt, d.Bdc_Claimformno As claimFormNo, d.Bdc_Labresult As Labresult, " &
+            "d.Bdn_Eclaimtype As Eclaimtype, d.Bdn_Qty As Qty, d.Bdn_Loose As Loose, d.Bdn_Net As Net, d.Bdn_Ptpay As Ptpay " &
+            "From Billdetl d Left Join Doctor o On o.Do_Code = d.Do_Code Where d.Bdl_Module = @p0 And "
+
+        ''' <summary>
+        ''' The claimable bills of one module that the page's selection covers, as the page's own line
+        ''' queries select them: audited credit bills of the TPA's chosen companies or networks, or of the
+        ''' insurance company (and its chosen networks), billed in the date range, not yet claimed, or
+        ''' claimed under dto.subrefno (with the pending ones when dto.Chkpendbills). A top-up claim goes to
+        ''' the co-pay insurance and claims the co-pay credit. dto.Ttextn and dto.sSelected are the SQL
+        ''' lists that the page builds.
+        ''' </summary>
+        Private Function InvoiceHeaders(dto As EClaimGetinvoiceDto, moduleName As String) As DataTable
+            Dim multi As Boolean = ConfigurationManager.AppSettings("Multi") = "Y" And dto.Hospmulti = "Y"
+            Dim credit As String = If(dto.ChkTop, "c.Copay_Credit", "c.Credit")
+            Dim notClaimed As String = If(dto.ChkTop, "c.Topupclaim = 'N'", "Nvl(c.Claim, 'N') = 'N'")
+            Dim sql As String = "Select 'O' As ""Type"", c.Slno, c.BillNo, c.BillMode, c.Ip_No, c.Vsc_Slno, c.Visitno, c.VisitDate, c.Pt_No, Initcap(t.Ptc_Desc) As ptype, " &
+                "Decode(Nvl(i.Inc_Memberid, 'N'), 'N', i.Ins_Policyno, i.Inc_Memberid) As Inc_Memberid, p.Ptc_Civilcardno, c.Do_Code, i.Sc_Code, c.Hremarks, " &
+                "c.Admitdate, c.StartDate, c.EndDate, c.Net, " & credit & " As Credit, c.PtPay, c.BillDate, Initcap(p.Ptc_Ptname) As Ptname, i.Ins_Slno, c.Ins_Opapprovalcode " &
+                "From Claimbills c Join Patient p On p.Pt_No = c.Pt_No Join Pattype t On t.Pt_Code = p.Pt_Code " &
+                "Join Patinsurance i On i.Ins_Slno = " & If(dto.ChkTop, "c.Copay_Insslno", "c.Ins_Slno") & " Join Policymaster m On m.Po_Code = i.Po_Code " &
+                "Where c.Module = @p0 And c.BillMode = 'R' And Nvl(c.Cancel, 'N') = 'N' And Nvl(c.Audit, 'N') = 'Y' And c.BillDate >= @p1 And c.BillDate < @p2 And " & credit & " > 0 "
+            If Trim(dto.subrefno) <> "" Then
+                sql &= "And ((c.Slno In (Select Ins_Mainslno From Ins_Claimstatus Where Ins_Subno = @p3 And Ins_Module = @p4) And Nvl(c.Claim, 'T') = 'S')" & If(dto.Chkpendbills, " Or " & notClaimed, "") & ") "
+            Else
+                sql &= "And " & notClaimed & " "
+            End If
+            If dto.Hospmulti = "Y" Then sql &= "And c.Mh_Code = @p5 "
+            If dto.ChkInclude Then
+                sql &= If(multi, "And i.Tp_Code = m.Tp_Code And m.Mh_Code = @p5 ", "And i.In_Code = m.In_Code ") & "And i.Tp_Code = @p6 " &
+                    If(dto.ChkNetwork, "And m.Po_Code In (" & dto.sSelected & ") ", "And i.In_Code In (" & dto.Ttextn & ") ")
+            ElseIf dto.ChkExclude Then
+                sql &= If(multi, "And m.Mh_Code = @p5 ", "") & "And i.Tp_Code Is Null And i.In_Code = m.In_Code And i.In_Code = @p7 " &
+                    If(dto.ChkNetwork, "And m.Po_Code In (" & dto.sSelected & ") ", "")
+            End If
+            Return DbHelper.GetTable(sql & "Order By c.BillDate, c.Slno", moduleName, dto.Fdate.Date, dto.Tdate.Date.AddDays(1), CInt(Val(dto.subrefno)),
+                If(moduleName = "IPC", "IP", If(moduleName = "OPC", "OP", moduleName)), dto.MHCode, dto.TPAval, dto.Insval)
+        End Function
+
+        ''' <summary>The refunds against a bill, summed; no row when there are none.</summary>
+        Private Function Refunds(moduleName As String, moduleSlno As String) As DataTable
+            Return DbHelper.GetTable("Select Sum(Rfn_Net) As Net, Sum(Rfn_Ptpay) As Ptpay, Sum(Rfn_Credit) As Credit From Refundmast Where Rfc_Module = @p0 And Rfc_Mainslno = @p1 Having Count(*) > 0", moduleName, moduleSlno)
+        End Function
+
+        ''' <summary>The ICD codes of an admission (IP), a visit (VS, by the doctor when one is given) or a bill (its module).</summary>
+        Private Function Diagnoses(refType As String, refNo As String, doctor As String) As DataTable
+            Return DbHelper.GetTable("Select Icd_Code, Pdn_Primary As ""Primary"" From Patdiagnosis Where Pdc_Reftype = @p0 And Pdc_Refno = @p1 And (@p2 = '' Or Do_Code = @p2) Order By Pdc_Slno", refType, refNo, If(doctor, ""))
+        End Function
+
         Public Function Btngeneratefn(dto As EClaimbtngenerateDto) As String
             Throw New NotImplementedException()
         End Function
@@ -9,7 +63,9 @@ Namespace Cylaza.Mediware.CAS.Domain
         End Function
 
         Public Function ExcludeIcd(icdCode As String, scCode As String) As DataSet
-            Throw New NotImplementedException()
+            Dim result As New DataSet
+            result.Tables.Add(DbHelper.GetTable("Select Count(*) As count From Excludeicd Where Ic_Code = @p0 And Sc_Code = @p1", icdCode, scCode))
+            Return result
         End Function
 
         Public Function GetApprIPC(ipNo As String, moduleSlno As String) As DataTable
@@ -17,11 +73,11 @@ Namespace Cylaza.Mediware.CAS.Domain
         End Function
 
         Public Function GetAttachment(billNo As String, billModeName As String, moduleName As String) As DataTable
-            Throw New NotImplementedException()
+            Return DbHelper.GetTable("Select Coalesce(Max(Att_File), '') As Att_File From Attachment Where Att_Module = @p0 And Att_Mainslno = @p1 And Att_Topup = @p2", moduleName, billNo, If(billModeName = "topup", "Y", "N"))
         End Function
 
         Public Function GetBILInvoiceDetails(moduleSlno As String, hosMulti As String, hoCode As String) As DataTable
-            Throw New NotImplementedException()
+            Return DbHelper.GetTable("Select " & LineColumns & "d.Bdl_Mainslno = @p1 Order By d.Bdl_Slno", "BIL", moduleSlno)
         End Function
 
         Public Function GetBillDetails(moduleName As String, moduleSlno As String, hosMulti As String, hoCode As String) As DataTable
@@ -29,11 +85,11 @@ Namespace Cylaza.Mediware.CAS.Domain
         End Function
 
         Public Function GetBILrefundmastdetials(moduleSlno As String, hosMulti As String, hoCode As String) As DataTable
-            Throw New NotImplementedException()
+            Return Refunds("BIL", moduleSlno)
         End Function
 
         Public Function GetCalimformno(insCode As String) As DataTable
-            Throw New NotImplementedException()
+            Return DbHelper.GetTable("Select Eclaimformnorequired From Insurancemaster Where In_Code = @p0", insCode)
         End Function
 
         Public Function GetCeedsubsearch(fromText As String, toText As String, fromDate As Date, toDate As Date, whereClause As String) As DataTable
@@ -57,11 +113,11 @@ Namespace Cylaza.Mediware.CAS.Domain
         End Function
 
         Public Function GetConcode(hosMulti As String, hoCode As String) As DataTable
-            Throw New NotImplementedException()
+            Return DbHelper.GetTable("Select Opc_Concode" & HospitalRow, hosMulti, hoCode)
         End Function
 
         Public Function GetconversionDetails(moduleSlno As String, moduleName As String, hosMulti As String, hoCode As String) As DataTable
-            Throw New NotImplementedException()
+            Return DbHelper.GetTable("Select Subcredit, Subnet, Subptpay, Orgcredit, Orgnet, Orgptpay From Conversiondetl Where Cvc_Module = @p0 And Cvc_Mainslno = @p1", moduleName, moduleSlno)
         End Function
 
         Public Function GetdgCeedSearch(subNo As Integer) As DataTable
@@ -81,7 +137,7 @@ Namespace Cylaza.Mediware.CAS.Domain
         End Function
 
         Public Function GethospSenderID(pharmacyOnly As Boolean, hosMulti As String, hoCode As String) As DataTable
-            Throw New NotImplementedException()
+            Return DbHelper.GetTable("Select " & If(pharmacyOnly, "Hoc_Pharmsenderid", "Hoc_Senderid") & " As Hoc_Senderid" & HospitalRow, hosMulti, hoCode)
         End Function
 
         Public Function geticdcount(icdCode As Object) As DataTable
@@ -101,7 +157,7 @@ Namespace Cylaza.Mediware.CAS.Domain
         End Function
 
         Public Function GetIncpayerID(insCode As String) As DataTable
-            Throw New NotImplementedException()
+            Return DbHelper.GetTable("Select Inc_Receiverid, Inc_Payerid From Insurancemaster Where In_Code = @p0", insCode)
         End Function
 
         Public Function GetInsuranceDesc(insCode As String) As String
@@ -109,7 +165,7 @@ Namespace Cylaza.Mediware.CAS.Domain
         End Function
 
         Public Function GetInsuranceforTPA(tpaCode As String) As DataTable
-            Throw New NotImplementedException()
+            Return DbHelper.GetTable("Select i.In_Code, i.Inc_Desc, i.Inc_Payerid From Tpadetl t Join Insurancemaster i On i.In_Code = t.In_Code Where t.Tp_Code = @p0 Order By i.Inc_Desc", tpaCode)
         End Function
 
         Public Function GetInsuranceNetwork(insCode As String) As DataTable
@@ -117,43 +173,48 @@ Namespace Cylaza.Mediware.CAS.Domain
         End Function
 
         Public Function GetInvoiceBILdetails(dto As EClaimGetinvoiceDto) As DataTable
-            Throw New NotImplementedException()
+            Return InvoiceHeaders(dto, "BIL")
         End Function
 
         Public Function GetInvoiceDetails(kind As String, sql As String, a3 As String, a4 As String, a5 As String) As DataSet
-            Throw New NotImplementedException()
+            Dim result As New DataSet
+            result.Tables.Add(DbHelper.GetTable("Select d.Bdl_Mainslno As " & If(kind = "IP", "Dmc_Slno", "Opc_Slno") & ", " & LineColumns & "d.Bdl_Mainslno In (" & DbHelper.FromOracle(sql) & ") Order By d.Bdl_Slno", If(kind = "IP", "IPC", "OPC")))
+            Return result
         End Function
 
         Public Function GetInvoiceIPdetails(dto As EClaimGetinvoiceDto) As DataTable
-            Throw New NotImplementedException()
+            Return InvoiceHeaders(dto, "IPC")
         End Function
 
         Public Function GetInvoiceOPbilldetails(dto As EClaimGetinvoiceDto) As DataTable
-            Throw New NotImplementedException()
+            Return InvoiceHeaders(dto, "OPC")
         End Function
 
         Public Function GetInvoiceOPRdetails(dto As EClaimGetinvoiceDto) As DataTable
-            Throw New NotImplementedException()
+            Return InvoiceHeaders(dto, "OPR")
         End Function
 
         Public Function GetInvoicePBLdetails(dto As EClaimGetinvoiceDto) As DataTable
-            Throw New NotImplementedException()
+            ' Where pharmacy bills are not claimed apart (SplitVal N), they are listed with the other modules
+            ' only when the Pharmacy module is ticked.
+            If dto.SplitVal = "N" And Not dto.ChkPharm Then Return New DataTable
+            Return InvoiceHeaders(dto, "PBL")
         End Function
 
         Public Function Getipicdcode(ipNo As String, hosMulti As String, hoCode As String) As DataTable
-            Throw New NotImplementedException()
+            Return Diagnoses("IP", ipNo, "")
         End Function
 
         Public Function GetIPrefundmastdetails(moduleSlno As String, hosMulti As String, hoCode As String) As DataTable
-            Throw New NotImplementedException()
+            Return Refunds("IPC", moduleSlno)
         End Function
 
         Public Function GetLabResult(moduleNo As String, billMode As String, hosMulti As String) As DataTable
-            Throw New NotImplementedException()
+            Return DbHelper.GetTable("Select Bdc_Lab As lab, Bdc_Desc As itemdesc, Bdc_Labresult As LabResult From Billdetl Where Bdl_Module = @p0 And Bdl_Mainslno = @p1 Order By Bdl_Slno", billMode, moduleNo)
         End Function
 
         Public Function GetLicenceval(hosMulti As String, hoCode As String) As String
-            Throw New NotImplementedException()
+            Return Convert.ToString(DbHelper.Scalar("Select Hoc_Licence" & HospitalRow, hosMulti, hoCode))
         End Function
 
         Public Function GetLockCount(moduleSlno As String, moduleName As String) As DataTable
@@ -165,11 +226,11 @@ Namespace Cylaza.Mediware.CAS.Domain
         End Function
 
         Public Function GetNetworkDetails(tpaCode As String) As DataTable
-            Throw New NotImplementedException()
+            Return DbHelper.GetTable("Select p.Po_Code, p.In_Code, p.Poc_Name, p.Poc_Payerid, i.Inc_Desc From Policymaster p Left Join Insurancemaster i On i.In_Code = p.In_Code Where p.Tp_Code = @p0 And p.Poc_Status = 'Y' Order By p.Poc_Name", tpaCode)
         End Function
 
         Public Function Getnetworkforgrid(insCode As String) As DataTable
-            Throw New NotImplementedException()
+            Return DbHelper.GetTable("Select Po_Code, Poc_Name, Poc_Payerid From Policymaster Where In_Code = @p0 And Poc_Status = 'Y' Order By Poc_Name", insCode)
         End Function
 
         Public Function getnurseassessment(admNo As String, a2 As String, a3 As String) As DataTable
@@ -177,7 +238,7 @@ Namespace Cylaza.Mediware.CAS.Domain
         End Function
 
         Public Function GetOPbilldiagnosisICD(moduleSlno As String, moduleName As String) As DataTable
-            Throw New NotImplementedException()
+            Return Diagnoses(moduleName, moduleSlno, "")
         End Function
 
         Public Function GetOpCommDet(fromDate As Date, toDate As Date, topUp As Boolean, hoCode As String, incs As String) As DataTable
@@ -185,7 +246,7 @@ Namespace Cylaza.Mediware.CAS.Domain
         End Function
 
         Public Function GetOPIcdCode(visitOrAdmNo As String, doctorIdOrCode As String, hosMulti As String, hoCode As String) As DataTable
-            Throw New NotImplementedException()
+            Return Diagnoses("VS", visitOrAdmNo, doctorIdOrCode)
         End Function
 
         Public Function getoppatientcosult(admNo As String, a2 As String, a3 As String) As DataTable
@@ -193,11 +254,11 @@ Namespace Cylaza.Mediware.CAS.Domain
         End Function
 
         Public Function GetOPrefundmastdetails(moduleSlno As String, hosMulti As String, hoCode As String) As DataTable
-            Throw New NotImplementedException()
+            Return Refunds("OPC", moduleSlno)
         End Function
 
         Public Function GetOPRInvoiceDetails(moduleSlno As String, hosMulti As String, hoCode As String) As DataTable
-            Throw New NotImplementedException()
+            Return DbHelper.GetTable("Select " & LineColumns & "d.Bdl_Mainslno = @p1 Order By d.Bdl_Slno", "OPR", moduleSlno)
         End Function
 
         Public Function GetParmval(paramKey As String) As DataTable
@@ -209,11 +270,11 @@ Namespace Cylaza.Mediware.CAS.Domain
         End Function
 
         Public Function GetPBLInvoiceDetails(moduleSlno As String, splitFlag As String, hosMulti As String, hoCode As String) As DataTable
-            Throw New NotImplementedException()
+            Return DbHelper.GetTable("Select " & LineColumns & "d.Bdl_Mainslno = @p1 Order By d.Bdl_Slno", "PBL", moduleSlno)
         End Function
 
         Public Function GetPBLrefunddetials(moduleSlno As String, hosMulti As String, hoCode As String) As DataTable
-            Throw New NotImplementedException()
+            Return Refunds("PBL", moduleSlno)
         End Function
 
         Public Function Getpolicycode(subNo As Integer) As DataTable
@@ -229,11 +290,11 @@ Namespace Cylaza.Mediware.CAS.Domain
         End Function
 
         Public Function GetReceiptrefundmastdetails(moduleSlno As String, hosMulti As String, hoCode As String) As DataTable
-            Throw New NotImplementedException()
+            Return Refunds("OPR", moduleSlno)
         End Function
 
         Public Function GetSubrefno(hosMulti As String, hoCode As String) As DataTable
-            Throw New NotImplementedException()
+            Return DbHelper.GetTable("Select Coalesce(Max(Inn_Subno), 0) + 1 As SubRef From Ins_Submission Where (@p0 <> 'Y' Or Mh_Code = @p1)", hosMulti, hoCode)
         End Function
 
         Public Function Getsubsearch(fromText As String, toText As String, fromDate As Date, toDate As Date, whereClause As String) As DataTable
@@ -245,7 +306,7 @@ Namespace Cylaza.Mediware.CAS.Domain
         End Function
 
         Public Function GetTPReceiverID(tpaCode As String) As DataTable
-            Throw New NotImplementedException()
+            Return DbHelper.GetTable("Select Tpc_Receiverid From Tpamaster Where Tp_Code = @p0", tpaCode)
         End Function
 
         Public Function GetUserRights(moduleName As String, nsubmenuId As String, groupId As Object) As DataTable
@@ -253,7 +314,7 @@ Namespace Cylaza.Mediware.CAS.Domain
         End Function
 
         Public Function GetVitals(vscSlno As String, scode As String, hosMulti As String) As Boolean
-            Throw New NotImplementedException()
+            Return CLng(DbHelper.Scalar("Select Count(*) From Vitals Where Vsc_Slno = @p0 And Opn_Sbp Is Not Null And Opn_Dbp Is Not Null", vscSlno)) > 0
         End Function
 
         Public Function LoadResponse(subNo As String) As DataTable
