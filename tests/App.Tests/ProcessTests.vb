@@ -104,6 +104,14 @@ Public Class ProcessTests
         Assert.Equal({"Set policy against insurance company"}, page.Messages())
     End Sub
 
+    <Fact>
+    Public Sub TopUpListsTheBillsWhoseCoPayIsClaimedFromASecondInsurance()
+        Db.Execute("Insert Into Patinsurance Values ('INS4', 'PT001', 'T1', 'I2', 'P2', 'POL4', 'MEM4', 'SC1')")
+        Db.Execute("Update Disbillmast Set Dmc_Copayded_Insslno = 'INS4', Dmn_Copayded_Credit = 100, Dmc_Claim = 'S'")
+        ' In top-up mode the page shows the patient share as the credit, and the reverse.
+        Assert.Equal({"IPC", "5001", "05/11/2026", "PT001", "John Smith", "1000.00", "900.00", "100.00", "G"}, Assert.Single(ProcessTpa("ChkTop", "on").Grid()))
+    End Sub
+
     <Theory>
     <InlineData("hidTPACode", "", "Select any TPA..")>
     <InlineData("txtFrom", "", "Enter from date")>
