@@ -602,9 +602,6 @@ Partial Public Class Insurance_EClaimHome
                 ScriptManager.RegisterClientScriptBlock(Me, Me.GetType(), "setalert", "<script language='javascript'>" & "alert('" & ConentType & "');" & "</script>", False)
                 Exit Sub
             End If
-            Dim Conn As New OleDb.OleDbConnection
-            Dim cmdToSQL As New OleDb.OleDbCommand
-            Dim apt_sqlserver As New OleDb.OleDbDataAdapter
             Try
                 Dim Eclaimbtngen As New EClaimbtngenerateDto
                 Dim ListofDto As New List(Of EclaimbtngeneratedgecalimDto)

@@ -158,9 +158,6 @@ Partial Class Insurance_EClaimHome
 
         divSelection.Style("display") = "none"
 
-        Dim cn As New OleDbConnection
-        Dim cm As New OleDbCommand
-        Dim da As New OleDbDataAdapter
 
 
         Try

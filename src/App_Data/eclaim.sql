@@ -119,7 +119,8 @@ Create Table Ipadmiss (
     Pt_No Varchar(20) Not Null References Patient,
     Ins_Slno Varchar(20) References Patinsurance,
     Ipd_Date Timestamp Not Null,
-    Ipd_Disc Timestamp
+    Ipd_Disc Timestamp,
+    Ipc_Inspprovalcode Varchar(30)  -- prior approval of the admission
 );
 Create Table Disbillmast (
     Dmc_Slno Varchar(20) Primary Key,
@@ -141,7 +142,9 @@ Create Table Disbillmast (
     Dmc_Topupclaim Char(1) Default 'N',
     Dmc_Audit Char(1),
     Mh_Code Varchar(10),
-    Hremarks Varchar(500)
+    Hremarks Varchar(500),
+    Dmn_Advance Numeric(12,2),
+    Dmc_Insclaim Varchar(30)      -- the insurance company's claim number
 );
 Create Table Opbillmast (
     Opc_Slno Varchar(20) Primary Key,
@@ -163,7 +166,8 @@ Create Table Opbillmast (
     Opc_Audit Char(1),
     Mh_Code Varchar(10),
     Hremarks Varchar(500),
-    Ins_Opapprovalcode Varchar(30)
+    Ins_Opapprovalcode Varchar(30),
+    Opc_Insclame Varchar(30)
 );
 Create Table Billmast (
     Bmc_Slno Varchar(20) Primary Key,
@@ -185,7 +189,9 @@ Create Table Billmast (
     Bmc_Topupclaim Char(1) Default 'N',
     Bmc_Audit Char(1),
     Mh_Code Varchar(10),
-    Hremarks Varchar(500)
+    Hremarks Varchar(500),
+    Bmc_Insclame Varchar(30),
+    Ins_Phapprovalcode Varchar(30)
 );
 
 -- Every claimable bill under one set of names, for the page's header queries.
@@ -197,19 +203,19 @@ Select 'IPC'::Varchar As Module, b.Dmc_Slno As Slno, b.Dm_No As BillNo, b.Dmc_Ca
        Nvl(b.Dmn_Ptpayable, 0) As PtPay, Nvl(b.Dmn_Credit, 0) As Credit, Nvl(b.Dmn_Copayded_Credit, 0) As Copay_Credit,
        b.Dmd_Date As BillDate, a.Ipd_Date As StartDate, a.Ipd_Disc As EndDate, a.Ipd_Date As Admitdate,
        b.Dmc_Cancel As Cancel, b.Dmc_Claim As Claim, b.Dmc_Topupclaim As Topupclaim, b.Dmc_Audit As Audit,
-       b.Mh_Code, b.Hremarks, Null::Varchar As Ins_Opapprovalcode
+       b.Mh_Code, b.Hremarks, Null::Varchar As Ins_Opapprovalcode, b.Dmn_Advance As Advance
 From Disbillmast b Join Ipadmiss a On a.Ip_No = b.Ip_No
 Union All
 Select 'OPC', b.Opc_Slno, b.Opc_No, b.Opc_Cacr, Null, b.Vsc_Slno, v.Vsc_No, v.Vsd_Date, b.Pt_No, b.Do_Code,
        b.Ins_Slno, b.Opc_Copayded_Insslno, Nvl(b.Opn_Netamt, 0), Nvl(b.Opn_Ptpay, 0), Nvl(b.Opn_Credit, 0),
        Nvl(b.Opn_Copayded_Credit, 0), b.Opd_Date, v.Vsd_Date, Null, Null,
-       b.Opn_Cancel, b.Opc_Claim, b.Opc_Topupclaim, b.Opc_Audit, b.Mh_Code, b.Hremarks, b.Ins_Opapprovalcode
+       b.Opn_Cancel, b.Opc_Claim, b.Opc_Topupclaim, b.Opc_Audit, b.Mh_Code, b.Hremarks, b.Ins_Opapprovalcode, Null
 From Opbillmast b Left Join Visit v On v.Vsc_Slno = b.Vsc_Slno
 Union All
 Select b.Bmc_Module, b.Bmc_Slno, b.Bmc_No, b.Bmc_Cacr, Null, b.Vsc_Slno, v.Vsc_No, v.Vsd_Date, b.Pt_No, b.Do_Code,
        b.Ins_Slno, b.Bmc_Copayded_Insslno, Nvl(b.Bmn_Netamt, 0), Nvl(b.Bmn_Ptpay, 0), Nvl(b.Bmn_Credit, 0),
        Nvl(b.Bmn_Copayded_Credit, 0), b.Bmd_Date, v.Vsd_Date, Null, Null,
-       b.Bmc_Cancel, b.Bmc_Claim, b.Bmc_Topupclaim, b.Bmc_Audit, b.Mh_Code, b.Hremarks, Null
+       b.Bmc_Cancel, b.Bmc_Claim, b.Bmc_Topupclaim, b.Bmc_Audit, b.Mh_Code, b.Hremarks, Null, Null
 From Billmast b Left Join Visit v On v.Vsc_Slno = b.Vsc_Slno;
 
 -- The activity lines of every bill (Module and Mainslno name the bill). Code is the activity code
@@ -232,7 +238,11 @@ Create Table Billdetl (
     Bdn_Net Numeric(12,2),
     Bdn_Ptpay Numeric(12,2),
     Bdc_Lab Char(1),
-    Bdc_Labresult Varchar(500)
+    Bdc_Labresult Varchar(500),
+    Bdn_Gross Numeric(12,2),
+    Bdn_Discount Numeric(12,2),
+    Bdn_Deduct Numeric(12,2),
+    Bdn_Copayper Numeric(5,2)
 );
 
 -- Refunds against a bill, and a bill's amounts converted for the claim (Org = as billed).
@@ -304,4 +314,12 @@ Create Table Ins_Claimstatus (
     Ins_Module Varchar(3) Not Null,
     Ins_Mainslno Varchar(20) Not Null,
     Primary Key (Ins_Subno, Ins_Module, Ins_Mainslno)
+);
+
+-- A bill open for claim editing: a row while one user has it open.
+Create Table Transblocklog (
+    Tbl_Module Varchar(3) Not Null,
+    Tbl_Slno Varchar(20) Not Null,
+    Tbd_Date Timestamp Not Null Default Now(),
+    Primary Key (Tbl_Module, Tbl_Slno)
 );

@@ -2,7 +2,7 @@
 -- three patients and one audited, unclaimed credit bill of each module in November 2026.
 Truncate Hospital, Tpamaster, Insurancemaster, Tpadetl, Policymaster, Pattype, Patient, Patinsurance, Doctor, Visit,
     Ipadmiss, Disbillmast, Opbillmast, Billmast, Billdetl, Refundmast, Conversiondetl, Icdmaster, Patdiagnosis,
-    Excludeicd, Vitals, Attachment, Ins_Submission, Ins_Claimstatus Restart Identity Cascade;
+    Excludeicd, Vitals, Attachment, Ins_Submission, Ins_Claimstatus, Transblocklog Restart Identity Cascade;
 
 Insert Into Hospital Values ('H1', 'Test Hospital', 'Main Road', '0400', 'MF1000', 'PF1000', 'CONS', Null);
 Insert Into Tpamaster Values ('T1', 'Care Tpa', 'TPA001');

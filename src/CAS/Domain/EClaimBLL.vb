@@ -59,7 +59,7 @@ Namespace Cylaza.Mediware.CAS.Domain
         End Function
 
         Public Function deletetransblcklog(moduleName As String, moduleSlno As String) As Boolean
-            Throw New NotImplementedException()
+            Return DbHelper.Execute("Delete From Transblocklog Where Tbl_Module = @p0 And Tbl_Slno = @p1", moduleName, moduleSlno) > 0
         End Function
 
         Public Function ExcludeIcd(icdCode As String, scCode As String) As DataSet
@@ -69,7 +69,7 @@ Namespace Cylaza.Mediware.CAS.Domain
         End Function
 
         Public Function GetApprIPC(ipNo As String, moduleSlno As String) As DataTable
-            Throw New NotImplementedException()
+            Return DbHelper.GetTable("Select Ipc_Inspprovalcode From Ipadmiss Where Ip_No = @p0", ipNo)
         End Function
 
         Public Function GetAttachment(billNo As String, billModeName As String, moduleName As String) As DataTable
@@ -81,7 +81,9 @@ Namespace Cylaza.Mediware.CAS.Domain
         End Function
 
         Public Function GetBillDetails(moduleName As String, moduleSlno As String, hosMulti As String, hoCode As String) As DataTable
-            Throw New NotImplementedException()
+            Return DbHelper.GetTable("Select c.BillNo, c.BillDate, c.Pt_No, Initcap(p.Ptc_Ptname) As Ptc_Name, c.Advance, Date_Part('year', Age(p.Ptd_Dob))::Integer As Age, " &
+                "p.Ptc_Sex, p.Ptc_Mobile, p.Ptc_Email, o.Doc_Name, o.Spc_Desc, i.Sc_Code As schemecode From Claimbills c Join Patient p On p.Pt_No = c.Pt_No " &
+                "Left Join Doctor o On o.Do_Code = c.Do_Code Left Join Patinsurance i On i.Ins_Slno = c.Ins_Slno Where c.Module = @p0 And c.Slno = @p1", moduleName, moduleSlno)
         End Function
 
         Public Function GetBILrefundmastdetials(moduleSlno As String, hosMulti As String, hoCode As String) As DataTable
@@ -101,15 +103,15 @@ Namespace Cylaza.Mediware.CAS.Domain
         End Function
 
         Public Function GetClaimIPC(moduleSlno As String) As DataTable
-            Throw New NotImplementedException()
+            Return DbHelper.GetTable("Select Dmc_Insclaim, Ip_No From Disbillmast Where Dmc_Slno = @p0", moduleSlno)
         End Function
 
         Public Function GetClaimOPC(moduleSlno As String) As DataTable
-            Throw New NotImplementedException()
+            Return DbHelper.GetTable("Select Opc_Insclame, Ins_Opapprovalcode From Opbillmast Where Opc_Slno = @p0", moduleSlno)
         End Function
 
         Public Function GetClaimPBL(moduleSlno As String) As DataTable
-            Throw New NotImplementedException()
+            Return DbHelper.GetTable("Select Bmc_Insclame, Ins_Phapprovalcode From Billmast Where Bmc_Slno = @p0", moduleSlno)
         End Function
 
         Public Function GetConcode(hosMulti As String, hoCode As String) As DataTable
@@ -218,7 +220,9 @@ Namespace Cylaza.Mediware.CAS.Domain
         End Function
 
         Public Function GetLockCount(moduleSlno As String, moduleName As String) As DataTable
-            Throw New NotImplementedException()
+            ' Opening a bill takes its lock; the count is of the locks that were there before.
+            Return DbHelper.GetTable("With Taken As (Insert Into Transblocklog (Tbl_Module, Tbl_Slno) Values (@p0, @p1) On Conflict Do Nothing Returning 1) " &
+                "Select Case When Exists (Select 1 From Taken) Then 0 Else 1 End As LockCount", moduleName, moduleSlno)
         End Function
 
         Public Function GetMultihosp() As String
@@ -286,7 +290,11 @@ Namespace Cylaza.Mediware.CAS.Domain
         End Function
 
         Public Function GetPolicyDetails(policySlno As String, individualCode As String) As DataTable
-            Throw New NotImplementedException()
+            ' individualCode starts with T for a TPA's claim, I for an insurance company's; the receiver follows it.
+            Return DbHelper.GetTable("Select i.Ins_Policyno, i.Inc_Memberid, n.Inc_Desc, t.Tpa_Name, m.Poc_Name, " &
+                "Case When @p1 Like 'T%' Then t.Tpc_Receiverid Else Coalesce(n.Inc_Receiverid, n.Inc_Payerid) End As Receiverid, m.Poc_Payerid, n.Inc_Payerid " &
+                "From Patinsurance i Join Insurancemaster n On n.In_Code = i.In_Code Join Policymaster m On m.Po_Code = i.Po_Code " &
+                "Left Join Tpamaster t On t.Tp_Code = i.Tp_Code Where i.Ins_Slno = @p0", policySlno, individualCode)
         End Function
 
         Public Function GetReceiptrefundmastdetails(moduleSlno As String, hosMulti As String, hoCode As String) As DataTable
@@ -334,7 +342,24 @@ Namespace Cylaza.Mediware.CAS.Domain
         End Function
 
         Public Function SaveEclaimDetails(dto As EClaimSaveDto) As Boolean
-            Throw New NotImplementedException()
+            ' Policy and card numbers belong to the patient's insurance; claim and approval numbers to the bill
+            ' (an admission's approval to the admission). Changed amounts are kept as the bill's converted
+            ' amounts, which Process uses in place of the billed ones. Empty text is stored as no value.
+            Dim saved As Integer = DbHelper.Execute("Update Patinsurance Set Ins_Policyno = Nullif(@p1, ''), Inc_Memberid = Nullif(@p2, '') Where Ins_Slno = @p0", dto.InsSlno, dto.PolicyNo, dto.CardNo)
+            Select Case dto.smodule
+                Case "IPC"
+                    DbHelper.Execute("Update Disbillmast Set Dmc_Insclaim = Nullif(@p1, '') Where Dmc_Slno = @p0", dto.Slno, dto.ClaimNo)
+                    DbHelper.Execute("Update Ipadmiss Set Ipc_Inspprovalcode = Nullif(@p1, '') Where Ip_No = (Select Ip_No From Disbillmast Where Dmc_Slno = @p0)", dto.Slno, dto.ApprvNo)
+                Case "OPC"
+                    DbHelper.Execute("Update Opbillmast Set Opc_Insclame = Nullif(@p1, ''), Ins_Opapprovalcode = Nullif(@p2, '') Where Opc_Slno = @p0", dto.Slno, dto.ClaimNo, dto.ApprvNo)
+                Case "PBL"
+                    DbHelper.Execute("Update Billmast Set Bmc_Insclame = Nullif(@p1, ''), Ins_Phapprovalcode = Nullif(@p2, '') Where Bmc_Slno = @p0", dto.Slno, dto.ClaimNo, dto.ApprvNo)
+            End Select
+            If dto.Gross <> dto.OrgNet Or dto.Credit <> dto.OrgCreditval Or dto.ptPay <> dto.Orgptpay Then
+                DbHelper.Execute("Insert Into Conversiondetl Values (@p0, @p1, @p2, @p3, @p4, @p5, @p6, @p7) On Conflict (Cvc_Module, Cvc_Mainslno) Do Update " &
+                    "Set Subnet = @p2, Subptpay = @p3, Subcredit = @p4, Orgnet = @p5, Orgptpay = @p6, Orgcredit = @p7", dto.smodule, dto.Slno, dto.Gross, dto.ptPay, dto.Credit, dto.OrgNet, dto.Orgptpay, dto.OrgCreditval)
+            End If
+            Return saved > 0
         End Function
 
         Public Function SaveVitals(ptNo As String, vscSlno As String, bps As String, bpd As String) As Boolean
