@@ -1,11 +1,12 @@
 #!/usr/bin/env bash
 # Builds the page and starts it: PostgreSQL (schema loaded into a new database), the FTP server for
-# attachments, fastcgi-mono-server4 and nginx, all on 127.0.0.1. Run again to restart.
+# attachments (user eclaim, password eclaim, as the hospital settings row has it), fastcgi-mono-server4
+# and nginx, all on 127.0.0.1. Run again to restart.
 set -e
 cd "$(dirname "$0")"
 root=$PWD/src
 run=/tmp/eclaim
-mkdir -p $run "$root/ReportFolder" "$root/Insurance/ReportFolder" "$root/DHALog" "$root/XML"
+mkdir -p $run/ftp "$root/ReportFolder" "$root/Insurance/ReportFolder" "$root/DHALog" "$root/XML"
 dotnet build src/App.vbproj -nologo -v q
 
 pg_ctlcluster 15 main start >/dev/null 2>&1 || true
@@ -16,8 +17,10 @@ if ! su postgres -c "psql -tAc \"select 1 from pg_database where datname='eclaim
 fi
 
 pkill -f fastcgi-mono-server4 2>/dev/null || true
+pkill -f "pyftpdlib -i 127.0.0.1" 2>/dev/null || true
 [ -f $run/nginx.pid ] && kill "$(cat $run/nginx.pid)" 2>/dev/null || true
 sleep 1
+nohup /usr/bin/python3 -m pyftpdlib -i 127.0.0.1 -p 2121 -u eclaim -P eclaim -w -d $run/ftp > $run/ftp.log 2>&1 &
 MONO_IOMAP=all nohup fastcgi-mono-server4 /applications=/:"$root" /socket=tcp:127.0.0.1:9000 > $run/fastcgi.log 2>&1 &
 cat > $run/nginx.conf <<CONF
 pid $run/nginx.pid;

@@ -194,8 +194,11 @@ Create Table Billmast (
     Ins_Phapprovalcode Varchar(30)
 );
 
--- Every claimable bill under one set of names, for the page's header queries.
+-- Every claimable bill under one set of names, for the page's header queries (Ins_Opapprovalcode is
+-- the bill's prior approval in every module). UniqueId is the bill's claim ID on the e-claim: module,
+-- bill mode, the first four characters of the serial number and the bill number.
 Create View Claimbills As
+Select u.*, u.Module || '-' || u.BillMode || '-' || Substr(u.Slno, 1, 4) || '-' || u.BillNo As UniqueId From (
 Select 'IPC'::Varchar As Module, b.Dmc_Slno As Slno, b.Dm_No As BillNo, b.Dmc_Cacr As BillMode, b.Ip_No,
        Null::Varchar As Vsc_Slno, Null::Varchar As Visitno, Null::Timestamp As VisitDate, b.Pt_No, b.Do_Code,
        a.Ins_Slno, b.Dmc_Copayded_Insslno As Copay_Insslno,
@@ -203,7 +206,7 @@ Select 'IPC'::Varchar As Module, b.Dmc_Slno As Slno, b.Dm_No As BillNo, b.Dmc_Ca
        Nvl(b.Dmn_Ptpayable, 0) As PtPay, Nvl(b.Dmn_Credit, 0) As Credit, Nvl(b.Dmn_Copayded_Credit, 0) As Copay_Credit,
        b.Dmd_Date As BillDate, a.Ipd_Date As StartDate, a.Ipd_Disc As EndDate, a.Ipd_Date As Admitdate,
        b.Dmc_Cancel As Cancel, b.Dmc_Claim As Claim, b.Dmc_Topupclaim As Topupclaim, b.Dmc_Audit As Audit,
-       b.Mh_Code, b.Hremarks, Null::Varchar As Ins_Opapprovalcode, b.Dmn_Advance As Advance
+       b.Mh_Code, b.Hremarks, a.Ipc_Inspprovalcode As Ins_Opapprovalcode, b.Dmn_Advance As Advance
 From Disbillmast b Join Ipadmiss a On a.Ip_No = b.Ip_No
 Union All
 Select 'OPC', b.Opc_Slno, b.Opc_No, b.Opc_Cacr, Null, b.Vsc_Slno, v.Vsc_No, v.Vsd_Date, b.Pt_No, b.Do_Code,
@@ -215,8 +218,8 @@ Union All
 Select b.Bmc_Module, b.Bmc_Slno, b.Bmc_No, b.Bmc_Cacr, Null, b.Vsc_Slno, v.Vsc_No, v.Vsd_Date, b.Pt_No, b.Do_Code,
        b.Ins_Slno, b.Bmc_Copayded_Insslno, Nvl(b.Bmn_Netamt, 0), Nvl(b.Bmn_Ptpay, 0), Nvl(b.Bmn_Credit, 0),
        Nvl(b.Bmn_Copayded_Credit, 0), b.Bmd_Date, v.Vsd_Date, Null, Null,
-       b.Bmc_Cancel, b.Bmc_Claim, b.Bmc_Topupclaim, b.Bmc_Audit, b.Mh_Code, b.Hremarks, Null, Null
-From Billmast b Left Join Visit v On v.Vsc_Slno = b.Vsc_Slno;
+       b.Bmc_Cancel, b.Bmc_Claim, b.Bmc_Topupclaim, b.Bmc_Audit, b.Mh_Code, b.Hremarks, b.Ins_Phapprovalcode, Null
+From Billmast b Left Join Visit v On v.Vsc_Slno = b.Vsc_Slno) u;
 
 -- The activity lines of every bill (Module and Mainslno name the bill). Code is the activity code
 -- claimed; Lab Y or B means the line needs a lab result.
@@ -242,7 +245,8 @@ Create Table Billdetl (
     Bdn_Gross Numeric(12,2),
     Bdn_Discount Numeric(12,2),
     Bdn_Deduct Numeric(12,2),
-    Bdn_Copayper Numeric(5,2)
+    Bdn_Copayper Numeric(5,2),
+    Bdn_Overcharge Numeric(12,2)    -- part of the line's net that is not claimed
 );
 
 -- Refunds against a bill, and a bill's amounts converted for the claim (Org = as billed).
@@ -304,10 +308,27 @@ Create Table Attachment (
     Primary Key (Att_Module, Att_Mainslno, Att_Topup)
 );
 
--- Submissions, and the bills each one claimed (Module IP, OP, OPR, BIL or PBL).
+-- Submissions to the health authority, their companies and networks, and the bills each one
+-- claimed (Module IP, OP, OPR, BIL or PBL). Mark N = a live submission.
 Create Table Ins_Submission (
     Inn_Subno Integer Primary Key,
+    Ind_Subfrom Date Not Null,
+    Ind_Subto Date Not Null,
+    Inc_Tpcode Varchar(10) References Tpamaster,
+    Inc_Incode Varchar(10) References Insurancemaster,
+    Inc_Filename Varchar(200) Not Null,
+    Inc_Pharmonly Char(1),
+    Inc_Topup Char(1) Not Null Default 'N',
+    Inc_Mark Char(1) Not Null Default 'N',
+    Ins_Eclaimuniqueno Varchar(20),    -- the authority's ID of the uploaded file
+    Inc_User Varchar(20),
+    Ind_Date Timestamp Not Null Default Now(),
     Mh_Code Varchar(10)
+);
+Create Table Ins_Subnetwork (
+    Inn_Subno Integer Not Null References Ins_Submission,
+    Po_Code Varchar(10),
+    In_Code Varchar(10)
 );
 Create Table Ins_Claimstatus (
     Ins_Subno Integer Not Null References Ins_Submission,
@@ -322,4 +343,41 @@ Create Table Transblocklog (
     Tbl_Slno Varchar(20) Not Null,
     Tbd_Date Timestamp Not Null Default Now(),
     Primary Key (Tbl_Module, Tbl_Slno)
+);
+
+-- The e-claim parameters (DHALOGINNAME, DHALOGINPASSWORD: the authority's upload service;
+-- AVMERESERVICE, AVMEREUSERNAME, AVMEREPASSWORD: the claim-edit service). Values are the site's own.
+Create Table Eclaimsettings (
+    Paramid Varchar(30) Primary Key,
+    Paramvalue Varchar(200)
+);
+Insert Into Eclaimsettings (Paramid) Values ('DHALINK'), ('DHALOGINNAME'), ('DHALOGINPASSWORD'), ('CEEDLINK'), ('CEEDSERVICE'),
+    ('CEEDUSERNAME'), ('CEEDPASSWORD'), ('AVMERESERVICE'), ('AVMEREUSERNAME'), ('AVMEREPASSWORD');
+
+-- Runs of the claim-edit check: what was sent, the file kept, and the messages that came back.
+Create Table Ceed_Submission (
+    Cen_Subno Serial Primary Key,
+    Ced_Subfrom Date Not Null,
+    Ced_Subto Date Not Null,
+    Cec_Tpcode Varchar(10),
+    Cec_Incode Varchar(10),
+    Cec_Xmlfilename Varchar(200),
+    Cec_Path Varchar(200),
+    Cec_Msg Varchar(4000),
+    Cec_Topupclaim Char(1),
+    Cec_Nonstdcode Char(1),
+    Cec_User Varchar(20),
+    Ced_Date Timestamp Not Null Default Now(),
+    Mh_Code Varchar(10)
+);
+Create Table Ceed_Subnetwork (
+    Cen_Subno Integer Not Null References Ceed_Submission,
+    Po_Code Varchar(10),
+    In_Code Varchar(10)
+);
+
+-- Activity (CPT) codes, for the claim-edit response.
+Create Table Cptmaster (
+    Cpt_Code Varchar(30) Primary Key,
+    Cpt_Desc Varchar(300) Not Null
 );

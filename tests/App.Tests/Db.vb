@@ -1,5 +1,3 @@
-Imports Npgsql
-
 ''' <summary>The test's own rows in the page's database (ECLAIM_DB, default the README's database).</summary>
 Public Class Db
     Public Shared ReadOnly ConnectionString As String = If(Environment.GetEnvironmentVariable("ECLAIM_DB"), "Host=127.0.0.1;Port=5432;Database=eclaim;Username=eclaim;Password=eclaim")

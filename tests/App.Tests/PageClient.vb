@@ -1,5 +1,3 @@
-Imports System.Web
-
 ''' <summary>
 ''' A browser on the e-claim page as the README starts it (ECLAIM_URL, default the local nginx):
 ''' keeps the session cookie, reads the form fields of each answer and posts them back.
@@ -59,6 +57,11 @@ Public Class PageClient
         Return PostBack("", all)
     End Function
 
+    ''' <summary>A file the page links to, as the browser would fetch it.</summary>
+    Public Function Fetch(path As String) As HttpResponseMessage
+        Return http.GetAsync(path).Result
+    End Function
+
     ''' <summary>Calls a page method with a JSON body and gives the JSON answer.</summary>
     Public Function PageMethod(name As String, json As String) As String
         Dim request As New HttpRequestMessage(HttpMethod.Post, PagePath & "/" & name)
@@ -75,7 +78,7 @@ Public Class PageClient
         If LastUrl.StartsWith(PagePath) Then Query = LastUrl.Substring(PagePath.Length)
         Html = response.Content.ReadAsStringAsync().Result
         Fields.Clear()
-        For Each tag As Match In Regex.Matches(Html, "<input\b[^>]*>", RegexOptions.IgnoreCase)
+        For Each tag As Match In Regex.Matches(Html, "<input\b(?:[^>""]|""[^""]*"")*>", RegexOptions.IgnoreCase)
             Dim name = Attr(tag.Value, "name")
             If name Is Nothing Then Continue For
             Dim type = If(Attr(tag.Value, "type"), "text").ToLower()

@@ -2,7 +2,9 @@
 -- three patients and one audited, unclaimed credit bill of each module in November 2026.
 Truncate Hospital, Tpamaster, Insurancemaster, Tpadetl, Policymaster, Pattype, Patient, Patinsurance, Doctor, Visit,
     Ipadmiss, Disbillmast, Opbillmast, Billmast, Billdetl, Refundmast, Conversiondetl, Icdmaster, Patdiagnosis,
-    Excludeicd, Vitals, Attachment, Ins_Submission, Ins_Claimstatus, Transblocklog Restart Identity Cascade;
+    Excludeicd, Vitals, Attachment, Ins_Submission, Ins_Subnetwork, Ins_Claimstatus, Transblocklog, Ceed_Submission, Ceed_Subnetwork,
+    Cptmaster Restart Identity;
+Update Eclaimsettings Set Paramvalue = Null;
 
 Insert Into Hospital Values ('H1', 'Test Hospital', 'Main Road', '0400', 'MF1000', 'PF1000', 'CONS', Null);
 Insert Into Tpamaster Values ('T1', 'Care Tpa', 'TPA001');
@@ -20,6 +22,7 @@ Insert Into Patinsurance Values ('INS1', 'PT001', 'T1', 'I1', 'P1', 'POL1', 'MEM
 Insert Into Doctor Values ('D1', 'dr house', 'GD123', '99213', 'General Practice'), ('D2', 'dr nolicence', Null, Null, 'Surgery');
 Insert Into Visit Values ('VS0000001', 'V1', '2026-11-10 09:00', 'PT002', 'D1'), ('VS0000002', 'V2', '2026-11-11 09:00', 'PT003', 'D1');
 Insert Into Icdmaster Values ('A00', 'Cholera'), ('J00', 'Acute nasopharyngitis'), ('R51', 'Headache');
+Insert Into Cptmaster Values ('10060', 'Drainage of abscess'), ('99213', 'Office visit');
 
 -- IPC: admission of PT001, 1000 billed, 100 patient share, 900 credit.
 Insert Into Ipadmiss Values ('IP0000001', 'PT001', 'INS1', '2026-11-01 08:00', '2026-11-05 12:00');

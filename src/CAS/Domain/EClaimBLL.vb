@@ -41,7 +41,20 @@ Namespace Cylaza.Mediware.CAS.Domain
                     If(dto.ChkNetwork, "And m.Po_Code In (" & dto.sSelected & ") ", "")
             End If
             Return DbHelper.GetTable(sql & "Order By c.BillDate, c.Slno", moduleName, dto.Fdate.Date, dto.Tdate.Date.AddDays(1), CInt(Val(dto.subrefno)),
-                If(moduleName = "IPC", "IP", If(moduleName = "OPC", "OP", moduleName)), dto.MHCode, dto.TPAval, dto.Insval)
+                ClaimModule(moduleName), dto.MHCode, dto.TPAval, dto.Insval)
+        End Function
+
+        ''' <summary>The table of a module's bills, the prefix of its columns, and the module Ins_Claimstatus records.</summary>
+        Private Shared Function BillTable(moduleName As String) As String
+            Return If(moduleName = "IPC", "Disbillmast", If(moduleName = "OPC", "Opbillmast", "Billmast"))
+        End Function
+
+        Private Shared Function BillPrefix(moduleName As String) As String
+            Return If(moduleName = "IPC", "Dmc", If(moduleName = "OPC", "Opc", "Bmc"))
+        End Function
+
+        Private Shared Function ClaimModule(moduleName As String) As String
+            Return If(moduleName = "IPC", "IP", If(moduleName = "OPC", "OP", moduleName))
         End Function
 
         ''' <summary>The refunds against a bill, summed; no row when there are none.</summary>
@@ -55,7 +68,27 @@ Namespace Cylaza.Mediware.CAS.Domain
         End Function
 
         Public Function Btngeneratefn(dto As EClaimbtngenerateDto) As String
-            Throw New NotImplementedException()
+            ' Records the submission (again under its number when hidrefno is S) with its companies and
+            ' networks, and marks each ticked bill as claimed under it (a top-up submission marks the top-up).
+            Try
+                Dim ticked = dto.RequestedComponents.Where(Function(bill) bill.chkflg).ToList()
+                Dim pharmacyOnly As String = If(dto.SplitVal <> "N" And ticked.All(Function(bill) bill.Strmodule = "PBL"), "Y", Nothing)
+                DbHelper.Execute("Insert Into Ins_Submission (Inn_Subno, Ind_Subfrom, Ind_Subto, Inc_Tpcode, Inc_Incode, Inc_Filename, Inc_Pharmonly, Inc_Topup, Inc_User, Mh_Code) " &
+                    "Values (@p0, @p1, @p2, Nullif(@p3, ''), Nullif(@p4, ''), @p5, @p6, @p7, @p8, @p9) On Conflict (Inn_Subno) Do Update Set Inc_Filename = @p5, Ind_Date = Now()",
+                    dto.subrefno, dto.Fdate, dto.Tdate, dto.TPAval, dto.Insval, IO.Path.GetFileName(dto.Filepath), pharmacyOnly, If(dto.topclaim = "S", "Y", "N"), dto.UserID, dto.MHCode)
+                DbHelper.Execute("Delete From Ins_Subnetwork Where Inn_Subno = @p0", dto.subrefno)
+                For Each network In dto.SubComponents
+                    DbHelper.Execute("Insert Into Ins_Subnetwork Values (@p0, Nullif(@p1, ''), Nullif(@p2, ''))", dto.subrefno, network.Pocode, network.Incode)
+                Next
+                For Each bill In ticked
+                    DbHelper.Execute("Insert Into Ins_Claimstatus Values (@p0, @p1, @p2) On Conflict Do Nothing", dto.subrefno, ClaimModule(bill.Strmodule), bill.strmuduleSlno)
+                    Dim prefix As String = BillPrefix(bill.Strmodule)
+                    DbHelper.Execute("Update " & BillTable(bill.Strmodule) & " Set " & prefix & If(dto.topclaim = "S", "_Topupclaim = 'Y'", "_Claim = 'S'") & " Where " & prefix & "_Slno = @p0", bill.strmuduleSlno)
+                Next
+                Return ""
+            Catch ex As Exception
+                Return ex.Message
+            End Try
         End Function
 
         Public Function deletetransblcklog(moduleName As String, moduleSlno As String) As Boolean
@@ -82,7 +115,8 @@ Namespace Cylaza.Mediware.CAS.Domain
 
         Public Function GetBillDetails(moduleName As String, moduleSlno As String, hosMulti As String, hoCode As String) As DataTable
             Return DbHelper.GetTable("Select c.BillNo, c.BillDate, c.Pt_No, Initcap(p.Ptc_Ptname) As Ptc_Name, c.Advance, Date_Part('year', Age(p.Ptd_Dob))::Integer As Age, " &
-                "p.Ptc_Sex, p.Ptc_Mobile, p.Ptc_Email, o.Doc_Name, o.Spc_Desc, i.Sc_Code As schemecode From Claimbills c Join Patient p On p.Pt_No = c.Pt_No " &
+                "p.Ptc_Sex, p.Ptc_Mobile, p.Ptc_Email, o.Doc_Name, o.Spc_Desc, i.Sc_Code As schemecode, c.UniqueId, c.Ins_Slno, c.Copay_Insslno, c.Ip_No, c.Vsc_Slno, " &
+                "c.Do_Code, c.StartDate, c.EndDate, p.Ptc_Civilcardno, c.Ins_Opapprovalcode From Claimbills c Join Patient p On p.Pt_No = c.Pt_No " &
                 "Left Join Doctor o On o.Do_Code = c.Do_Code Left Join Patinsurance i On i.Ins_Slno = c.Ins_Slno Where c.Module = @p0 And c.Slno = @p1", moduleName, moduleSlno)
         End Function
 
@@ -131,7 +165,8 @@ Namespace Cylaza.Mediware.CAS.Domain
         End Function
 
         Public Function GetDoctorname(id As String) As String
-            Throw New NotImplementedException()
+            ' id is a bill's claim ID, as the claim-edit service gives it back.
+            Return Convert.ToString(DbHelper.Scalar("Select o.Doc_Name From Claimbills c Join Doctor o On o.Do_Code = c.Do_Code Where c.UniqueId = @p0", id))
         End Function
 
         Public Function Getfilename(subNo As Integer) As String
@@ -246,7 +281,10 @@ Namespace Cylaza.Mediware.CAS.Domain
         End Function
 
         Public Function GetOpCommDet(fromDate As Date, toDate As Date, topUp As Boolean, hoCode As String, incs As String) As DataTable
-            Throw New NotImplementedException()
+            ' The over-charged lines of the bills billed in the period: the part of a line's net that is not claimed.
+            Return DbHelper.GetTable("Select d.Bdl_Module As Module, d.Bdl_Mainslno As Slno, d.Bdl_Slno As Lineslno, d.Bdn_Overcharge As Overcharge " &
+                "From Billdetl d Join Claimbills c On c.Module = d.Bdl_Module And c.Slno = d.Bdl_Mainslno Where d.Bdn_Overcharge > 0 And c.BillDate >= @p0 And c.BillDate < @p1",
+                fromDate.Date, toDate.Date.AddDays(1))
         End Function
 
         Public Function GetOPIcdCode(visitOrAdmNo As String, doctorIdOrCode As String, hosMulti As String, hoCode As String) As DataTable
@@ -266,11 +304,11 @@ Namespace Cylaza.Mediware.CAS.Domain
         End Function
 
         Public Function GetParmval(paramKey As String) As DataTable
-            Throw New NotImplementedException()
+            Return DbHelper.GetTable("Select Paramvalue From Eclaimsettings Where Upper(Paramid) = Upper(@p0)", paramKey)
         End Function
 
         Public Function GetPatientDetails(id As String) As DataTable
-            Throw New NotImplementedException()
+            Return DbHelper.GetTable("Select Initcap(p.Ptc_Ptname), p.Pt_No From Claimbills c Join Patient p On p.Pt_No = c.Pt_No Where c.UniqueId = @p0", id)
         End Function
 
         Public Function GetPBLInvoiceDetails(moduleSlno As String, splitFlag As String, hosMulti As String, hoCode As String) As DataTable
@@ -326,7 +364,7 @@ Namespace Cylaza.Mediware.CAS.Domain
         End Function
 
         Public Function LoadResponse(subNo As String) As DataTable
-            Throw New NotImplementedException()
+            Return DbHelper.GetTable("Select Cec_Msg From Ceed_Submission Where Cen_Subno = @p0", CInt(Val(subNo)))
         End Function
 
         Public Function PreviousVisit(ptNo As String, vscSlno As String) As DataTable
@@ -338,7 +376,14 @@ Namespace Cylaza.Mediware.CAS.Domain
         End Function
 
         Public Function SaveCeedlog(dto As EClaimbtngenerateDto) As String
-            Throw New NotImplementedException()
+            ' Records a run of the claim-edit check with its companies and networks; the answer is the run number.
+            Dim runNo As Object = DbHelper.Scalar("Insert Into Ceed_Submission (Ced_Subfrom, Ced_Subto, Cec_Tpcode, Cec_Incode, Cec_Xmlfilename, Cec_Path, Cec_Msg, Cec_Topupclaim, Cec_Nonstdcode, Cec_User, Mh_Code) " &
+                "Values (@p0, @p1, Nullif(@p2, ''), Nullif(@p3, ''), @p4, @p5, @p6, @p7, @p8, @p9, @p10) Returning Cen_Subno",
+                dto.Fdate, dto.Tdate, dto.TPAval, dto.Insval, dto.XMLFilename, dto.Filepath, dto.CeedMsg, If(dto.ChkTop, "Y", "N"), If(dto.NonStdCode, "Y", "N"), dto.UserID, dto.MHCode)
+            For Each network In dto.SubComponents
+                DbHelper.Execute("Insert Into Ceed_Subnetwork Values (@p0, Nullif(@p1, ''), Nullif(@p2, ''))", runNo, network.Pocode, network.Incode)
+            Next
+            Return runNo.ToString()
         End Function
 
         Public Function SaveEclaimDetails(dto As EClaimSaveDto) As Boolean
@@ -367,7 +412,7 @@ Namespace Cylaza.Mediware.CAS.Domain
         End Function
 
         Public Sub updateremarks(moduleName As String, moduleSlno As String, remarks As String)
-            Throw New NotImplementedException()
+            DbHelper.Execute("Update " & BillTable(moduleName) & " Set Hremarks = @p1 Where " & BillPrefix(moduleName) & "_Slno = @p0", moduleSlno, remarks)
         End Sub
 
         Public Function UpdateuniqueId(uniqueNo As String, subNo As String, oldValue As String, userCode As Object) As Boolean

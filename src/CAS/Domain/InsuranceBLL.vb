@@ -6,7 +6,7 @@ Namespace Cylaza.Mediware.CAS.Domain
         End Function
 
         Public Function GetHospitalDetails() As DataTable
-            Throw New NotImplementedException()
+            Return DbHelper.GetTable("Select Hoc_Name, Hoc_Address As Address, Hoc_Phone From Hospital Order By Mh_Code Limit 1")
         End Function
     End Class
 End Namespace

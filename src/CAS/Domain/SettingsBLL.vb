@@ -1,7 +1,7 @@
 Namespace Cylaza.Mediware.CAS.Domain
     Public Class SettingsBLL
         Public Function GetEClaimSettings() As DataTable
-            Throw New NotImplementedException()
+            Return DbHelper.GetTable("Select Upper(Paramid) As PARAMID, Paramvalue As PARAMVALUE From Eclaimsettings")
         End Function
 
         Public Function GetHospitalSettings() As HospitalSettingsDto
