@@ -1,7 +1,9 @@
 Public Class ClassDbFunctions
     ''' <summary>The current error text, or a message naming the date when it is not a valid date and time.</summary>
     Public Function DateTimevalid(ByVal dateText As String, ByVal currentError As String) As String
-        Throw New NotImplementedException()
+        Dim parsed As Date
+        If Date.TryParseExact(dateText, "dd/MM/yyyy hh:mm:ss tt", CultureInfo.InvariantCulture, DateTimeStyles.None, parsed) Then Return currentError
+        Return "Invalid date " & dateText
     End Function
 
     ''' <summary>

@@ -129,7 +129,9 @@ Namespace Cylaza.Mediware.CAS.Domain
         End Function
 
         Public Function GetCeedsubsearch(fromText As String, toText As String, fromDate As Date, toDate As Date, whereClause As String) As DataTable
-            Throw New NotImplementedException()
+            ' whereClause is the page's; the dates, when given, are those the runs were made on.
+            Return DbHelper.GetTable("Select Cen_Subno, Ced_Subfrom, Ced_Subto, Cec_Tpcode, Cec_Incode, Cec_Path From Ceed_Submission" & whereClause &
+                If(fromText <> "" And toText <> "", If(whereClause = "", " Where ", " And ") & "Ced_Date >= @p0 And Ced_Date < @p1", "") & " Order By Cen_Subno", fromDate.Date, toDate.Date.AddDays(1))
         End Function
 
         Public Function GetCheckforSplit() As String
@@ -157,11 +159,13 @@ Namespace Cylaza.Mediware.CAS.Domain
         End Function
 
         Public Function GetdgCeedSearch(subNo As Integer) As DataTable
-            Throw New NotImplementedException()
+            Return DbHelper.GetTable("Select s.Ced_Subfrom, s.Ced_Subto, s.Cec_Tpcode, s.Cec_Incode, i.Inc_Desc, t.Tpa_Name, s.Cec_Topupclaim, s.Cec_Nonstdcode From Ceed_Submission s " &
+                "Left Join Insurancemaster i On i.In_Code = s.Cec_Incode Left Join Tpamaster t On t.Tp_Code = s.Cec_Tpcode Where s.Cen_Subno = @p0", subNo)
         End Function
 
         Public Function Getdgsubsearch(subNo As Integer) As DataTable
-            Throw New NotImplementedException()
+            Return DbHelper.GetTable("Select s.Ind_Subfrom, s.Ind_Subto, s.Inc_Tpcode, s.Inc_Incode, i.Inc_Desc, t.Tpa_Name, s.Inc_Pharmonly From Ins_Submission s " &
+                "Left Join Insurancemaster i On i.In_Code = s.Inc_Incode Left Join Tpamaster t On t.Tp_Code = s.Inc_Tpcode Where s.Inn_Subno = @p0", subNo)
         End Function
 
         Public Function GetDoctorname(id As String) As String
@@ -170,7 +174,8 @@ Namespace Cylaza.Mediware.CAS.Domain
         End Function
 
         Public Function Getfilename(subNo As Integer) As String
-            Throw New NotImplementedException()
+            ' The link to the submission's file, as the page opened it (under the page's ReportFolder).
+            Return "ReportFolder/" & Convert.ToString(DbHelper.Scalar("Select Inc_Filename From Ins_Submission Where Inn_Subno = @p0", subNo))
         End Function
 
         Public Function GethospSenderID(pharmacyOnly As Boolean, hosMulti As String, hoCode As String) As DataTable
@@ -186,11 +191,11 @@ Namespace Cylaza.Mediware.CAS.Domain
         End Function
 
         Public Function GetIncode(subNo As Integer) As DataTable
-            Throw New NotImplementedException()
+            Return DbHelper.GetTable("Select In_Code From Ins_Subnetwork Where Inn_Subno = @p0 And In_Code Is Not Null", subNo)
         End Function
 
         Public Function GetIncodeCeed(subNo As Integer) As DataTable
-            Throw New NotImplementedException()
+            Return DbHelper.GetTable("Select In_Code From Ceed_Subnetwork Where Cen_Subno = @p0 And In_Code Is Not Null", subNo)
         End Function
 
         Public Function GetIncpayerID(insCode As String) As DataTable
@@ -198,7 +203,7 @@ Namespace Cylaza.Mediware.CAS.Domain
         End Function
 
         Public Function GetInsuranceDesc(insCode As String) As String
-            Throw New NotImplementedException()
+            Return Convert.ToString(DbHelper.Scalar("Select Inc_Desc From Insurancemaster Where In_Code = @p0", insCode))
         End Function
 
         Public Function GetInsuranceforTPA(tpaCode As String) As DataTable
@@ -206,7 +211,7 @@ Namespace Cylaza.Mediware.CAS.Domain
         End Function
 
         Public Function GetInsuranceNetwork(insCode As String) As DataTable
-            Throw New NotImplementedException()
+            Return Getnetworkforgrid(insCode)
         End Function
 
         Public Function GetInvoiceBILdetails(dto As EClaimGetinvoiceDto) As DataTable
@@ -320,11 +325,11 @@ Namespace Cylaza.Mediware.CAS.Domain
         End Function
 
         Public Function Getpolicycode(subNo As Integer) As DataTable
-            Throw New NotImplementedException()
+            Return DbHelper.GetTable("Select p.Po_Code, p.In_Code From Ins_Subnetwork s Join Policymaster p On p.Po_Code = s.Po_Code Where s.Inn_Subno = @p0", subNo)
         End Function
 
         Public Function GetpolicycodeCeed(subNo As Integer) As DataTable
-            Throw New NotImplementedException()
+            Return DbHelper.GetTable("Select p.Po_Code, p.In_Code From Ceed_Subnetwork s Join Policymaster p On p.Po_Code = s.Po_Code Where s.Cen_Subno = @p0", subNo)
         End Function
 
         Public Function GetPolicyDetails(policySlno As String, individualCode As String) As DataTable
@@ -344,11 +349,13 @@ Namespace Cylaza.Mediware.CAS.Domain
         End Function
 
         Public Function Getsubsearch(fromText As String, toText As String, fromDate As Date, toDate As Date, whereClause As String) As DataTable
-            Throw New NotImplementedException()
+            ' whereClause is the page's; the dates, when given, are those the submissions were made on.
+            Return DbHelper.GetTable("Select Inn_Subno, Ind_Subfrom, Ind_Subto, Inc_Tpcode, Inc_Incode, Ins_Eclaimuniqueno, Inc_Filename From Ins_Submission" & whereClause &
+                If(fromText <> "" And toText <> "", If(whereClause = "", " Where ", " And ") & "Ind_Date >= @p0 And Ind_Date < @p1", "") & " Order By Inn_Subno", fromDate.Date, toDate.Date.AddDays(1))
         End Function
 
         Public Function GetTpaname(tpaCode As String) As String
-            Throw New NotImplementedException()
+            Return Convert.ToString(DbHelper.Scalar("Select Tpa_Name From Tpamaster Where Tp_Code = @p0", tpaCode))
         End Function
 
         Public Function GetTPReceiverID(tpaCode As String) As DataTable
@@ -416,7 +423,7 @@ Namespace Cylaza.Mediware.CAS.Domain
         End Sub
 
         Public Function UpdateuniqueId(uniqueNo As String, subNo As String, oldValue As String, userCode As Object) As Boolean
-            Throw New NotImplementedException()
+            Return DbHelper.Execute("Update Ins_Submission Set Ins_Eclaimuniqueno = Nullif(@p0, ''), Inc_User = @p2 Where Inn_Subno = @p1", uniqueNo, CInt(Val(subNo)), Convert.ToString(userCode)) > 0
         End Function
     End Class
 End Namespace

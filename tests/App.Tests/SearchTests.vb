@@ -1,0 +1,96 @@
+''' <summary>Search past submissions (J14 to J17), reopen them (J19, J20) and save the authority's IDs (J21).</summary>
+Public Class SearchTests
+    Public Sub New()
+        TestData.Reset()
+    End Sub
+
+    ''' <summary>The TPA's bills of November listed and generated with the boxes given ticked.</summary>
+    Private Shared Sub Generate(ParamArray changes() As String)
+        Dim page = PageClient.SignedIn().Open()
+        page.PostBack("btnfillgrid", PageClient.Form("hidTPACode", "T1"))
+        page.Click("btnProcess", PageClient.Form("txtFrom", "01/11/2026", "txtTo", "30/11/2026"))
+        Dim form = PageClient.Form(changes)
+        form("txtFile") = "november"
+        page.Click("btnGenerate", form)
+    End Sub
+
+    ''' <summary>The search panel opened (the image button) and searched with the changes given.</summary>
+    Private Shared Function Search(ParamArray changes() As String) As PageClient
+        Dim page = PageClient.SignedIn().Open()
+        page.PostBack("", PageClient.Form("ibtnSearch.x", "1", "ibtnSearch.y", "1"))
+        Return page.Click("btnSubSearch", PageClient.Form(changes))
+    End Function
+
+    <Fact>
+    Public Sub ProductionSavesAreFoundReopenedAndGetTheirUniqueIds()
+        Generate("chkprodu", "on", "dgEclaim$ctl02$chkSelect", Nothing)
+        Dim page = Search()
+        Assert.Empty(page.Messages())
+        Assert.Contains("name=""dgSubSearch$ctl01$lbSubNo"" value=""1""", page.Html)
+        Assert.Equal("ReportFolder/november.xml", page.Value("dgSubSearch$ctl01$hdnxmlfile"))
+        Assert.Contains(">Care Tpa<", page.Html)
+        page.PostBack("btnsaveuno", PageClient.Form("dgSubSearch$ctl01$txtuniqid", "DHA-77"))
+        Assert.Equal({"Data saved"}, page.Messages())
+        Assert.Equal("DHA-77", Db.Scalar("Select Ins_Eclaimuniqueno From Ins_Submission Where Inn_Subno = 1"))
+        ' Reopened, the submission lists the bill it claimed, under its number and period.
+        page = Search().Click("dgSubSearch$ctl01$lbSubNo")
+        Assert.Equal("1", page.Value("txtSubRefNo"))
+        Assert.Equal("01/11/2026", page.Value("txtFrom"))
+        Assert.Equal("I1,I2", page.Value("hdnNscode"))
+        Assert.Equal({"IPC"}, page.Grid().Select(Function(row) row(0)))
+        Assert.Matches("name=""txtFrom""[^>]*disabled=""disabled""", page.Html)
+    End Sub
+
+    <Fact>
+    Public Sub AReopenedSubmissionWritesItsErrorsToAFile()
+        Generate("chkprodu", "on")
+        Db.Execute("Update Patinsurance Set Inc_Memberid = Null, Ins_Policyno = Null Where Ins_Slno = 'INS1'")
+        Dim page = Search("txtRefNo", "1").Click("dgSubSearch$ctl01$lbSubNo")
+        Assert.Equal("Doc01-11-2026-30-11-2026-.txt", page.Value("hidErrorpath"))
+        Assert.Contains("MemberID not found for IPC-R-DM00-5001", page.Fetch("/Insurance/ReportFolder/" & page.Value("hidErrorpath")).Content.ReadAsStringAsync().Result)
+        Assert.Equal({"I", "G"}, page.Grid().Select(Function(row) row(8)))
+    End Sub
+
+    <Fact>
+    Public Sub ClaimEditRunsAreFoundAndReopened()
+        Db.Execute("Update Eclaimsettings Set Paramvalue = 'edits' Where Paramid In ('AVMERESERVICE', 'AVMEREUSERNAME', 'AVMEREPASSWORD')")
+        Generate("ChkCeed", "on")
+        Dim page = Search("sub", "rdobtnceed")
+        Assert.Empty(page.Messages())
+        Assert.Contains("name=""dgCeedSearch$ctl01$btnCeedSubNo"" value=""1""", page.Html)
+        Assert.Matches("href=""/Docs/EclaimSubDocs/CEED_november_[^""]*\.txt""", page.Html)
+        page.Click("dgCeedSearch$ctl01$btnCeedSubNo")
+        Assert.Equal("01/11/2026", page.Value("txtFrom"))
+        Assert.Equal("T1", page.Value("hidTPACode"))
+        Assert.Equal({"IPC", "OPC"}, page.Grid().Select(Function(row) row(0)))
+    End Sub
+
+    <Theory>
+    <InlineData("txtSubFrom", "", "Enter from date ")>
+    <InlineData("txtSubFrom", "32/01/2026", "Invalid from date")>
+    <InlineData("txtSubTo", "01/01/2020", "From date cannot be greater than to date")>
+    <InlineData("txtSubTo", "", "Enter to date ")>
+    Public Sub SearchSaysWhatIsWrongWithTheDates(field As String, value As String, message As String)
+        Assert.Equal({message}, Search("sub", "rdobtnceed", field, value).Messages())
+    End Sub
+
+    <Fact>
+    Public Sub SearchSaysWhenNothingIsFound()
+        Assert.Equal({"No data found.. "}, Search().Messages())
+        Assert.Equal({"no data found.. "}, Search("sub", "rdobtnceed").Messages())
+    End Sub
+
+    <Fact>
+    Public Sub TheTpaFilterIsSwitchedAndCleared()
+        Dim page = PageClient.SignedIn().Open()
+        page.PostBack("", PageClient.Form("ibtnSearch.x", "1", "ibtnSearch.y", "1"))
+        Assert.Contains("id=""trSubTpa""", page.Html)
+        page.PostBack("rbtnSubExclude", PageClient.Form("b", "rbtnSubExclude", "Hidsubtpacode", "T1"))
+        Assert.DoesNotContain("id=""trSubTpa""", page.Html)
+        page.Click("btnsubclear", PageClient.Form("txtSubFrom", "01/01/2020"))
+        Assert.Equal("", page.Value("Hidsubtpacode"))
+        Assert.Equal(Date.Today.ToString("dd/MM/yyyy", Globalization.CultureInfo.InvariantCulture), page.Value("txtSubFrom"))
+        Assert.Equal("rbtnSubInclude", page.Value("b"))
+        Assert.Contains("id=""trSubTpa""", page.Html)
+    End Sub
+End Class
