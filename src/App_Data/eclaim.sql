@@ -290,13 +290,14 @@ Create Table Excludeicd (
     Primary Key (Sc_Code, Ic_Code)
 );
 
--- Vital signs taken at a visit.
+-- Vital signs taken at a visit: by the nurse's assessment (Source N) or in the consultation (C).
 Create Table Vitals (
     Vtl_Slno Serial Primary Key,
     Vsc_Slno Varchar(20) Not Null,
     Pt_No Varchar(20) Not Null,
     Opn_Sbp Integer,
-    Opn_Dbp Integer
+    Opn_Dbp Integer,
+    Vtc_Source Char(1) Not Null Default 'N'
 );
 
 -- Files attached to a bill's claim (Topup Y for the top-up claim).
@@ -380,4 +381,13 @@ Create Table Ceed_Subnetwork (
 Create Table Cptmaster (
     Cpt_Code Varchar(30) Primary Key,
     Cpt_Desc Varchar(300) Not Null
+);
+
+-- The hospital system's menus, for the links the page opens (Cuniq_Id PATIENT_SEARCH: patient search).
+Create Table Menumaster (
+    Cuniq_Id Varchar(30) Primary Key,
+    Nsubmenu_Id Varchar(10) Not Null,
+    Cmodule Varchar(20) Not Null,
+    Nmain_Menu Varchar(10) Not Null,
+    Cmenu_Url Varchar(300) Not Null
 );

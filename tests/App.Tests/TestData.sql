@@ -3,7 +3,7 @@
 Truncate Hospital, Tpamaster, Insurancemaster, Tpadetl, Policymaster, Pattype, Patient, Patinsurance, Doctor, Visit,
     Ipadmiss, Disbillmast, Opbillmast, Billmast, Billdetl, Refundmast, Conversiondetl, Icdmaster, Patdiagnosis,
     Excludeicd, Vitals, Attachment, Ins_Submission, Ins_Subnetwork, Ins_Claimstatus, Transblocklog, Ceed_Submission, Ceed_Subnetwork,
-    Cptmaster Restart Identity;
+    Cptmaster, Menumaster Restart Identity;
 Update Eclaimsettings Set Paramvalue = Null;
 
 Insert Into Hospital Values ('H1', 'Test Hospital', 'Main Road', '0400', 'MF1000', 'PF1000', 'CONS', Null);

@@ -62,6 +62,11 @@ Namespace Cylaza.Mediware.CAS.Domain
             Return DbHelper.GetTable("Select Sum(Rfn_Net) As Net, Sum(Rfn_Ptpay) As Ptpay, Sum(Rfn_Credit) As Credit From Refundmast Where Rfc_Module = @p0 And Rfc_Mainslno = @p1 Having Count(*) > 0", moduleName, moduleSlno)
         End Function
 
+        ''' <summary>The latest vitals of a visit taken by the nurse (N) or in the consultation (C).</summary>
+        Private Function Vitals(vscSlno As String, source As String) As DataTable
+            Return DbHelper.GetTable("Select Opn_Sbp, Opn_Dbp From Vitals Where Vsc_Slno = @p0 And Vtc_Source = @p1 Order By Vtl_Slno Desc Limit 1", vscSlno, source)
+        End Function
+
         ''' <summary>The ICD codes of an admission (IP), a visit (VS, by the doctor when one is given) or a bill (its module).</summary>
         Private Function Diagnoses(refType As String, refNo As String, doctor As String) As DataTable
             Return DbHelper.GetTable("Select Icd_Code, Pdn_Primary As ""Primary"" From Patdiagnosis Where Pdc_Reftype = @p0 And Pdc_Refno = @p1 And (@p2 = '' Or Do_Code = @p2) Order By Pdc_Slno", refType, refNo, If(doctor, ""))
@@ -183,11 +188,12 @@ Namespace Cylaza.Mediware.CAS.Domain
         End Function
 
         Public Function geticdcount(icdCode As Object) As DataTable
-            Throw New NotImplementedException()
+            Return DbHelper.GetTable("Select Count(*) From Icdmaster Where Ic_Code = @p0", Convert.ToString(icdCode))
         End Function
 
         Public Function GetICDValue(icdType As String, filter As String) As DataTable
-            Throw New NotImplementedException()
+            ' Icd: the codes that start with the filter; Diagnosis: the descriptions that hold it.
+            Return DbHelper.GetTable("Select Ic_Code, Icc_Desc From Icdmaster Where (@p0 = 'Icd' And Ic_Code Ilike @p1 || '%') Or (@p0 = 'Diagnosis' And Icc_Desc Ilike '%' || @p1 || '%') Order By Ic_Code", icdType, filter)
         End Function
 
         Public Function GetIncode(subNo As Integer) As DataTable
@@ -278,7 +284,7 @@ Namespace Cylaza.Mediware.CAS.Domain
         End Function
 
         Public Function getnurseassessment(admNo As String, a2 As String, a3 As String) As DataTable
-            Throw New NotImplementedException()
+            Return Vitals(admNo, "N")
         End Function
 
         Public Function GetOPbilldiagnosisICD(moduleSlno As String, moduleName As String) As DataTable
@@ -297,7 +303,7 @@ Namespace Cylaza.Mediware.CAS.Domain
         End Function
 
         Public Function getoppatientcosult(admNo As String, a2 As String, a3 As String) As DataTable
-            Throw New NotImplementedException()
+            Return Vitals(admNo, "C")
         End Function
 
         Public Function GetOPrefundmastdetails(moduleSlno As String, hosMulti As String, hoCode As String) As DataTable
@@ -375,11 +381,15 @@ Namespace Cylaza.Mediware.CAS.Domain
         End Function
 
         Public Function PreviousVisit(ptNo As String, vscSlno As String) As DataTable
-            Throw New NotImplementedException()
+            ' The patient's latest visit before this one (the latest of all when there is none): its number and doctor.
+            Return DbHelper.GetTable("Select Vsc_Slno, Do_Code From Visit Where Pt_No = @p0 And Vsc_Slno <> @p1 " &
+                "And Vsd_Date < Coalesce((Select Vsd_Date From Visit Where Vsc_Slno = @p1), 'infinity') Order By Vsd_Date Desc Limit 1", ptNo, If(vscSlno, ""))
         End Function
 
         Public Function SaveAttachment(fileName As String, billNo As String, topUp As String, mode As String) As Boolean
-            Throw New NotImplementedException()
+            ' The bill's attachment (its top-up claim's when topUp is Y or topup), replacing one there before.
+            Return DbHelper.Execute("Insert Into Attachment Values (@p0, @p1, @p2, @p3) On Conflict (Att_Module, Att_Mainslno, Att_Topup) Do Update Set Att_File = @p3",
+                mode, billNo, If(topUp = "Y" Or topUp = "topup", "Y", "N"), fileName) > 0
         End Function
 
         Public Function SaveCeedlog(dto As EClaimbtngenerateDto) As String
@@ -415,7 +425,7 @@ Namespace Cylaza.Mediware.CAS.Domain
         End Function
 
         Public Function SaveVitals(ptNo As String, vscSlno As String, bps As String, bpd As String) As Boolean
-            Throw New NotImplementedException()
+            Return DbHelper.Execute("Insert Into Vitals (Vsc_Slno, Pt_No, Opn_Sbp, Opn_Dbp) Values (@p0, @p1, @p2, @p3)", vscSlno, ptNo, CInt(Val(bps)), CInt(Val(bpd))) > 0
         End Function
 
         Public Sub updateremarks(moduleName As String, moduleSlno As String, remarks As String)
