@@ -7,20 +7,13 @@ Public Class BillTests
         TestData.Reset()
     End Sub
 
-    ''' <summary>The TPA's bills of November listed, as ProcessTests does.</summary>
-    Private Shared Function Listed() As PageClient
-        Dim page = PageClient.SignedIn().Open()
-        page.PostBack("btnfillgrid", PageClient.Form("hidTPACode", "T1"))
-        Return page.Click("btnProcess", PageClient.Form("txtFrom", "01/11/2026", "txtTo", "30/11/2026"))
-    End Function
-
     Private Shared Function Locks() As Long
         Return CLng(Db.Scalar("Select Count(*) From Transblocklog"))
     End Function
 
     <Fact>
     Public Sub OpeningABillShowsItsClaimDetailsAndLocksIt()
-        Dim page = Listed().Click(FirstBill)
+        Dim page = TestData.ProcessTpa().Click(FirstBill)
         Assert.Empty(page.Messages())
         Assert.Equal("IPC/5001", page.Text("txtInvNo"))
         Assert.Equal("John Smith", page.Text("txtPtName"))
@@ -33,25 +26,25 @@ Public Class BillTests
         Assert.Contains(">Drainage<", page.Html)
         Assert.Contains(">Room<", page.Html)
         Assert.Equal(1, Locks())
-        Assert.Equal({"Already another user using the invoice.."}, Listed().Click(FirstBill).Messages())
+        Assert.Equal({"Already another user using the invoice.."}, TestData.ProcessTpa().Click(FirstBill).Messages())
     End Sub
 
     <Fact>
     Public Sub SavedClaimDetailsAreUsedByTheNextProcess()
         Db.Execute("Update Patinsurance Set Inc_Memberid = Null, Ins_Policyno = Null Where Ins_Slno = 'INS1'")
-        Dim page = Listed()
+        Dim page = TestData.ProcessTpa()
         Assert.Equal("I", page.Grid()(0)(8))
         page.Click(FirstBill)
         page.Click("btnSave", PageClient.Form("txtPolicyno", "POL9", "txtCardno", "MEM9", "txtClaimno", "CL9", "txtApprno", "AP9"))
         Assert.Equal({"Data saved successfully"}, page.Messages())
         Assert.Equal("CL9", Db.Scalar("Select Dmc_Insclaim From Disbillmast"))
         Assert.Equal("AP9", Db.Scalar("Select Ipc_Inspprovalcode From Ipadmiss"))
-        Assert.Equal("G", Listed().Grid()(0)(8))
+        Assert.Equal("G", TestData.ProcessTpa().Grid()(0)(8))
     End Sub
 
     <Fact>
     Public Sub BackRechecksTheRowAndReleasesTheLock()
-        Dim page = Listed().Click(SecondBill)
+        Dim page = TestData.ProcessTpa().Click(SecondBill)
         Assert.Equal(1, Locks())
         Db.Execute("Insert Into Excludeicd Values ('SC1', 'J00')")
         page.Click("btnUClose")
@@ -62,7 +55,7 @@ Public Class BillTests
 
     <Fact>
     Public Sub TheLockIsReleasedByTheHiddenButtonAndThePageMethod()
-        Dim page = Listed().Click(SecondBill)
+        Dim page = TestData.ProcessTpa().Click(SecondBill)
         page.PostBack("btndeltransblck")
         Assert.Equal(0, Locks())
         page.Click(SecondBill)

@@ -4,25 +4,21 @@ Public Class Db
 
     ''' <summary>Runs SQL; values are @p0, @p1, ...</summary>
     Public Shared Function Execute(sql As String, ParamArray values() As Object) As Integer
-        Using con As New NpgsqlConnection(ConnectionString)
-            con.Open()
-            Using cmd As New NpgsqlCommand(sql, con)
-                For i = 0 To values.Length - 1
-                    cmd.Parameters.AddWithValue("p" & i, If(values(i), DBNull.Value))
-                Next
-                Return cmd.ExecuteNonQuery()
-            End Using
-        End Using
+        Return Run(sql, values, Function(cmd) cmd.ExecuteNonQuery())
     End Function
 
     Public Shared Function Scalar(sql As String, ParamArray values() As Object) As Object
+        Return Run(sql, values, Function(cmd) cmd.ExecuteScalar())
+    End Function
+
+    Private Shared Function Run(Of T)(sql As String, values() As Object, action As Func(Of NpgsqlCommand, T)) As T
         Using con As New NpgsqlConnection(ConnectionString)
             con.Open()
             Using cmd As New NpgsqlCommand(sql, con)
                 For i = 0 To values.Length - 1
                     cmd.Parameters.AddWithValue("p" & i, If(values(i), DBNull.Value))
                 Next
-                Return cmd.ExecuteScalar()
+                Return action(cmd)
             End Using
         End Using
     End Function

@@ -6,21 +6,6 @@ Public Class GenerateTests
         TestData.Reset()
     End Sub
 
-    ''' <summary>The TPA's bills of November listed, then Generate pressed with the changes given.</summary>
-    Private Shared Function Generate(ParamArray changes() As String) As PageClient
-        Dim page = PageClient.SignedIn().Open()
-        page.PostBack("btnfillgrid", PageClient.Form("hidTPACode", "T1"))
-        page.Click("btnProcess", PageClient.Form("txtFrom", "01/11/2026", "txtTo", "30/11/2026"))
-        Dim form = PageClient.Form(changes)
-        If Not form.ContainsKey("txtFile") Then form("txtFile") = "claims"
-        Return page.Click("btnGenerate", form)
-    End Function
-
-    ''' <summary>A file of the attachments folder on the FTP server that the hospital settings name.</summary>
-    Private Shared Function FtpFile(name As String) As String
-        Return Db.Scalar("Select Hos_FtpImagePath From Hospitalsettings").ToString() & "/EclaimSubDocs/" & name
-    End Function
-
     Private Shared Function Claims(page As PageClient, path As String) As XmlDocument
         Dim document As New XmlDocument
         document.LoadXml(page.Fetch(path).Content.ReadAsStringAsync().Result)
@@ -29,7 +14,7 @@ Public Class GenerateTests
 
     <Fact>
     Public Sub PreviewWritesOneClaimPerTickedBillAndSavesNothing()
-        Dim page = Generate(SecondTick, Nothing, "dgEclaim$ctl02$txtremarks", "next month")
+        Dim page = TestData.GenerateTpa(SecondTick, Nothing, "dgEclaim$ctl02$txtremarks", "next month")
         Assert.Empty(page.Messages())
         Assert.Contains("window.open('ReportFolder/claims.xml'", page.Html)
         Dim xml = Claims(page, "/Insurance/ReportFolder/claims.xml")
@@ -57,9 +42,9 @@ Public Class GenerateTests
         Db.Execute("Insert Into Attachment Values ('IPC', 'DM0000001', 'N', 'report.txt')")
         Using ftp As New WebClient()
             ftp.Credentials = New NetworkCredential("eclaim", "eclaim")
-            ftp.UploadData(FtpFile("report.txt"), Text.Encoding.ASCII.GetBytes("lab report"))
+            ftp.UploadData(TestData.FtpFile("report.txt"), Text.Encoding.ASCII.GetBytes("lab report"))
         End Using
-        Dim claim = Claims(Generate(SecondTick, Nothing), "/Insurance/ReportFolder/claims.xml").SelectSingleNode("/Claim.Submission/Claim")
+        Dim claim = Claims(TestData.GenerateTpa(SecondTick, Nothing), "/Insurance/ReportFolder/claims.xml").SelectSingleNode("/Claim.Submission/Claim")
         Assert.Equal("850.00", claim("Net").InnerText)
         Assert.Equal("350.00", claim.SelectSingleNode("Activity[Code='99221']/Net").InnerText)
         Assert.Equal("lab report", Text.Encoding.ASCII.GetString(Convert.FromBase64String(claim("Attachment").InnerText)))
@@ -67,7 +52,7 @@ Public Class GenerateTests
 
     <Fact>
     Public Sub ProductionSaveRecordsTheSubmissionAndClaimsItsBills()
-        Dim page = Generate("chkprodu", "on", SecondTick, Nothing)
+        Dim page = TestData.GenerateTpa("chkprodu", "on", SecondTick, Nothing)
         Assert.Empty(page.Messages())
         Assert.Equal("claims.xml", Db.Scalar("Select Inc_Filename From Ins_Submission Where Inn_Subno = 1 And Inc_Tpcode = 'T1'"))
         Assert.Equal("S", Db.Scalar("Select Dmc_Claim From Disbillmast"))
@@ -84,7 +69,7 @@ Public Class GenerateTests
     <Fact>
     Public Sub DirectUploadSendsTheFileToTheAuthorityAndSaves()
         Db.Execute("Update Eclaimsettings Set Paramvalue = 'hospital' Where Paramid In ('DHALOGINNAME', 'DHALOGINPASSWORD')")
-        Dim page = Generate("ChkDirect", "on", "txtFile", "upload1")
+        Dim page = TestData.GenerateTpa("ChkDirect", "on", "txtFile", "upload1")
         Assert.Empty(page.Messages())
         Dim uploaded = page.Fetch("/DHAUploads/upload1.xml")
         Assert.Equal(HttpStatusCode.OK, uploaded.StatusCode)
@@ -96,7 +81,7 @@ Public Class GenerateTests
     Public Sub AnUploadTheAuthorityRefusesIsLoggedAndNotSaved()
         Db.Execute("Update Eclaimsettings Set Paramvalue = 'hospital' Where Paramid In ('DHALOGINNAME', 'DHALOGINPASSWORD')")
         Db.Execute("Update Hospital Set Hoc_Senderid = ' '")
-        Dim page = Generate("ChkDirect", "on", "txtFile", "upload2")
+        Dim page = TestData.GenerateTpa("ChkDirect", "on", "txtFile", "upload2")
         Assert.Contains("alert('File Upload Failed.... ')", page.Html)
         Assert.Contains("SenderID is missing", page.Fetch("/DHALog/upload2.txt").Content.ReadAsStringAsync().Result)
         Assert.Equal(0L, Db.Scalar("Select Count(*) From Ins_Submission"))
@@ -106,7 +91,7 @@ Public Class GenerateTests
     Public Sub ClaimEditCheckShowsTheEditsAndKeepsTheRun()
         Db.Execute("Update Eclaimsettings Set Paramvalue = 'edits' Where Paramid In ('AVMERESERVICE', 'AVMEREUSERNAME', 'AVMEREPASSWORD')")
         Db.Execute("Update Billdetl Set Bdc_Code = '10060' Where Bdc_Itemcode = 'IT02'")
-        Dim page = Generate("ChkCeed", "on")
+        Dim page = TestData.GenerateTpa("ChkCeed", "on")
         Dim table = page.Value("hdn_table")
         Assert.Contains("<td>IPC-R-DM00-5001</td>", table)
         Assert.Contains("CPT Code : 10060 - Drainage of abscess", table)
@@ -124,13 +109,13 @@ Public Class GenerateTests
 
     <Fact>
     Public Sub ARefusedClaimEditCheckIsKeptOnTheFtpServer()
-        Dim page = Generate("ChkCeed", "on")
+        Dim page = TestData.GenerateTpa("ChkCeed", "on")
         Assert.Equal({"Invalid user name or password"}, page.Messages())
         Dim file = CStr(Db.Scalar("Select Cec_Path From Ceed_Submission"))
         Assert.StartsWith("CEED_claims_", file)
         Using ftp As New WebClient()
             ftp.Credentials = New NetworkCredential("eclaim", "eclaim")
-            Assert.Contains("Ceed Error", Text.Encoding.ASCII.GetString(ftp.DownloadData(FtpFile(file))))
+            Assert.Contains("Ceed Error", Text.Encoding.ASCII.GetString(ftp.DownloadData(TestData.FtpFile(file))))
         End Using
     End Sub
 
@@ -139,13 +124,13 @@ Public Class GenerateTests
     <InlineData("txtFile", "a/b", "Invalid xml file name")>
     <InlineData("dgEclaim$ctl01$chkSelect", Nothing, "Select any invoice for claim submission..")>
     Public Sub GenerateSaysWhatIsWrong(field As String, value As String, message As String)
-        Assert.Equal({message}, Generate(field, value, SecondTick, Nothing).Messages())
+        Assert.Equal({message}, TestData.GenerateTpa(field, value, SecondTick, Nothing).Messages())
     End Sub
 
     <Fact>
     Public Sub ABillWithErrorsCannotBeTicked()
         Db.Execute("Update Patinsurance Set Inc_Memberid = Null, Ins_Policyno = Null Where Ins_Slno = 'INS1'")
-        Dim page = Generate("dgEclaim$ctl01$chkSelect", "on")
+        Dim page = TestData.GenerateTpa("dgEclaim$ctl01$chkSelect", "on")
         Assert.Equal({"Cannot select a bill at row 1,invoice bill not ready to generate. Please check error log"}, page.Messages())
     End Sub
 
@@ -153,7 +138,7 @@ Public Class GenerateTests
     Public Sub DirectUploadNeedsTheLoginName()
         Db.Execute("Delete From Eclaimsettings Where Paramid = 'DHALOGINNAME'")
         Try
-            Assert.Equal({"Set dha login name in eclaimSettings"}, Generate("ChkDirect", "on").Messages())
+            Assert.Equal({"Set dha login name in eclaimSettings"}, TestData.GenerateTpa("ChkDirect", "on").Messages())
         Finally
             Db.Execute("Insert Into Eclaimsettings (Paramid) Values ('DHALOGINNAME')")
         End Try

@@ -4,12 +4,6 @@ Public Class PageMethodTests
         TestData.Reset()
     End Sub
 
-    Private Shared Function Listed() As PageClient
-        Dim page = PageClient.SignedIn().Open()
-        page.PostBack("btnfillgrid", PageClient.Form("hidTPACode", "T1"))
-        Return page.Click("btnProcess", PageClient.Form("txtFrom", "01/11/2026", "txtTo", "30/11/2026"))
-    End Function
-
     <Fact>
     Public Sub AnUploadedAttachmentGoesToTheFtpServerAndToTheBill()
         Dim page = PageClient.SignedIn()
@@ -18,9 +12,9 @@ Public Class PageMethodTests
             "{""data"":""" & data & """,""ext"":""pdf"",""billNo"":""DM0000001"",""mode"":""IPC"",""ptno"":""PT001"",""filename"":""form.pdf"",""topup"":""""}"))
         Using ftp As New WebClient()
             ftp.Credentials = New NetworkCredential("eclaim", "eclaim")
-            Assert.Equal("scanned claim form", Text.Encoding.ASCII.GetString(ftp.DownloadData(Db.Scalar("Select Hos_FtpImagePath From Hospitalsettings").ToString() & "/EclaimSubDocs/Submission_PT001form.pdf")))
+            Assert.Equal("scanned claim form", Text.Encoding.ASCII.GetString(ftp.DownloadData(TestData.FtpFile("Submission_PT001form.pdf"))))
         End Using
-        Assert.Equal("Submission_PT001form.pdf", Listed().Value("dgEclaim$ctl01$hdnfiledata"))
+        Assert.Equal("Submission_PT001form.pdf", TestData.ProcessTpa().Value("dgEclaim$ctl01$hdnfiledata"))
     End Sub
 
     <Fact>
@@ -37,9 +31,9 @@ Public Class PageMethodTests
         Db.Execute("Insert Into Vitals (Vsc_Slno, Pt_No, Opn_Sbp, Opn_Dbp, Vtc_Source) Values ('VS0000003', 'PT002', 130, 85, 'C')")
         Dim page = PageClient.SignedIn()
         Assert.Equal("{""d"":""""}", page.PageMethod("PreviousVitals", "{""sVscslno"":""VS0000001"",""sPtno"":""PT002""}"))
-        Assert.Equal("I", Listed().Grid()(1)(8))
+        Assert.Equal("I", TestData.ProcessTpa().Grid()(1)(8))
         Assert.Equal("{""d"":""Success""}", page.PageMethod("SaveVitals", "{""sVscslno"":""VS0000001"",""sPtno"":""PT002"",""sBps"":""118"",""sBpd"":""76""}"))
-        Assert.Equal("G", Listed().Grid()(1)(8))
+        Assert.Equal("G", TestData.ProcessTpa().Grid()(1)(8))
         Assert.Equal("{""d"":""118,76""}", page.PageMethod("PreviousVitals", "{""sVscslno"":""VS0000003"",""sPtno"":""PT002""}"))
         Assert.Equal("{""d"":""130,85""}", page.PageMethod("PreviousVitals", "{""sVscslno"":"""",""sPtno"":""PT002""}"))
     End Sub

@@ -4,20 +4,9 @@ Public Class ProcessTests
         TestData.Reset()
     End Sub
 
-    ''' <summary>The page with the TPA chosen (the hidden button the autocomplete presses) and Process pressed.</summary>
-    Private Shared Function ProcessTpa(ParamArray changes() As String) As PageClient
-        Dim page = PageClient.SignedIn().Open()
-        page.PostBack("btnfillgrid", PageClient.Form("hidTPACode", "T1"))
-        Dim form = PageClient.Form("txtFrom", "01/11/2026", "txtTo", "30/11/2026")
-        For Each change In PageClient.Form(changes)
-            form(change.Key) = change.Value
-        Next
-        Return page.Click("btnProcess", form)
-    End Function
-
     <Fact>
     Public Sub ProcessListsTheTpasBillsOfEveryModuleWithTotals()
-        Dim page = ProcessTpa()
+        Dim page = TestData.ProcessTpa()
         Assert.Empty(page.Messages())
         Dim grid = page.Grid()
         Assert.Equal({"IPC", "5001", "05/11/2026", "PT001", "John Smith", "1000.00", "100.00", "900.00", "G"}, grid(0))
@@ -35,7 +24,7 @@ Public Class ProcessTests
 
     <Fact>
     Public Sub PharmacyOnlyListsThePharmacyBills()
-        Dim grid = ProcessTpa("chkPharmOnly", "on").Grid()
+        Dim grid = TestData.ProcessTpa("chkPharmOnly", "on").Grid()
         Assert.Equal({"PBL", "7001", "12/11/2026", "PT001", "John Smith", "200.00", "20.00", "180.00", "G"}, Assert.Single(grid))
     End Sub
 
@@ -109,7 +98,7 @@ Public Class ProcessTests
         Db.Execute("Insert Into Patinsurance Values ('INS4', 'PT001', 'T1', 'I2', 'P2', 'POL4', 'MEM4', 'SC1')")
         Db.Execute("Update Disbillmast Set Dmc_Copayded_Insslno = 'INS4', Dmn_Copayded_Credit = 100, Dmc_Claim = 'S'")
         ' In top-up mode the page shows the patient share as the credit, and the reverse.
-        Assert.Equal({"IPC", "5001", "05/11/2026", "PT001", "John Smith", "1000.00", "900.00", "100.00", "G"}, Assert.Single(ProcessTpa("ChkTop", "on").Grid()))
+        Assert.Equal({"IPC", "5001", "05/11/2026", "PT001", "John Smith", "1000.00", "900.00", "100.00", "G"}, Assert.Single(TestData.ProcessTpa("ChkTop", "on").Grid()))
     End Sub
 
     <Theory>
@@ -119,7 +108,7 @@ Public Class ProcessTests
     <InlineData("txtTo", "01/10/2026", "From date cannot be greater than to date")>
     <InlineData("txtTo", "04/11/2026", "No invoice found.. ")>
     Public Sub ProcessSaysWhatIsWrongWithTheSelection(field As String, value As String, message As String)
-        Dim page = ProcessTpa(field, value)
+        Dim page = TestData.ProcessTpa(field, value)
         Assert.Equal({message}, page.Messages())
         Assert.Empty(page.Grid())
     End Sub
@@ -143,7 +132,7 @@ Public Class ProcessTests
         Db.Execute("Update Billdetl Set Do_Code = 'D2' Where Bdc_Itemcode = 'IT01'")
         Db.Execute("Update Opbillmast Set Opn_Netamt = 200")
         Db.Execute("Delete From Patdiagnosis Where Pdc_Refno = 'VS0000001'")
-        Dim page = ProcessTpa()
+        Dim page = TestData.ProcessTpa()
         Assert.Equal({"I", "I"}, page.Grid().Select(Function(row) row(8)))
         Dim errors = page.ErrorTable().Select(Function(row) String.Join("|", row)).ToList()
         Assert.Contains("IPC|5001|MemberID not found", errors)
@@ -159,11 +148,11 @@ Public Class ProcessTests
     Public Sub ExcludedIcdRefundLabAndVitalsSetTheStatus()
         Db.Execute("Insert Into Excludeicd Values ('SC1', 'A00')")
         Db.Execute("Insert Into Refundmast (Rfc_Module, Rfc_Mainslno, Rfn_Net, Rfn_Ptpay, Rfn_Credit) Values ('OPC', 'OP0000001', 30, 0, 30)")
-        Assert.Equal({"X", "R"}, ProcessTpa().Grid().Select(Function(row) row(8)))
+        Assert.Equal({"X", "R"}, TestData.ProcessTpa().Grid().Select(Function(row) row(8)))
         TestData.Reset()
         Db.Execute("Delete From Vitals")
         Db.Execute("Update Billdetl Set Bdc_Lab = 'Y' Where Bdl_Module = 'OPC'")
-        Dim page = ProcessTpa()
+        Dim page = TestData.ProcessTpa()
         Assert.Equal({"G", "I"}, page.Grid().Select(Function(row) row(8)))
         Dim errors = page.ErrorTable().Select(Function(row) String.Join("|", row)).ToList()
         Assert.Contains("OPC|6001|Vital entries are missing", errors)

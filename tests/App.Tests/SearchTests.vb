@@ -4,16 +4,6 @@ Public Class SearchTests
         TestData.Reset()
     End Sub
 
-    ''' <summary>The TPA's bills of November listed and generated with the boxes given ticked.</summary>
-    Private Shared Sub Generate(ParamArray changes() As String)
-        Dim page = PageClient.SignedIn().Open()
-        page.PostBack("btnfillgrid", PageClient.Form("hidTPACode", "T1"))
-        page.Click("btnProcess", PageClient.Form("txtFrom", "01/11/2026", "txtTo", "30/11/2026"))
-        Dim form = PageClient.Form(changes)
-        form("txtFile") = "november"
-        page.Click("btnGenerate", form)
-    End Sub
-
     ''' <summary>The search panel opened (the image button) and searched with the changes given.</summary>
     Private Shared Function Search(ParamArray changes() As String) As PageClient
         Dim page = PageClient.SignedIn().Open()
@@ -23,11 +13,11 @@ Public Class SearchTests
 
     <Fact>
     Public Sub ProductionSavesAreFoundReopenedAndGetTheirUniqueIds()
-        Generate("chkprodu", "on", "dgEclaim$ctl02$chkSelect", Nothing)
+        TestData.GenerateTpa("chkprodu", "on", "dgEclaim$ctl02$chkSelect", Nothing)
         Dim page = Search()
         Assert.Empty(page.Messages())
         Assert.Contains("name=""dgSubSearch$ctl01$lbSubNo"" value=""1""", page.Html)
-        Assert.Equal("ReportFolder/november.xml", page.Value("dgSubSearch$ctl01$hdnxmlfile"))
+        Assert.Equal("ReportFolder/claims.xml", page.Value("dgSubSearch$ctl01$hdnxmlfile"))
         Assert.Contains(">Care Tpa<", page.Html)
         page.PostBack("btnsaveuno", PageClient.Form("dgSubSearch$ctl01$txtuniqid", "DHA-77"))
         Assert.Equal({"Data saved"}, page.Messages())
@@ -43,7 +33,7 @@ Public Class SearchTests
 
     <Fact>
     Public Sub AReopenedSubmissionWritesItsErrorsToAFile()
-        Generate("chkprodu", "on")
+        TestData.GenerateTpa("chkprodu", "on")
         Db.Execute("Update Patinsurance Set Inc_Memberid = Null, Ins_Policyno = Null Where Ins_Slno = 'INS1'")
         Dim page = Search("txtRefNo", "1").Click("dgSubSearch$ctl01$lbSubNo")
         Assert.Equal("Doc01-11-2026-30-11-2026-.txt", page.Value("hidErrorpath"))
@@ -54,11 +44,11 @@ Public Class SearchTests
     <Fact>
     Public Sub ClaimEditRunsAreFoundAndReopened()
         Db.Execute("Update Eclaimsettings Set Paramvalue = 'edits' Where Paramid In ('AVMERESERVICE', 'AVMEREUSERNAME', 'AVMEREPASSWORD')")
-        Generate("ChkCeed", "on")
+        TestData.GenerateTpa("ChkCeed", "on")
         Dim page = Search("sub", "rdobtnceed")
         Assert.Empty(page.Messages())
         Assert.Contains("name=""dgCeedSearch$ctl01$btnCeedSubNo"" value=""1""", page.Html)
-        Assert.Matches("href=""/Docs/EclaimSubDocs/CEED_november_[^""]*\.txt""", page.Html)
+        Assert.Matches("href=""/Docs/EclaimSubDocs/CEED_claims_[^""]*\.txt""", page.Html)
         page.Click("dgCeedSearch$ctl01$btnCeedSubNo")
         Assert.Equal("01/11/2026", page.Value("txtFrom"))
         Assert.Equal("T1", page.Value("hidTPACode"))

@@ -3,4 +3,27 @@ Public Class TestData
     Public Shared Sub Reset()
         Db.Execute(IO.File.ReadAllText(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "TestData.sql")))
     End Sub
+
+    ''' <summary>The page with the TPA chosen (the hidden button the autocomplete presses) and Process pressed for November.</summary>
+    Public Shared Function ProcessTpa(ParamArray changes() As String) As PageClient
+        Dim page = PageClient.SignedIn().Open()
+        page.PostBack("btnfillgrid", PageClient.Form("hidTPACode", "T1"))
+        Dim form = PageClient.Form("txtFrom", "01/11/2026", "txtTo", "30/11/2026")
+        For Each change In PageClient.Form(changes)
+            form(change.Key) = change.Value
+        Next
+        Return page.Click("btnProcess", form)
+    End Function
+
+    ''' <summary>The TPA's bills of November listed, then Generate pressed with the changes given (the file claims.xml unless named).</summary>
+    Public Shared Function GenerateTpa(ParamArray changes() As String) As PageClient
+        Dim form = PageClient.Form(changes)
+        If Not form.ContainsKey("txtFile") Then form("txtFile") = "claims"
+        Return ProcessTpa().Click("btnGenerate", form)
+    End Function
+
+    ''' <summary>A file of the attachments folder on the FTP server that the hospital settings name.</summary>
+    Public Shared Function FtpFile(name As String) As String
+        Return Db.Scalar("Select Hos_FtpImagePath From Hospitalsettings").ToString() & "/EclaimSubDocs/" & name
+    End Function
 End Class
