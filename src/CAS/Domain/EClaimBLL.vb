@@ -57,6 +57,11 @@ Namespace Cylaza.Mediware.CAS.Domain
             Return If(moduleName = "IPC", "IP", If(moduleName = "OPC", "OP", moduleName))
         End Function
 
+        ''' <summary>The activity lines of one bill.</summary>
+        Private Function InvoiceLines(moduleName As String, moduleSlno As String) As DataTable
+            Return DbHelper.GetTable("Select " & LineColumns & "d.Bdl_Mainslno = @p1 Order By d.Bdl_Slno", moduleName, moduleSlno)
+        End Function
+
         ''' <summary>The refunds against a bill, summed; no row when there are none.</summary>
         Private Function Refunds(moduleName As String, moduleSlno As String) As DataTable
             Return DbHelper.GetTable("Select Sum(Rfn_Net) As Net, Sum(Rfn_Ptpay) As Ptpay, Sum(Rfn_Credit) As Credit From Refundmast Where Rfc_Module = @p0 And Rfc_Mainslno = @p1 Having Count(*) > 0", moduleName, moduleSlno)
@@ -115,7 +120,7 @@ Namespace Cylaza.Mediware.CAS.Domain
         End Function
 
         Public Function GetBILInvoiceDetails(moduleSlno As String, hosMulti As String, hoCode As String) As DataTable
-            Return DbHelper.GetTable("Select " & LineColumns & "d.Bdl_Mainslno = @p1 Order By d.Bdl_Slno", "BIL", moduleSlno)
+            Return InvoiceLines("BIL", moduleSlno)
         End Function
 
         Public Function GetBillDetails(moduleName As String, moduleSlno As String, hosMulti As String, hoCode As String) As DataTable
@@ -311,7 +316,7 @@ Namespace Cylaza.Mediware.CAS.Domain
         End Function
 
         Public Function GetOPRInvoiceDetails(moduleSlno As String, hosMulti As String, hoCode As String) As DataTable
-            Return DbHelper.GetTable("Select " & LineColumns & "d.Bdl_Mainslno = @p1 Order By d.Bdl_Slno", "OPR", moduleSlno)
+            Return InvoiceLines("OPR", moduleSlno)
         End Function
 
         Public Function GetParmval(paramKey As String) As DataTable
@@ -323,7 +328,7 @@ Namespace Cylaza.Mediware.CAS.Domain
         End Function
 
         Public Function GetPBLInvoiceDetails(moduleSlno As String, splitFlag As String, hosMulti As String, hoCode As String) As DataTable
-            Return DbHelper.GetTable("Select " & LineColumns & "d.Bdl_Mainslno = @p1 Order By d.Bdl_Slno", "PBL", moduleSlno)
+            Return InvoiceLines("PBL", moduleSlno)
         End Function
 
         Public Function GetPBLrefunddetials(moduleSlno As String, hosMulti As String, hoCode As String) As DataTable
