@@ -40,6 +40,9 @@ http {
             fastcgi_param PATH_INFO "";
             fastcgi_pass 127.0.0.1:9000;
         }
+        location /Docs/ {
+            alias $run/ftp/;
+        }
     }
 }
 CONF

@@ -63,7 +63,8 @@ Partial Class Insurance_EClaimHome
             Next
 
             For Each line As DataRow In dtLines.Rows
-                Dim net As Double = Val(line("Claim").ToString())
+                ' A top-up claim asks the second insurance for each line's patient share, as for the claim's own amounts.
+                Dim net As Double = Val(line(If(ChkTop.Checked, "Ptpay", "Claim")).ToString())
                 If net = 0 Then Continue For
                 For Each over As DataRow In dtOverCharge.Select("Lineslno = " & line("Slno"))
                     net = net - over("Overcharge")

@@ -51,6 +51,16 @@ Public Class GenerateTests
     End Sub
 
     <Fact>
+    Public Sub TopUpClaimsEachLinesPatientShare()
+        Db.Execute("Insert Into Patinsurance Values ('INS4', 'PT001', 'T1', 'I2', 'P2', 'POL4', 'MEM4', 'SC1')")
+        Db.Execute("Update Disbillmast Set Dmc_Copayded_Insslno = 'INS4', Dmn_Copayded_Credit = 100, Dmc_Claim = 'S'")
+        Dim page = TestData.ProcessTpa("ChkTop", "on").Click("btnGenerate", PageClient.Form("ChkTop", "on", "txtFile", "claims"))
+        Dim claim = Claims(page, "/Insurance/ReportFolder/claims.xml").SelectSingleNode("/Claim.Submission/Claim")
+        Assert.Equal("100.00", claim("Net").InnerText)
+        Assert.Equal({"50.00", "50.00"}, claim.SelectNodes("Activity/Net").Cast(Of XmlNode).Select(Function(net) net.InnerText))
+    End Sub
+
+    <Fact>
     Public Sub ProductionSaveRecordsTheSubmissionAndClaimsItsBills()
         Dim page = TestData.GenerateTpa("chkprodu", "on", SecondTick, Nothing)
         Assert.Empty(page.Messages())

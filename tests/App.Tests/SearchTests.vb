@@ -48,7 +48,9 @@ Public Class SearchTests
         Dim page = Search("sub", "rdobtnceed")
         Assert.Empty(page.Messages())
         Assert.Contains("name=""dgCeedSearch$ctl01$btnCeedSubNo"" value=""1""", page.Html)
-        Assert.Matches("href=""/Docs/EclaimSubDocs/CEED_claims_[^""]*\.txt""", page.Html)
+        ' The link opens the kept file, which nginx serves from the FTP server's folder.
+        Dim link = Regex.Match(page.Html, "href=""(/Docs/EclaimSubDocs/CEED_claims_[^""]*\.txt)""")
+        Assert.Equal(HttpStatusCode.OK, page.Fetch(link.Groups(1).Value).StatusCode)
         page.Click("dgCeedSearch$ctl01$btnCeedSubNo")
         Assert.Equal("01/11/2026", page.Value("txtFrom"))
         Assert.Equal("T1", page.Value("hidTPACode"))
