@@ -6,7 +6,7 @@ set -e
 cd "$(dirname "$0")"
 root=$PWD/src
 run=/tmp/eclaim
-mkdir -p $run/ftp "$root/ReportFolder" "$root/Insurance/ReportFolder" "$root/DHALog" "$root/XML"
+mkdir -p $run/ftp/EclaimSubDocs "$root/ReportFolder" "$root/Insurance/ReportFolder" "$root/DHALog" "$root/XML"
 dotnet build src/App.vbproj -nologo -v q
 
 pg_ctlcluster 15 main start >/dev/null 2>&1 || true
