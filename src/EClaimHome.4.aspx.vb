@@ -409,7 +409,7 @@ Partial Public Class Insurance_EClaimHome
                     CeedXml = CeedXml.Replace(" xmlns=""http://www.winsoftsolution.com/""", "")
                 End If
                 document.LoadXml(CeedXml)
-            ElseIf Value = -1 And ceedresponse <> "" And ChkCeed.Checked Then
+            ElseIf Value = -1 And ceedresponse <> "" And ceedresponse <> "1" And ChkCeed.Checked Then
                 RunScript("ShowError('Error','" & ceedresponse & "');", False)
                 ceedfile = "CEED_" & txtFile.Value.Trim & "_" & Format(Date.Now(), "dd-MM-yyyy HH-mm-ss") & ".txt"
                 SaveTextToFile("Ceed Error :  " & Vitalmissingstr, Server.MapPath(".") + "\ReportFolder\" & ceedfile, "")
@@ -468,9 +468,9 @@ Partial Public Class Insurance_EClaimHome
                             For Each lineNodeActEdit In custXmlDoc.SelectNodes("//Edit/ActivityEdit")
                                 If lineNodeActEdit("EditId").InnerXml = EditId Then
                                     stbCeedresponse.AppendLine("<td>" & doctid.ToString() & "</td>")
-                                    stbCeedresponse.AppendLine("<td>" & Patid & "</td>")
-                                    stbCeedresponse.AppendLine("<td>" & patname & "</td>")
-                                    stbCeedresponse.AppendLine("<td>" & docname & "</td>")
+                                    stbCeedresponse.AppendLine("<td>" & Server.HtmlEncode(Patid) & "</td>")
+                                    stbCeedresponse.AppendLine("<td>" & Server.HtmlEncode(patname) & "</td>")
+                                    stbCeedresponse.AppendLine("<td>" & Server.HtmlEncode(docname) & "</td>")
                                     savetable = savetable & "Activity ID : " & lineNodeActEdit("ID").InnerXml & vbCrLf
                                     stbCeedresponse.AppendLine("<td>" & lineNodeActEdit("ID").InnerXml.ToString() & "</td>")
                                     savetable = savetable & "Type : " & Rank & vbCrLf
@@ -479,7 +479,7 @@ Partial Public Class Insurance_EClaimHome
                                     dtCPTCode = objCEEDBLL.LoadSuggestedCPT(lineNodeActEdit("Code").InnerXml)
                                     If dtCPTCode.Rows.Count > 0 Then
                                         savetable = savetable & "CPT Code : " & dtCPTCode.Rows(0)("Description") & "" & vbCrLf
-                                        stbCeedresponse.AppendLine("<td style='white-space: pre-wrap;max-width: 300px;'>CPT Code : " & dtCPTCode.Rows(0)("Description").ToString & "</td>")
+                                        stbCeedresponse.AppendLine("<td style='white-space: pre-wrap;max-width: 300px;'>CPT Code : " & Server.HtmlEncode(dtCPTCode.Rows(0)("Description").ToString) & "</td>")
                                     Else
                                         savetable = savetable & "CPT Code : " & lineNodeActEdit("Code").InnerXml & vbCrLf
                                         stbCeedresponse.AppendLine("<td style='white-space: pre-wrap;max-width: 300px;'>CPT Code : " & lineNodeActEdit("Code").InnerXml.ToString & "</td>")
@@ -495,7 +495,7 @@ Partial Public Class Insurance_EClaimHome
                                         dtDiagCode = objCEEDBLL.LoadSuggestedDiagnosis(Diagnosiscode)
                                         If dtDiagCode.Rows.Count > 0 Then
                                             savetable = savetable & dtDiagCode.Rows(0)("CodeDesc") & vbCrLf
-                                            stbComment = stbComment & dtDiagCode.Rows(0)("CodeDesc")
+                                            stbComment = stbComment & Server.HtmlEncode(dtDiagCode.Rows(0)("CodeDesc").ToString)
                                         Else
                                             savetable = savetable & lineNodeEdit("Comment").InnerXml & vbCrLf
                                             stbComment += lineNodeEdit("Comment").InnerXml
@@ -622,22 +622,22 @@ Partial Public Class Insurance_EClaimHome
                 If rdobtnExclude.Checked = True Then
                     Eclaimbtngen.ChkExclude = True
                 Else
-                    Eclaimbtngen.ChkExclude = True
+                    Eclaimbtngen.ChkExclude = False
                 End If
                 If rdobtnInclude.Checked = True Then
                     Eclaimbtngen.ChkInclude = True
                 Else
-                    Eclaimbtngen.ChkInclude = True
+                    Eclaimbtngen.ChkInclude = False
                 End If
                 If chkNetwork.Checked = True Then
                     Eclaimbtngen.ChkNetwork = True
                 Else
-                    Eclaimbtngen.ChkNetwork = True
+                    Eclaimbtngen.ChkNetwork = False
                 End If
                 If chkPharmacy.Checked = True Then
                     Eclaimbtngen.ChkPharmonly = True
                 Else
-                    Eclaimbtngen.ChkPharmonly = True
+                    Eclaimbtngen.ChkPharmonly = False
                 End If
                 Eclaimbtngen.TPAval = hidTPACode.Value
                 Eclaimbtngen.Insval = HidInsCode.Value

@@ -80,9 +80,9 @@ Partial Class Insurance_EClaimHome
             End If
         End If
 
-        ' An empty date stays at its default of DateTime.MinValue, so a from date with no to date
-        ' always fails this check, while an empty from date always passes.
-        If dttfrom > dtttosub Then
+        ' An empty date stays at its default of DateTime.MinValue, so the order is checked only
+        ' when a to date is given; an empty from date always passes.
+        If Todate <> "" And dttfrom > dtttosub Then
             RunScript("ShowError('Warning','From date cannot be greater than to date');", True)
             Exit Sub
         End If

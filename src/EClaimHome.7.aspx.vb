@@ -14,6 +14,7 @@ Partial Class Insurance_EClaimHome
             ' If no submission row is found, every field is left as it was. The view still
             ' switches to the selection form and the invoice details are still loaded below.
             If dt.Rows.Count > 0 Then
+                hdn_concat.Value = ""
                 txtSubRefNo.Value = intExId
                 If Not IsDBNull(dt.Rows(0).Item("Ind_Subfrom")) Then
                     ' Dates are shown as day/month/year. Any code that reads these fields back
@@ -90,15 +91,15 @@ Partial Class Insurance_EClaimHome
                                         End If
                                     Next
                                     cnt = cnt + 1
-                                    Itext = Itext & "<li data-nscode=" & AttrValue(dr("IN_CODE")) & " data-incname=" & AttrValue(dr("INC_DESC")) & " data-pocpayerid=" & AttrValue(dr("InC_payerid")) & "><a href='#' " & clsActive & ">" & Server.HtmlEncode(Trim(StrConv(Trim(dr("INC_DESC")), VbStrConv.ProperCase))) & "<input type='checkbox' " & chkd & " id=chkProcedure" & cnt.ToString & " checked='checked' style='float: right;margin-right: 19px;top: 3px;'/></a></li>"
+                                    Itext = Itext & "<li data-nscode=" & AttrValue(dr("IN_CODE")) & " data-incname=" & AttrValue(dr("INC_DESC")) & " data-pocpayerid=" & AttrValue(dr("InC_payerid")) & "><a href='#' " & clsActive & ">" & Server.HtmlEncode(Trim(StrConv(Trim(dr("INC_DESC")), VbStrConv.ProperCase))) & "<input type='checkbox' " & chkd & " id=chkProcedure" & cnt.ToString & " style='float: right;margin-right: 19px;top: 3px;'/></a></li>"
                                     If clsActive = " class='Active' " Then
                                         If hdn_concat.Value = "" Then
                                             ' Each ticked entry is stored as code#name#payerid,
                                             ' and entries are joined with "||". A missing payer id
                                             ' is written as two single quotes, for example
-                                            ' "C1#North#P7||C2#South#''". hdn_concat is not
-                                            ' cleared here either, so entries are added to its
-                                            ' current value.
+                                            ' "C1#North#P7||C2#South#''". hdn_concat is
+                                            ' cleared when the submission is opened, so it holds
+                                            ' this submission's entries only.
                                             hdn_concat.Value = dr("IN_CODE") & "#" & dr("INC_DESC") & "#" & IIf(IsDBNull(dr("InC_payerid")), "''", dr("InC_payerid"))
                                         Else
                                             hdn_concat.Value = hdn_concat.Value + "||" & dr("IN_CODE") & "#" & dr("INC_DESC") & "#" & IIf(IsDBNull(dr("InC_payerid")), "''", dr("InC_payerid"))
@@ -163,7 +164,7 @@ Partial Class Insurance_EClaimHome
                                     End If
                                 Next
                                 cnt = cnt + 1
-                                menu = menu & "<li data-nscode=" & AttrValue(dr("Po_Code")) & " data-incname=" & AttrValue(dr("Poc_Name")) & " data-pocpayerid=" & AttrValue(dr("POC_payerid")) & " data-INcode=" & AttrValue(dr("IN_Code")) & "><a href='#' " & clsActive & ">" & Server.HtmlEncode(Trim(StrConv(Trim(dr("Poc_Name")), VbStrConv.ProperCase))) & "-" & Server.HtmlEncode(Trim(StrConv(Trim(dr("INC_DESC")), VbStrConv.ProperCase))) & "<input type='checkbox' " & chkd & " id=chkProcedure" & cnt.ToString & " checked='checked' style='float: right;margin-right: 19px;top: 3px;'/></a></li>"
+                                menu = menu & "<li data-nscode=" & AttrValue(dr("Po_Code")) & " data-incname=" & AttrValue(dr("Poc_Name")) & " data-pocpayerid=" & AttrValue(dr("POC_payerid")) & " data-INcode=" & AttrValue(dr("IN_Code")) & "><a href='#' " & clsActive & ">" & Server.HtmlEncode(Trim(StrConv(Trim(dr("Poc_Name")), VbStrConv.ProperCase))) & "-" & Server.HtmlEncode(Trim(StrConv(Trim(dr("INC_DESC")), VbStrConv.ProperCase))) & "<input type='checkbox' " & chkd & " id=chkProcedure" & cnt.ToString & " style='float: right;margin-right: 19px;top: 3px;'/></a></li>"
                                 If clsActive = " class='Active' " Then
                                     If hdn_concat.Value = "" Then
                                         hdn_concat.Value = dr("Po_Code") & "#" & dr("Poc_Name") & "#" & IIf(IsDBNull(dr("POC_payerid")), "''", dr("POC_payerid"))
@@ -227,7 +228,7 @@ Partial Class Insurance_EClaimHome
                                     End If
                                 Next
                                 cnt = cnt + 1
-                                menu = menu & "<li data-nscode=" & AttrValue(dr("Po_Code")) & " data-incname=" & AttrValue(dr("Poc_Name")) & " data-pocpayerid=" & AttrValue(dr("Poc_payerid")) & "><a href='#' " & clsActive & ">" & Server.HtmlEncode(Trim(StrConv(Trim(dr("Poc_Name")), VbStrConv.ProperCase))) & "<input type='checkbox' " & chkd & " id=chkProcedure" & cnt.ToString & " checked='checked' style='float: right;margin-right: 19px;top: 3px;'/></a></li>"
+                                menu = menu & "<li data-nscode=" & AttrValue(dr("Po_Code")) & " data-incname=" & AttrValue(dr("Poc_Name")) & " data-pocpayerid=" & AttrValue(dr("Poc_payerid")) & "><a href='#' " & clsActive & ">" & Server.HtmlEncode(Trim(StrConv(Trim(dr("Poc_Name")), VbStrConv.ProperCase))) & "<input type='checkbox' " & chkd & " id=chkProcedure" & cnt.ToString & " style='float: right;margin-right: 19px;top: 3px;'/></a></li>"
                                 If clsActive = " class='Active' " Then
                                     If hdn_concat.Value = "" Then
                                         hdn_concat.Value = dr("Po_Code") & "#" & dr("Poc_Name") & "#" & IIf(IsDBNull(dr("POC_payerid")), "''", dr("POC_payerid"))

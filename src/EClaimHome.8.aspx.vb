@@ -50,6 +50,7 @@ Partial Class Insurance_EClaimHome
             ' With no row for this id, nothing is reloaded, but the form is still switched to
             ' regenerate mode below.
             If myDt.Rows.Count > 0 Then
+                hdn_concat.Value = ""
                 If Not IsDBNull(myDt.Rows(0).Item("CED_SUBFROM")) Then
                     txtFrom.Value = Format(myDt.Rows(0).Item("CED_SUBFROM"), "dd/MM/yyyy")
                 End If
@@ -73,13 +74,16 @@ Partial Class Insurance_EClaimHome
 
                 Dim strcedtop As String = IIf(IsDBNull(myDt.Rows(0).Item("CEC_TOPUPCLAIM")), "", myDt.Rows(0).Item("CEC_TOPUPCLAIM"))
                 Dim strceecode As String = IIf(IsDBNull(myDt.Rows(0).Item("CEC_NONSTDCODE")), "", myDt.Rows(0).Item("CEC_NONSTDCODE"))
-                ' Only "Y" ticks these boxes. Any other value leaves the checkbox in whatever
-                ' state it already had.
+                ' Only "Y" ticks these boxes; any other value unticks them.
                 If strcedtop = "Y" Then
                     ChkTop.Checked = True
+                Else
+                    ChkTop.Checked = False
                 End If
                 If strceecode = "Y" Then
                     chkstandardcode.Checked = True
+                Else
+                    chkstandardcode.Checked = False
                 End If
                 ' A non-empty administrator code means the submission was made through an
                 ' administrator. Its list is then either insurers or networks of that
@@ -141,14 +145,14 @@ Partial Class Insurance_EClaimHome
                                     ' proper-cased and HTML-encoded.
                                     strval = strval & "<li data-nscode=" & HtmlAttr(dr("IN_CODE")) & " data-incname=" & HtmlAttr(dr("INC_DESC")) & " data-pocpayerid=" & HtmlAttr(dr("InC_payerid")) & "><a href='#' " & ttxt & ">" & HttpUtility.HtmlEncode(Trim(StrConv(Trim((dr("INC_DESC"))), VbStrConv.ProperCase, 0))) & "<input type='checkbox' " & ttxt1 & " id=chkProcedure" & cnt.ToString & "  style='float: right;margin-right: 19px;top: 3px;'/></a></li>"
                                     If ttxt = " class='Active' " Then
-                                        ' hdn_concat holds one "code-name-payer" entry per
+                                        ' hdn_concat holds one "code#name#payer" entry per
                                         ' selected row, joined by "||". A null payer id is written
                                         ' as two single quotes, for example
-                                        ' "C1-First-P1||C2-Second-''".
+                                        ' "C1#First#P1||C2#Second#''".
                                         If hdn_concat.Value = "" Then
-                                            hdn_concat.Value = dr("IN_CODE") & "-" & dr("INC_DESC") & "-" & IIf(IsDBNull(dr("InC_payerid")), "''", dr("InC_payerid"))
+                                            hdn_concat.Value = dr("IN_CODE") & "#" & dr("INC_DESC") & "#" & IIf(IsDBNull(dr("InC_payerid")), "''", dr("InC_payerid"))
                                         Else
-                                            hdn_concat.Value = hdn_concat.Value & "||" & dr("IN_CODE") & "-" & dr("INC_DESC") & "-" & IIf(IsDBNull(dr("InC_payerid")), "''", dr("InC_payerid"))
+                                            hdn_concat.Value = hdn_concat.Value & "||" & dr("IN_CODE") & "#" & dr("INC_DESC") & "#" & IIf(IsDBNull(dr("InC_payerid")), "''", dr("InC_payerid"))
                                         End If
                                     End If
                                 Next
@@ -218,9 +222,9 @@ Partial Class Insurance_EClaimHome
 
                                 If ttxt = " class='Active' " Then
                                     If hdn_concat.Value = "" Then
-                                        hdn_concat.Value = dr("Po_Code") & "-" & dr("Poc_Name") & "-" & IIf(IsDBNull(dr("POC_payerid")), "''", dr("POC_payerid"))
+                                        hdn_concat.Value = dr("Po_Code") & "#" & dr("Poc_Name") & "#" & IIf(IsDBNull(dr("POC_payerid")), "''", dr("POC_payerid"))
                                     Else
-                                        hdn_concat.Value = hdn_concat.Value & "||" & dr("Po_Code") & "-" & dr("Poc_Name") & "-" & IIf(IsDBNull(dr("POC_payerid")), "''", dr("POC_payerid"))
+                                        hdn_concat.Value = hdn_concat.Value & "||" & dr("Po_Code") & "#" & dr("Poc_Name") & "#" & IIf(IsDBNull(dr("POC_payerid")), "''", dr("POC_payerid"))
                                     End If
                                 End If
 
@@ -296,9 +300,9 @@ Partial Class Insurance_EClaimHome
                                 If ttxt = " class='Active' " Then
 
                                     If hdn_concat.Value = "" Then
-                                        hdn_concat.Value = dr("Po_Code") & "-" & dr("Poc_Name") & "-" & IIf(IsDBNull(dr("POC_payerid")), "''", dr("POC_payerid"))
+                                        hdn_concat.Value = dr("Po_Code") & "#" & dr("Poc_Name") & "#" & IIf(IsDBNull(dr("POC_payerid")), "''", dr("POC_payerid"))
                                     Else
-                                        hdn_concat.Value = hdn_concat.Value & "||" & dr("Po_Code") & "-" & dr("Poc_Name") & "-" & IIf(IsDBNull(dr("POC_payerid")), "''", dr("POC_payerid"))
+                                        hdn_concat.Value = hdn_concat.Value & "||" & dr("Po_Code") & "#" & dr("Poc_Name") & "#" & IIf(IsDBNull(dr("POC_payerid")), "''", dr("POC_payerid"))
                                     End If
                                 End If
 

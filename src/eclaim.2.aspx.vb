@@ -40,17 +40,23 @@ Partial Public Class Insurance_EClaimHome
                         If Not IsNothing(GroupRights) Then
                             If GroupRights.Rows.Count > 0 Then
                                 If GroupRights.Rows(0).Item("Nadd") = 0 And GroupRights.Rows(0).Item("Nedit") = 0 And GroupRights.Rows(0).Item("Ndelete") = 0 And GroupRights.Rows(0).Item("Npdf") = 0 Then
+                                    RunScript("ShowError('Warning','Permission denied...');", True)
+                                    txtInsurance.Style("display") = "none"
+                                    divSelection.Visible = False
+                                    Exit Sub
                                 Else
 
                                 End If
                             Else
                                 RunScript("ShowError('Warning','Permission denied...');", True)
                                 txtInsurance.Style("display") = "none"
+                                divSelection.Visible = False
                                 Exit Sub
                             End If
                         Else
                             RunScript("ShowError('Warning','Permission denied...');", True)
                             txtInsurance.Style("display") = "none"
+                            divSelection.Visible = False
                             Exit Sub
                         End If
                     End If

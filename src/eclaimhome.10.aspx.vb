@@ -89,8 +89,8 @@ Partial Class Insurance_EClaimHome
         dPatientPay = Val(txtPtpay.Text)
         dInvoiceAdd = Val(txtCredit.Text)
 
-        dInsuranceOri = Val(txtCredit.Text)
-        dPatientOri = Val(txtPtpay.Text)
+        dInsuranceOri = Val(hidOrgcredit.Value)
+        dPatientOri = Val(hidOrgptpay.Value)
 
         dGrossAmountReal = Val(Format(dGrossAmount, hdnDecimal.Value))
         dTotAmt = Val(Format(dInvoiceAdd + dPatientPay, hdnDecimal.Value))
@@ -236,7 +236,7 @@ Partial Class Insurance_EClaimHome
                             End If
                             Stextn = Stextn & IIf(Not Stextn = "", ",", "") & "" & Trim(dr("PO_CODE").ToString()) & ""
                             cnt = cnt + 1
-                            htmlString = htmlString + "<li data-Nscode=" & dr("Po_Code") & " data-incname=" & dr("Poc_Name") & " data-pocpayerid=" & dr("Poc_payerid") & "><a href='#' " & selClass & ">" & Trim(StrConv(Trim(dr("Poc_Name")), VbStrConv.ProperCase)) & "<input type='checkbox' " & selChecked & " id=chkProcedure" & cnt.ToString() & " checked='checked' style='float: right;margin-right: 19px;top: 3px;'/></a></li>"
+                            htmlString = htmlString + "<li data-Nscode=" & HtmlAttr(dr("Po_Code")) & " data-incname=" & HtmlAttr(dr("Poc_Name")) & " data-pocpayerid=" & HtmlAttr(dr("Poc_payerid")) & "><a href='#' " & selClass & ">" & HttpUtility.HtmlEncode(Trim(StrConv(Trim(dr("Poc_Name")), VbStrConv.ProperCase))) & "<input type='checkbox' " & selChecked & " id=chkProcedure" & cnt.ToString() & " checked='checked' style='float: right;margin-right: 19px;top: 3px;'/></a></li>"
                             hdn_concat.Value = hdn_concat.Value & "||" & dr("Po_Code") & "#" & dr("Poc_Name") & "#" & dr("Poc_payerid")
                         Next dr
                         htmlString = htmlString + "</ul>"
@@ -395,7 +395,7 @@ Partial Class Insurance_EClaimHome
                 selClass = " class='Active' "
                 selChecked = " checked='checked' "
                 cCount = cCount + 1
-                result = result + "<li data-Nscode=" & dr("IN_CODE") & " data-incname=" & dr("INC_DESC") & " data-pocpayerid=" & dr("InC_payerid") & "><a href='#' " & selClass & ">" & Trim(StrConv(Trim(dr("INC_DESC")), VbStrConv.ProperCase)) & "<input type='checkbox' " & selChecked & " id=chkProcedure" & cCount.ToString() & " checked='checked' style='float: right;margin-right: 19px;top: 3px;'/></a></li>"
+                result = result + "<li data-Nscode=" & HtmlAttr(dr("IN_CODE")) & " data-incname=" & HtmlAttr(dr("INC_DESC")) & " data-pocpayerid=" & HtmlAttr(dr("InC_payerid")) & "><a href='#' " & selClass & ">" & HttpUtility.HtmlEncode(Trim(StrConv(Trim(dr("INC_DESC")), VbStrConv.ProperCase))) & "<input type='checkbox' " & selChecked & " id=chkProcedure" & cCount.ToString() & " checked='checked' style='float: right;margin-right: 19px;top: 3px;'/></a></li>"
             Next dr
             result = result + "</ul>"
             result = result + "<div Style='background-color: #e4e4e4; text-align: right;'>"
@@ -439,7 +439,7 @@ Partial Class Insurance_EClaimHome
                 selClass = " class='Active' "
                 selChecked = " checked='checked' "
                 cCount = cCount + 1
-                result = result + "<li data-Nscode=" & dr("PO_CODE") & " data-incname=" & dr("POC_NAME") & " data-pocpayerid=" & dr("POC_payerid") & "><a href='#' " & selClass & ">" & Trim(StrConv(Trim(dr("POC_NAME")), VbStrConv.ProperCase)) & "<input type='checkbox' " & selChecked & " id=chkProcedure" & cCount.ToString() & " checked='checked' style='float: right;margin-right: 19px;top: 3px;'/></a></li>"
+                result = result + "<li data-Nscode=" & HtmlAttr(dr("PO_CODE")) & " data-incname=" & HtmlAttr(dr("POC_NAME")) & " data-pocpayerid=" & HtmlAttr(dr("POC_payerid")) & "><a href='#' " & selClass & ">" & HttpUtility.HtmlEncode(Trim(StrConv(Trim(dr("POC_NAME")), VbStrConv.ProperCase))) & "<input type='checkbox' " & selChecked & " id=chkProcedure" & cCount.ToString() & " checked='checked' style='float: right;margin-right: 19px;top: 3px;'/></a></li>"
             Next dr
             result = result + "</ul>"
             result = result + "<input type='button' class='NewButton' id='btnInsnetOk' value='OK' runat='server' style='width: 55px;margin-left: 147px;margin-top: 5px;margin-bottom: 5px;'/>"

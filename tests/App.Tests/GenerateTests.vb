@@ -101,9 +101,11 @@ Public Class GenerateTests
     Public Sub ClaimEditCheckShowsTheEditsAndKeepsTheRun()
         Db.Execute("Update Eclaimsettings Set Paramvalue = 'edits' Where Paramid In ('AVMERESERVICE', 'AVMEREUSERNAME', 'AVMEREPASSWORD')")
         Db.Execute("Update Billdetl Set Bdc_Code = '10060' Where Bdc_Itemcode = 'IT02'")
+        Db.Execute("Update Doctor Set Doc_Name = 'dr house & partners' Where Do_Code = 'D1'")
         Dim page = TestData.GenerateTpa("ChkCeed", "on")
         Dim table = page.Value("hdn_table")
         Assert.Contains("<td>IPC-R-DM00-5001</td>", table)
+        Assert.Contains("<td>dr house &amp; partners</td>", table)
         Assert.Contains("CPT Code : 10060 - Drainage of abscess", table)
         Assert.Contains("Activity code 10060 is claimed more than once for diagnoses:A00 - Cholera", table)
         Assert.DoesNotContain("OPC-R-OP00-6001", table)
@@ -115,6 +117,14 @@ Public Class GenerateTests
         Assert.Contains("<b>Test Hospital</b>", export.Html)
         Assert.Contains("Activity code 10060 is claimed more than once", export.Html)
         Assert.Equal(0L, Db.Scalar("Select Count(*) From Ins_Submission"))
+    End Sub
+
+    <Fact>
+    Public Sub AClaimEditCheckWithoutEditsIsKeptOnceAsSuccess()
+        Db.Execute("Update Eclaimsettings Set Paramvalue = 'edits' Where Paramid In ('AVMERESERVICE', 'AVMEREUSERNAME', 'AVMEREPASSWORD')")
+        Assert.Empty(TestData.GenerateTpa("ChkCeed", "on").Messages())
+        Assert.Equal(1L, Db.Scalar("Select Count(*) From Ceed_Submission"))
+        Assert.Equal("Success", Db.Scalar("Select Cec_Msg From Ceed_Submission"))
     End Sub
 
     <Fact>

@@ -22,9 +22,14 @@ Public Class PageLoadTests
 
     <Fact>
     Public Sub UserWithoutRightsIsDenied()
-        Dim page = PageClient.SignedIn("NURSE", "NORIGHTS").Open("?Module=INS&Nsubmenuid=12")
-        Assert.Equal({"Permission denied..."}, page.Messages())
-        Assert.DoesNotContain("DatePickerDesign", page.Html)
+        ' A group without a rights row, and one whose row grants nothing: no form to process with.
+        Db.Execute("Insert Into Grouprights (Grp_Id, Cmodule, Nsubmenu_Id) Values ('ZGRP', 'INS', '12') On Conflict Do Nothing")
+        For Each group In {"NORIGHTS", "ZGRP"}
+            Dim page = PageClient.SignedIn("NURSE", group).Open("?Module=INS&Nsubmenuid=12")
+            Assert.Equal({"Permission denied..."}, page.Messages())
+            Assert.DoesNotContain("DatePickerDesign", page.Html)
+            Assert.DoesNotContain("btnProcess", page.Html)
+        Next
     End Sub
 
     <Fact>

@@ -46,7 +46,11 @@ Public Class ProcessTests
         page.PostBack("rdobtnExclude", PageClient.Form("a", "rdobtnExclude"))
         page.PostBack("chkNetwork", PageClient.Form("chkNetwork", "on", "HidInsCode", "I2"))
         Assert.Equal("P3,P2", page.Value("hdnNscode"))
-        Assert.Contains("data-Nscode=P3", page.Html)
+        Assert.Contains("data-Nscode=""P3""", page.Html)
+        ' Picked again with Direct kept, the list ticks Direct alone.
+        page.PostBack("btnfillgrid", PageClient.Form("hdnNscode", "P3"))
+        Assert.Matches("checked='checked'\s+id=chkProcedure1 ", page.Html)
+        Assert.Matches("<input type='checkbox'\s+id=chkProcedure2\s+style", page.Html)
         ' Only the network Direct stays ticked: the bills of the Silver network are left out.
         page.Click("btnProcess", PageClient.Form("hdnNscode", "P3", "hdn_count", "1", "hdn_concat", "||P3#Direct#INS002", "txtFrom", "01/11/2026", "txtTo", "30/11/2026"))
         Assert.Equal({"OPR", "BIL"}, page.Grid().Select(Function(row) row(0)))
@@ -58,7 +62,7 @@ Public Class ProcessTests
         page.PostBack("btnfillgrid", PageClient.Form("hidTPACode", "T1"))
         Assert.Equal("I1,I2", page.Value("hdnNscode"))
         Assert.Equal("2", page.Value("hdn_count"))
-        Assert.Contains("data-incname=Alpha Insurance", page.Html)
+        Assert.Contains("data-incname=""Alpha Insurance""", page.Html)
         page.PostBack("chkNetwork", PageClient.Form("chkNetwork", "on"))
         Assert.Equal("P1,P2", page.Value("hdnNscode"))
         Assert.Equal("I1,I2", page.Value("hdn_Incode"))
@@ -70,11 +74,11 @@ Public Class ProcessTests
     Public Sub PageMethodsGiveThePickLists()
         Dim page = PageClient.SignedIn()
         Dim insurers = page.PageMethod("LoadInsurance", "{""sTPACODE"":""T1""}")
-        Assert.Contains("data-Nscode=I1", insurers)
-        Assert.Contains("data-Nscode=I2", insurers)
+        Assert.Contains("data-Nscode=\""I1\"" data-incname=\""Alpha Insurance\""", insurers)
+        Assert.Contains("data-Nscode=\""I2\""", insurers)
         Dim networks = page.PageMethod("LoadInsNetwork", "{""sINSCODE"":""I2""}")
-        Assert.Contains("data-Nscode=P3", networks)
-        Assert.DoesNotContain("data-Nscode=P1", networks)
+        Assert.Contains("data-Nscode=\""P3\""", networks)
+        Assert.DoesNotContain("data-Nscode=\""P1\""", networks)
         Assert.Equal("{""d"":""""}", page.PageMethod("LoadInsurance", "{""sTPACODE"":""NONE""}"))
     End Sub
 

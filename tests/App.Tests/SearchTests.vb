@@ -13,20 +13,27 @@ Public Class SearchTests
 
     <Fact>
     Public Sub ProductionSavesAreFoundReopenedAndGetTheirUniqueIds()
-        TestData.GenerateTpa("chkprodu", "on", "dgEclaim$ctl02$chkSelect", Nothing)
+        ' Alpha alone kept in the insurance company list.
+        TestData.GenerateTpa("chkprodu", "on", "dgEclaim$ctl02$chkSelect", Nothing, "hdnNscode", "I1")
         Dim page = Search()
         Assert.Empty(page.Messages())
+        Assert.Contains("name=""dgSubSearch$ctl01$lbSubNo"" value=""1""", Search("txtRefNo", "1", "txtSubTo", "").Html)
         Assert.Contains("name=""dgSubSearch$ctl01$lbSubNo"" value=""1""", page.Html)
         Assert.Equal("ReportFolder/claims.xml", page.Value("dgSubSearch$ctl01$hdnxmlfile"))
         Assert.Contains(">Care Tpa<", page.Html)
         page.PostBack("btnsaveuno", PageClient.Form("dgSubSearch$ctl01$txtuniqid", "DHA-77"))
         Assert.Equal({"Data saved"}, page.Messages())
         Assert.Equal("DHA-77", Db.Scalar("Select Ins_Eclaimuniqueno From Ins_Submission Where Inn_Subno = 1"))
-        ' Reopened, the submission lists the bill it claimed, under its number and period.
-        page = Search().Click("dgSubSearch$ctl01$lbSubNo")
+        ' Reopened where the TPA's list is shown, the submission lists the bill it claimed, under
+        ' its number and period, with Alpha alone ticked.
+        page = PageClient.SignedIn().Open()
+        page.PostBack("btnfillgrid", PageClient.Form("hidTPACode", "T1"))
+        page.PostBack("", PageClient.Form("ibtnSearch.x", "1", "ibtnSearch.y", "1"))
+        page.Click("btnSubSearch").Click("dgSubSearch$ctl01$lbSubNo")
         Assert.Equal("1", page.Value("txtSubRefNo"))
         Assert.Equal("01/11/2026", page.Value("txtFrom"))
-        Assert.Equal("I1,I2", page.Value("hdnNscode"))
+        Assert.Equal("I1", page.Value("hdnNscode"))
+        Assert.Matches("<input type='checkbox'\s+id=chkProcedure2\s+style", page.Html)
         Assert.Equal({"IPC"}, page.Grid().Select(Function(row) row(0)))
         Assert.Matches("name=""txtFrom""[^>]*disabled=""disabled""", page.Html)
     End Sub
@@ -43,7 +50,7 @@ Public Class SearchTests
 
     <Fact>
     Public Sub ClaimEditRunsAreFoundAndReopened()
-        Db.Execute("Update Eclaimsettings Set Paramvalue = 'edits' Where Paramid In ('AVMERESERVICE', 'AVMEREUSERNAME', 'AVMEREPASSWORD')")
+        ' A run the service refused keeps its file on the FTP server.
         TestData.GenerateTpa("ChkCeed", "on")
         Dim page = Search("sub", "rdobtnceed")
         Assert.Empty(page.Messages())
@@ -55,6 +62,23 @@ Public Class SearchTests
         Assert.Equal("01/11/2026", page.Value("txtFrom"))
         Assert.Equal("T1", page.Value("hidTPACode"))
         Assert.Equal({"IPC", "OPC"}, page.Grid().Select(Function(row) row(0)))
+        ' Reopened again with Top up ticked: the run's own options and companies, once.
+        Dim companies = page.Value("hdn_concat")
+        page.Click("dgCeedSearch$ctl01$btnCeedSubNo", PageClient.Form("ChkTop", "on"))
+        Assert.Equal(companies, page.Value("hdn_concat"))
+        Assert.Null(page.Value("ChkTop"))
+    End Sub
+
+    <Fact>
+    Public Sub AClaimEditRunOverANetworkIsReopenedWithItsBills()
+        Dim page = PageClient.SignedIn().Open()
+        page.PostBack("btnfillgrid", PageClient.Form("hidTPACode", "T1"))
+        page.PostBack("chkNetwork", PageClient.Form("chkNetwork", "on"))
+        page.Click("btnProcess", PageClient.Form("hdnNscode", "P1", "hdn_count", "1", "hdn_concat", "||P1#Gold#INS001", "txtFrom", "01/11/2026", "txtTo", "30/11/2026"))
+        page.Click("btnGenerate", PageClient.Form("ChkCeed", "on", "txtFile", "gold"))
+        page = Search("sub", "rdobtnceed").Click("dgCeedSearch$ctl01$btnCeedSubNo")
+        Assert.Equal("P1", page.Value("hdnNscode"))
+        Assert.Equal({"IPC"}, page.Grid().Select(Function(row) row(0)))
     End Sub
 
     <Theory>
