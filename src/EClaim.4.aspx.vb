@@ -248,7 +248,7 @@ Partial Class Insurance_EClaimHome
                 If SelectCount = arrhdn.Count Then
                     Ttextn = "ALL"
                 Else
-                    If SelectedCount > 100 Then
+                    If SelectCount > 100 Then
                         RunScript("ShowError('Warning','Group selection exceeded 100..please deselect for faster execution ');", True)
                         Exit Sub
                     End If
@@ -279,7 +279,7 @@ Partial Class Insurance_EClaimHome
                 RunScript("ShowError('Warning','Please select any network ');", True)
                 Exit Sub
             End If
-            SelectedCount = CInt(hdn_count.Value)
+            SelectedCount = If(hdn_count.Value <> "", CInt(hdn_count.Value), 0)
             ' When all entries are selected, both lists switch to subqueries.
             If SelectedCount = arrhdn.Count Then
                 Stextn = "ALL"
@@ -457,8 +457,9 @@ Partial Class Insurance_EClaimHome
         If IsNothing(strmulti) Then strmulti = "N"
 
         ' Only digits are kept, so the sub reference number goes into the queries as a bare
-        ' number; for example "SR-0042" gives 0042.
+        ' number; for example "SR-0042" gives 0042, and a number without digits gives 0.
         Dim subrefno As String = New String(txtSubRefNo.Value.Trim().Where(AddressOf Char.IsDigit).ToArray())
+        If subrefno = "" Then subrefno = "0"
         ' With hidSplit "N", every ticked module and the pharmacy bills are loaded regardless of
         ' chkPharmOnly. With "Y", the non-pharmacy modules load only when pharmacy-only is off,
         ' and pharmacy bills (below) only when it is on.

@@ -83,7 +83,7 @@ Partial Public Class Insurance_EClaimHome
         End Try
     End Function
 
-    Function SaveTextToFile(ByVal strData As String, Optional ByVal FullPath As String = "", Optional ByVal ErrInfo As String = "") As Boolean
+    Function SaveTextToFile(ByVal strData As String, Optional ByVal FullPath As String = "", Optional ByRef ErrInfo As String = "") As Boolean
         Dim bAns As Boolean = False
         Dim objReader As StreamWriter
         Try
@@ -119,16 +119,10 @@ Partial Public Class Insurance_EClaimHome
             reqFTP.KeepAlive = False
             reqFTP.Method = System.Net.WebRequestMethods.Ftp.DownloadFile
             reqFTP.Credentials = _credentials
-            Dim ftpResponse As FtpWebResponse = DirectCast(reqFTP.GetResponse(), FtpWebResponse)
-            Dim responseStream As Stream = ftpResponse.GetResponseStream()
-
-            Dim fs As New FileStream(filePath, FileMode.Create)
-            responseStream.CopyTo(fs)
-            responseStream.Close()
-            ftpResponse.Close()
-
-            fs.Flush()
-            fs.Dispose()
+            Using ftpResponse As FtpWebResponse = DirectCast(reqFTP.GetResponse(), FtpWebResponse), responseStream As Stream = ftpResponse.GetResponseStream(), fs As New FileStream(filePath, FileMode.Create)
+                responseStream.CopyTo(fs)
+                fs.Flush()
+            End Using
             Return True
         Catch ex As Exception
             ObjGenFun.AddToLogFile("Method : " & MethodBase.GetCurrentMethod().Name & " , Exception: " + ex.Message & " Exception Path : " & Current.Request.RawUrl, ex)
@@ -200,6 +194,7 @@ Partial Public Class Insurance_EClaimHome
             Response.Write("<br><span style='color:Purple;'></span>")
             Response.[End]()
 
+        Catch ex As Threading.ThreadAbortException
         Catch ex As Exception
             Dim ObjGenFun As New GenFunction()
             ObjGenFun.AddToLogFile("Method : " & MethodBase.GetCurrentMethod().Name & " , Exception: " + ex.Message & " Exception Path : " & Current.Request.RawUrl, ex)

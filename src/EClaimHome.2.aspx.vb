@@ -84,6 +84,7 @@ Partial Class Insurance_EClaimHome
                     End If
                 Catch ex As Exception
                     Dim err As String = ex.Message
+                    RunScript("ShowError('Warning','" & HttpUtility.JavaScriptStringEncode(err) & "');", True)
                 End Try
             Else
                 ' With no companies for this administrator, the insurance row is hidden and only a

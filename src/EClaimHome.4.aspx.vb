@@ -289,17 +289,17 @@ Partial Public Class Insurance_EClaimHome
                 If rdobtnExclude.Checked = True Then
                     eclaimgen.ChkExclude = True
                 Else
-                    eclaimgen.ChkExclude = True
+                    eclaimgen.ChkExclude = False
                 End If
                 If rdobtnInclude.Checked = True Then
                     eclaimgen.ChkInclude = True
                 Else
-                    eclaimgen.ChkInclude = True
+                    eclaimgen.ChkInclude = False
                 End If
                 If chkNetwork.Checked = True Then
                     eclaimgen.ChkNetwork = True
                 Else
-                    eclaimgen.ChkNetwork = True
+                    eclaimgen.ChkNetwork = False
                 End If
                 eclaimgen.TPAval = hidTPACode.Value
                 eclaimgen.Insval = HidInsCode.Value

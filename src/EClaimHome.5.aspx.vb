@@ -74,7 +74,7 @@ Partial Class Insurance_EClaimHome
             If FolderCreate("EclaimSubDocs/", settings.FtpUserName, settings.FtpPassword, settings.FtpImagePath) = True Then
                 Dim buffer As Byte()
                 ' Open source file for reading 
-                Using sourceStream As New FileStream(SourceFile, FileMode.OpenOrCreate)
+                Using sourceStream As New FileStream(SourceFile, FileMode.Open)
                     ' Allocate byte buffer to hold file contents 
                     ReDim buffer(CInt(sourceStream.Length - 1))
                     ' Read file content into byte buffer 
@@ -128,10 +128,10 @@ Partial Class Insurance_EClaimHome
 
             ' The server reports an existing folder as unavailable. That case counts as success,
             ' because the folder is already there.
-            If ftpResponse.StatusCode = FtpStatusCode.ActionNotTakenFileUnavailable Then 'for already folder exists
+            If ftpResponse IsNot Nothing AndAlso ftpResponse.StatusCode = FtpStatusCode.ActionNotTakenFileUnavailable Then 'for already folder exists
                 Return True
             Else
-                ftpResponse.Close()
+                If ftpResponse IsNot Nothing Then ftpResponse.Close()
                 Dim gf As New GenFunction
                 gf.AddToLogFile("Method : " & System.Reflection.MethodBase.GetCurrentMethod().Name & " , Exception: " & e.Message + " Exception Path : " + System.Web.HttpContext.Current.Request.RawUrl, e, "", "")
             End If
@@ -206,7 +206,7 @@ Partial Class Insurance_EClaimHome
             DivRightSummary.Style("display") = "none"
 
         Catch ex As Exception
-            erstring = Server.UrlEncode(erstring)
+            erstring = Server.UrlEncode(ex.Message)
             RunScript("ShowError('" & "Warning" & "','" & erstring & "');", True)
 
         End Try

@@ -77,7 +77,7 @@ Partial Class Insurance_EClaimHome
                 RunScript("ShowError('Warning','Please select any network ');", True)
                 Exit Sub
             Else
-                SelectedCount = IIf(Not hdn_count.Value = "", CLng(hdn_count.Value), 0)
+                SelectedCount = If(Not hdn_count.Value = "", CLng(hdn_count.Value), 0)
                 If SelectedCount = value.Count Then
                     Stextn = "ALL"
                 ElseIf SelectedCount > 100 Then
@@ -115,7 +115,7 @@ Partial Class Insurance_EClaimHome
                     RunScript("ShowError('Warning','Please select any insurance company');", True)
                     Exit Sub
                 Else
-                    SelectCount = IIf(Not hdn_count.Value = "", CInt(hdn_count.Value), 0)
+                    SelectCount = If(Not hdn_count.Value = "", CInt(hdn_count.Value), 0)
                     If SelectCount = value.Count Then
                         Ttextn = "ALL"
                     ElseIf SelectCount > 100 Then
@@ -150,7 +150,7 @@ Partial Class Insurance_EClaimHome
                 RunScript("ShowError('Warning','Please select any network ');", True)
                 Exit Sub
             Else
-                SelectedCount = CInt(hdn_count.Value)
+                SelectedCount = If(Not hdn_count.Value = "", CInt(hdn_count.Value), 0)
                 If SelectedCount = value.Count Then
                     Stextn = "ALL"
                     Mtextn = "ALL"
@@ -210,7 +210,7 @@ Partial Class Insurance_EClaimHome
                 RunScript("ShowError('Warning','Select any network.. ');", True)
                 Exit Sub
             End If
-            l = IIf(Not hdn_count.Value = "", CInt(hdn_count.Value), 0)
+            l = If(Not hdn_count.Value = "", CInt(hdn_count.Value), 0)
             If netCount = l Then
                 pocond = "Select Po_Code From Policymaster"
             Else
