@@ -2542,7 +2542,7 @@ Partial Class Insurance_EClaimHome
             If erstring <> "" Then
                 RunScript("ShowError('Warning','" + erstring + "');", True)
             Else
-                erstring = ex.Message
+                erstring = HttpUtility.JavaScriptStringEncode(ex.Message)
                 RunScript("ShowError('Warning','" + erstring + "');", True)
                 Exit Sub
             End If

@@ -57,6 +57,7 @@ Partial Class Insurance_EClaimHome
             requestStream.Close()
 
             Dim response As FtpWebResponse = request.GetResponse()
+            response.Close()
 
             If New FileInfo(filename).Exists Then
                 File.Delete(filename)
@@ -142,7 +143,7 @@ Partial Class Insurance_EClaimHome
             Dim objEClaim As New EClaimBLL()
             Dim vblnReSave As Boolean
             vblnReSave = objEClaim.deletetransblcklog(sMod.Trim(), SSlno)
-            Return True
+            Return vblnReSave
         Catch ex As Exception
 
             Return False
@@ -216,7 +217,7 @@ Partial Class Insurance_EClaimHome
 
                             For Each dr In dtTpaInsCode.Select("", "Poc_Name")
                                 If hdnNscode.Value <> "" Then
-                                    If hdnNscode.Value.Contains(dr("Po_Code").ToString()) Then
+                                    If Split(hdnNscode.Value, ",").Contains(Trim(dr("Po_Code").ToString())) Then
                                         dvsbXmlclass = " class='Active' "
                                         dvsbXmlchecked = " checked='checked' "
                                     Else
@@ -321,6 +322,7 @@ Partial Class Insurance_EClaimHome
                     Catch ex As Exception
                         Dim errorstring As String
                         errorstring = ex.Message
+                        RunScript("ShowError('Warning','" & HttpUtility.JavaScriptStringEncode(errorstring) & "');", True)
                     End Try
 
                 Else
@@ -355,7 +357,7 @@ Partial Class Insurance_EClaimHome
 
                             For Each dr In dtTpaInsCode.Select("", "Poc_Name")
                                 If hdnNscode.Value <> "" Then
-                                    If hdnNscode.Value.Contains(dr("Po_Code").ToString()) Then
+                                    If Split(hdnNscode.Value, ",").Contains(Trim(dr("Po_Code").ToString())) Then
                                         dvsbXmlclass = " class='Active' "
                                         dvsbXmlchecked = " checked='checked' "
                                     Else

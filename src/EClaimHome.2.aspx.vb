@@ -37,7 +37,7 @@ Partial Class Insurance_EClaimHome
                         ' ids chkProcedure1..N follow alphabetical order.
                         For Each row As Data.DataRow In Idetails.Select("", "INC_DESC")
                             If (hdnNscode.Value <> "") Then
-                                If hdnNscode.Value.Contains(row("IN_CODE").ToString()) Then
+                                If Split(hdnNscode.Value, ",").Contains(Trim(row("IN_CODE").ToString())) Then
                                     classname = " class='Active' "
                                     chkname = " checked='checked' "
                                 Else
@@ -115,7 +115,7 @@ Partial Class Insurance_EClaimHome
                         concat = "<ul><span style=""line-height: 10px;margin-top: -10px;"" class='DocSelTitle'>Select Network<input type='checkbox' id='ChkAll' checked='checked' runat='server' style='float: right;margin-right: 30px;margin-top: -1px;'/></span> <img id='imgNurseClose' src='../Img/whiteclose.png' title='Close' class='BoxClose' style='background: rgb(100, 93, 93);width: 20px;height: 20px;margin-right: -3px;margin-top:-5px;opacity: 100;'>"
                         For Each row As Data.DataRow In dt.Select("", "Poc_Name")
                             If (hdnNscode.Value <> "") Then
-                                If hdnNscode.Value.Contains(row("Po_Code").ToString()) Then
+                                If Split(hdnNscode.Value, ",").Contains(Trim(row("Po_Code").ToString())) Then
                                     classname = " class='Active' "
                                     chkname = " checked='checked' "
                                 Else

@@ -189,6 +189,7 @@ Partial Public Class Insurance_EClaimHome
                         downloadsts = DownloadFile(Filedatapath)
                         If downloadsts = False Then
                             setalert("Cannot read attachment file from FTP. Please check.....")
+                            Writer.Close()
                             Exit Sub
                         End If
                         SaveTextToFile("Download file end from ftp", "", "")
@@ -450,6 +451,9 @@ Partial Public Class Insurance_EClaimHome
                         If dtpatdtls.Rows.Count > 0 Then
                             patname = dtpatdtls.Rows(0)(0).ToString()
                             Patid = dtpatdtls.Rows(0)(1).ToString()
+                        Else
+                            patname = ""
+                            Patid = ""
                         End If
                         Dadmid = billNode("RefNum").InnerXml
                         savetable = savetable & vbCrLf & "Bill No : " & doctid & vbCrLf

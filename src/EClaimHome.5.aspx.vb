@@ -91,6 +91,7 @@ Partial Class Insurance_EClaimHome
                 requestStream.Close()
 
                 Dim response As FtpWebResponse = CType(ftpRequest.GetResponse(), System.Net.FtpWebResponse)
+                response.Close()
                 Return True
             Else
                 Return False

@@ -2311,7 +2311,7 @@ Partial Class Insurance_EClaimHome
             If Not erstring = "" Then
                 RunScript("ShowError('Warning','" + erstring + "');", True)
             Else
-                erstring = ex.Message
+                erstring = HttpUtility.JavaScriptStringEncode(ex.Message)
                 RunScript("ShowError('Warning','" + erstring + "');", True)
                 Exit Sub
 

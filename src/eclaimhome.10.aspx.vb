@@ -223,7 +223,7 @@ Partial Class Insurance_EClaimHome
                         htmlString = "<ul><span style=""line-height: 10px;margin-top: -10px;"" class='DocSelTitle'>Select Network<input type='checkbox' id='ChkAll' runat='server' checked='checked'  style='float: right;margin-right: 30px;margin-top: -1px;'/></span> <img id='imgInsnetClose' src='../Img/whiteclose.png' title='Close' class='BoxClose' style='background: rgb(100, 93, 93);width: 20px;height: 20px;margin-right: 6px;margin-top:-3px;opacity: 100;'>"
                         For Each dr In dtget.Select("", "Poc_Name")
                             If Not hdnNscode.Value = "" Then
-                                If hdnNscode.Value.Contains(dr("Po_Code").ToString()) Then
+                                If Split(hdnNscode.Value, ",").Contains(Trim(dr("Po_Code").ToString())) Then
                                     selClass = " class='Active' "
                                     selChecked = " checked='checked' "
                                 Else
