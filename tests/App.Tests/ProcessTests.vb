@@ -66,6 +66,8 @@ Public Class ProcessTests
         page.PostBack("chkNetwork", PageClient.Form("chkNetwork", "on"))
         Assert.Equal("P1,P2", page.Value("hdnNscode"))
         Assert.Equal("I1,I2", page.Value("hdn_Incode"))
+        page.PostBack("btnfillgrid")
+        Assert.Contains("data-Nscode=""P1"" data-incname=""Gold""", page.Html)
         page.Click("btnProcess", PageClient.Form("hdnNscode", "P1", "hdn_count", "1", "hdn_concat", "||P1#Gold#INS001", "txtFrom", "01/11/2026", "txtTo", "30/11/2026"))
         Assert.Equal({"IPC"}, page.Grid().Select(Function(row) row(0)))
     End Sub

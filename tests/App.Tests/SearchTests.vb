@@ -39,6 +39,28 @@ Public Class SearchTests
     End Sub
 
     <Fact>
+    Public Sub ReopenedNetworkSubmissionsTickTheirOwnNetworks()
+        ' Gold alone of the TPA's networks, then Direct alone of Beta's, each saved for production.
+        Dim page = PageClient.SignedIn().Open()
+        page.PostBack("btnfillgrid", PageClient.Form("hidTPACode", "T1"))
+        page.PostBack("chkNetwork", PageClient.Form("chkNetwork", "on"))
+        page.Click("btnProcess", PageClient.Form("hdnNscode", "P1", "hdn_Incode", "I1", "hdn_count", "1", "hdn_concat", "||P1#Gold#INS001", "txtFrom", "01/11/2026", "txtTo", "30/11/2026"))
+        page.Click("btnGenerate", PageClient.Form("chkprodu", "on", "txtFile", "gold"))
+        page = PageClient.SignedIn().Open()
+        page.PostBack("rdobtnExclude", PageClient.Form("a", "rdobtnExclude"))
+        page.PostBack("chkNetwork", PageClient.Form("chkNetwork", "on", "HidInsCode", "I2"))
+        page.Click("btnProcess", PageClient.Form("hdnNscode", "P3", "hdn_count", "1", "hdn_concat", "||P3#Direct#INS002", "txtFrom", "01/11/2026", "txtTo", "30/11/2026"))
+        page.Click("btnGenerate", PageClient.Form("chkprodu", "on", "txtFile", "direct"))
+        page = PageClient.SignedIn().Open()
+        page.PostBack("btnfillgrid", PageClient.Form("hidTPACode", "T1"))
+        page.PostBack("", PageClient.Form("ibtnSearch.x", "1", "ibtnSearch.y", "1"))
+        For Each reopened In {page.Click("btnSubSearch").Click("dgSubSearch$ctl01$lbSubNo"), Search().Click("dgSubSearch$ctl02$lbSubNo")}
+            Assert.Matches("checked='checked'\s+id=chkProcedure1\s", reopened.Html)
+            Assert.Matches("<input type='checkbox'\s+id=chkProcedure2\s+style", reopened.Html)
+        Next
+    End Sub
+
+    <Fact>
     Public Sub AReopenedSubmissionWritesItsErrorsToAFile()
         TestData.GenerateTpa("chkprodu", "on")
         Db.Execute("Update Patinsurance Set Inc_Memberid = Null, Ins_Policyno = Null Where Ins_Slno = 'INS1'")
