@@ -11,6 +11,14 @@ Public Class SearchTests
         Return page.Click("btnSubSearch", PageClient.Form(changes))
     End Function
 
+    ''' <summary>The search from a page where the TPA was picked first, so that its pick list is shown.</summary>
+    Private Shared Function SearchAfterPickingTheTpa() As PageClient
+        Dim page = PageClient.SignedIn().Open()
+        page.PostBack("btnfillgrid", PageClient.Form("hidTPACode", "T1"))
+        page.PostBack("", PageClient.Form("ibtnSearch.x", "1", "ibtnSearch.y", "1"))
+        Return page.Click("btnSubSearch")
+    End Function
+
     <Fact>
     Public Sub ProductionSavesAreFoundReopenedAndGetTheirUniqueIds()
         ' Alpha alone kept in the insurance company list.
@@ -26,10 +34,7 @@ Public Class SearchTests
         Assert.Equal("DHA-77", Db.Scalar("Select Ins_Eclaimuniqueno From Ins_Submission Where Inn_Subno = 1"))
         ' Reopened where the TPA's list is shown, the submission lists the bill it claimed, under
         ' its number and period, with Alpha alone ticked.
-        page = PageClient.SignedIn().Open()
-        page.PostBack("btnfillgrid", PageClient.Form("hidTPACode", "T1"))
-        page.PostBack("", PageClient.Form("ibtnSearch.x", "1", "ibtnSearch.y", "1"))
-        page.Click("btnSubSearch").Click("dgSubSearch$ctl01$lbSubNo")
+        page = SearchAfterPickingTheTpa().Click("dgSubSearch$ctl01$lbSubNo")
         Assert.Equal("1", page.Value("txtSubRefNo"))
         Assert.Equal("01/11/2026", page.Value("txtFrom"))
         Assert.Equal("I1", page.Value("hdnNscode"))
@@ -41,20 +46,13 @@ Public Class SearchTests
     <Fact>
     Public Sub ReopenedNetworkSubmissionsTickTheirOwnNetworks()
         ' Gold alone of the TPA's networks, then Direct alone of Beta's, each saved for production.
+        TestData.ProcessTpaGold().Click("btnGenerate", PageClient.Form("chkprodu", "on", "txtFile", "gold"))
         Dim page = PageClient.SignedIn().Open()
-        page.PostBack("btnfillgrid", PageClient.Form("hidTPACode", "T1"))
-        page.PostBack("chkNetwork", PageClient.Form("chkNetwork", "on"))
-        page.Click("btnProcess", PageClient.Form("hdnNscode", "P1", "hdn_Incode", "I1", "hdn_count", "1", "hdn_concat", "||P1#Gold#INS001", "txtFrom", "01/11/2026", "txtTo", "30/11/2026"))
-        page.Click("btnGenerate", PageClient.Form("chkprodu", "on", "txtFile", "gold"))
-        page = PageClient.SignedIn().Open()
         page.PostBack("rdobtnExclude", PageClient.Form("a", "rdobtnExclude"))
         page.PostBack("chkNetwork", PageClient.Form("chkNetwork", "on", "HidInsCode", "I2"))
         page.Click("btnProcess", PageClient.Form("hdnNscode", "P3", "hdn_count", "1", "hdn_concat", "||P3#Direct#INS002", "txtFrom", "01/11/2026", "txtTo", "30/11/2026"))
         page.Click("btnGenerate", PageClient.Form("chkprodu", "on", "txtFile", "direct"))
-        page = PageClient.SignedIn().Open()
-        page.PostBack("btnfillgrid", PageClient.Form("hidTPACode", "T1"))
-        page.PostBack("", PageClient.Form("ibtnSearch.x", "1", "ibtnSearch.y", "1"))
-        For Each reopened In {page.Click("btnSubSearch").Click("dgSubSearch$ctl01$lbSubNo"), Search().Click("dgSubSearch$ctl02$lbSubNo")}
+        For Each reopened In {SearchAfterPickingTheTpa().Click("dgSubSearch$ctl01$lbSubNo"), Search().Click("dgSubSearch$ctl02$lbSubNo")}
             Assert.Matches("checked='checked'\s+id=chkProcedure1\s", reopened.Html)
             Assert.Matches("<input type='checkbox'\s+id=chkProcedure2\s+style", reopened.Html)
         Next
@@ -93,12 +91,8 @@ Public Class SearchTests
 
     <Fact>
     Public Sub AClaimEditRunOverANetworkIsReopenedWithItsBills()
-        Dim page = PageClient.SignedIn().Open()
-        page.PostBack("btnfillgrid", PageClient.Form("hidTPACode", "T1"))
-        page.PostBack("chkNetwork", PageClient.Form("chkNetwork", "on"))
-        page.Click("btnProcess", PageClient.Form("hdnNscode", "P1", "hdn_count", "1", "hdn_concat", "||P1#Gold#INS001", "txtFrom", "01/11/2026", "txtTo", "30/11/2026"))
-        page.Click("btnGenerate", PageClient.Form("ChkCeed", "on", "txtFile", "gold"))
-        page = Search("sub", "rdobtnceed").Click("dgCeedSearch$ctl01$btnCeedSubNo")
+        TestData.ProcessTpaGold().Click("btnGenerate", PageClient.Form("ChkCeed", "on", "txtFile", "gold"))
+        Dim page = Search("sub", "rdobtnceed").Click("dgCeedSearch$ctl01$btnCeedSubNo")
         Assert.Equal("P1", page.Value("hdnNscode"))
         Assert.Equal({"IPC"}, page.Grid().Select(Function(row) row(0)))
     End Sub

@@ -15,6 +15,14 @@ Public Class TestData
         Return page.Click("btnProcess", form)
     End Function
 
+    ''' <summary>The TPA's network Gold alone picked (as the pick list's OK leaves it) and Process pressed for November.</summary>
+    Public Shared Function ProcessTpaGold() As PageClient
+        Dim page = PageClient.SignedIn().Open()
+        page.PostBack("btnfillgrid", PageClient.Form("hidTPACode", "T1"))
+        page.PostBack("chkNetwork", PageClient.Form("chkNetwork", "on"))
+        Return page.Click("btnProcess", PageClient.Form("hdnNscode", "P1", "hdn_Incode", "I1", "hdn_count", "1", "hdn_concat", "||P1#Gold#INS001", "txtFrom", "01/11/2026", "txtTo", "30/11/2026"))
+    End Function
+
     ''' <summary>The TPA's bills of November listed, then Generate pressed with the changes given (the file claims.xml unless named).</summary>
     Public Shared Function GenerateTpa(ParamArray changes() As String) As PageClient
         Dim form = PageClient.Form(changes)
