@@ -1,4 +1,4 @@
-''' <summary>Open a listed bill (J7), save its claim details (J8), go back (J9) and release its lock (J10).</summary>
+''' <summary>Open a listed bill, save its claim details, go back and release its lock.</summary>
 Public Class BillTests
     Private Const FirstBill As String = "dgEclaim$ctl01$lbBillno"
     Private Const SecondBill As String = "dgEclaim$ctl02$lbBillno"

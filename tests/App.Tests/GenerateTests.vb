@@ -1,4 +1,4 @@
-''' <summary>Generate XML (J11): preview, production save, direct upload and claim-edit check, with J12 and J13.</summary>
+''' <summary>Generate XML: preview, production save, direct upload and claim-edit check, with the run's kept messages and the Excel export.</summary>
 Public Class GenerateTests
     Private Const SecondTick As String = "dgEclaim$ctl02$chkSelect"
 
@@ -110,7 +110,7 @@ Public Class GenerateTests
         Assert.Contains("Activity code 10060 is claimed more than once for diagnoses:A00 - Cholera", table)
         Assert.DoesNotContain("OPC-R-OP00-6001", table)
         Assert.Equal("1", page.Value("hidRetsubno"))
-        ' J13: the messages kept with the run; J12: the table exported for Excel.
+        ' The messages kept with the run, and the table exported for Excel.
         Assert.Contains("Bill No : IPC-R-DM00-5001", page.PageMethod("LoadResponse", "{""paramData"":{""Subno"":""1""}}"))
         Assert.Equal("{""d"":""No response found.""}", page.PageMethod("LoadResponse", "{""paramData"":{""Subno"":""9""}}"))
         Dim export = page.PostBack("hidden_button")

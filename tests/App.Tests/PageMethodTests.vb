@@ -1,4 +1,4 @@
-''' <summary>The page methods: attachments (J23), vitals (J24), ICD lookup (J25) and the patient menu (J26).</summary>
+''' <summary>The page methods: attachments, vitals, ICD lookup and the patient menu.</summary>
 Public Class PageMethodTests
     Public Sub New()
         TestData.Reset()

@@ -1,4 +1,4 @@
-''' <summary>Process (J6) and the pick lists it rests on (J2 to J5), on the tests' own bills.</summary>
+''' <summary>Process and the pick lists it rests on, on the tests' own bills.</summary>
 Public Class ProcessTests
     Public Sub New()
         TestData.Reset()

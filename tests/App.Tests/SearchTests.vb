@@ -1,4 +1,4 @@
-''' <summary>Search past submissions (J14 to J17), reopen them (J19, J20) and save the authority's IDs (J21).</summary>
+''' <summary>Search past submissions, reopen them and save the authority's IDs.</summary>
 Public Class SearchTests
     Public Sub New()
         TestData.Reset()
