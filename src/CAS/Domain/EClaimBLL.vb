@@ -262,8 +262,8 @@ Namespace Cylaza.Mediware.CAS.Domain
             Return Refunds("IPC", moduleSlno)
         End Function
 
-        Public Function GetLabResult(moduleNo As String, billMode As String, hosMulti As String) As DataTable
-            Return DbHelper.GetTable("Select Bdc_Lab As lab, Bdc_Desc As itemdesc, Bdc_Labresult As LabResult From Billdetl Where Bdl_Module = @p0 And Bdl_Mainslno = @p1 Order By Bdl_Slno", billMode, moduleNo)
+        Public Function GetLabResult(moduleSlno As String, moduleName As String, hosMulti As String) As DataTable
+            Return DbHelper.GetTable("Select Bdc_Lab As lab, Bdc_Desc As itemdesc, Bdc_Labresult As LabResult From Billdetl Where Bdl_Module = @p0 And Bdl_Mainslno = @p1 Order By Bdl_Slno", moduleName, moduleSlno)
         End Function
 
         Public Function GetLicenceval(hosMulti As String, hoCode As String) As String
@@ -288,8 +288,8 @@ Namespace Cylaza.Mediware.CAS.Domain
             Return DbHelper.GetTable("Select Po_Code, Poc_Name, Poc_Payerid From Policymaster Where In_Code = @p0 And Poc_Status = 'Y' Order By Poc_Name", insCode)
         End Function
 
-        Public Function getnurseassessment(admNo As String, a2 As String, a3 As String) As DataTable
-            Return Vitals(admNo, "N")
+        Public Function getnurseassessment(vscSlno As String, a2 As String, a3 As String) As DataTable
+            Return Vitals(vscSlno, "N")
         End Function
 
         Public Function GetOPbilldiagnosisICD(moduleSlno As String, moduleName As String) As DataTable
@@ -303,12 +303,12 @@ Namespace Cylaza.Mediware.CAS.Domain
                 fromDate.Date, toDate.Date.AddDays(1))
         End Function
 
-        Public Function GetOPIcdCode(visitOrAdmNo As String, doctorIdOrCode As String, hosMulti As String, hoCode As String) As DataTable
-            Return Diagnoses("VS", visitOrAdmNo, doctorIdOrCode)
+        Public Function GetOPIcdCode(vscSlno As String, doctorCode As String, hosMulti As String, hoCode As String) As DataTable
+            Return Diagnoses("VS", vscSlno, doctorCode)
         End Function
 
-        Public Function getoppatientcosult(admNo As String, a2 As String, a3 As String) As DataTable
-            Return Vitals(admNo, "C")
+        Public Function getoppatientcosult(vscSlno As String, a2 As String, a3 As String) As DataTable
+            Return Vitals(vscSlno, "C")
         End Function
 
         Public Function GetOPrefundmastdetails(moduleSlno As String, hosMulti As String, hoCode As String) As DataTable
@@ -377,7 +377,7 @@ Namespace Cylaza.Mediware.CAS.Domain
             Return DbHelper.GetTable("Select Nadd, Nedit, Ndelete, Npdf From Grouprights Where Grp_Id = @p0 And Cmodule = @p1 And Nsubmenu_Id = @p2", If(groupId Is Nothing, Nothing, groupId.ToString()), moduleName, nsubmenuId)
         End Function
 
-        Public Function GetVitals(vscSlno As String, scode As String, hosMulti As String) As Boolean
+        Public Function GetVitals(vscSlno As String, doctorCode As String, hosMulti As String) As Boolean
             Return CLng(DbHelper.Scalar("Select Count(*) From Vitals Where Vsc_Slno = @p0 And Opn_Sbp Is Not Null And Opn_Dbp Is Not Null", vscSlno)) > 0
         End Function
 
