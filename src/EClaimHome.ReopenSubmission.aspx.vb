@@ -50,15 +50,15 @@ Partial Class Insurance_EClaimHome
                     Dim policycodedt As DataTable
                     insurancedt = claimBll.GetIncode(intExId)
                     policycodedt = claimBll.Getpolicycode(intExId)
-                    Dim po_payerid As String
+                    Dim policycode As String
                     If policycodedt.Rows.Count > 0 Then
-                        po_payerid = IIf(IsDBNull(policycodedt.Rows(0).Item("po_code")), "", policycodedt.Rows(0).Item("po_code"))
+                        policycode = IIf(IsDBNull(policycodedt.Rows(0).Item("po_code")), "", policycodedt.Rows(0).Item("po_code"))
                     End If
-                    ' When policycodedt has no rows, po_payerid is never assigned and stays
+                    ' When policycodedt has no rows, policycode is never assigned and stays
                     ' Nothing, and in VB Nothing = "" is True, so the insurer list below is built.
                     ' Only the first policy row's po_code decides between the insurer list and the
                     ' network list.
-                    If po_payerid = "" Then
+                    If policycode = "" Then
                         If insurancedt.Rows.Count > 0 Then
                             Dim insurancebynetwork As DataTable = claimBll.GetInsuranceforTPA(hidTPACode.Value)
                             Dim BIN_CODE As String
@@ -125,7 +125,7 @@ Partial Class Insurance_EClaimHome
                                 RunScript("$('#divNurseStationSel1').hide();", True)
                             End If
                         End If
-                    ElseIf po_payerid <> "" Then
+                    ElseIf policycode <> "" Then
                         ' Networks are looked up by the administrator code, not by the submission
                         ' id. The submission's own policy rows only decide which entries are
                         ' ticked.
