@@ -60,10 +60,10 @@ Partial Class Insurance_EClaimHome
                     ' network list.
                     If policycode = "" Then
                         If insurancedt.Rows.Count > 0 Then
-                            Dim insurancebynetwork As DataTable = claimBll.GetInsuranceforTPA(hidTPACode.Value)
+                            Dim insurancefortpa As DataTable = claimBll.GetInsuranceforTPA(hidTPACode.Value)
                             Dim BIN_CODE As String
                             Dim incode1 As String
-                            If insurancebynetwork.Rows.Count > 0 Then
+                            If insurancefortpa.Rows.Count > 0 Then
                                 chkNetwork.Checked = False 'Standard base Insurance
                                 chkNetwork.Enabled = True
                                 lblNurseStationName.Text = "Insurnace Company"
@@ -74,7 +74,7 @@ Partial Class Insurance_EClaimHome
                                 ' passed to the client through hdn_count.
                                 cnt = 0
                                 Itext = "<ul><span style=""line-height: 10px;margin-top: -10px;"" class='DocSelTitle'>Select Insurance Company<input type='checkbox' id='ChkAll' runat='server' style='float: right;margin-right: 30px;margin-top: -1px;'/></span> <img id='imgNurseClose' src='../Img/whiteclose.png' title='Close' class='BoxClose' style='background: rgb(100, 93, 93);width: 20px;height: 20px;margin-right: -3px;margin-top:-5px;opacity: 100;'>"
-                                For Each dr As DataRow In insurancebynetwork.Rows
+                                For Each dr As DataRow In insurancefortpa.Rows
                                     Dim clsActive As String = ""
                                     Dim chkd As String = ""
                                     BIN_CODE = dr("in_code")
@@ -206,15 +206,15 @@ Partial Class Insurance_EClaimHome
                     ' is left unticked.
                     Dim policycodedt As DataTable = claimBll.Getpolicycode(intExId)
                     If policycodedt.Rows.Count > 0 Then
-                        Dim insurancedt As DataTable = claimBll.GetInsuranceNetwork(HidInsCode.Value)
-                        If insurancedt.Rows.Count > 0 Then
+                        Dim networkdt As DataTable = claimBll.GetInsuranceNetwork(HidInsCode.Value)
+                        If networkdt.Rows.Count > 0 Then
                             chkNetwork.Checked = True 'Network Base Insurance
                             chkNetwork.Enabled = True
                             Dim menu As String
                             menu = ""
                             cnt = 0
                             menu = "<ul><span style=""line-height: 10px;margin-top: -10px;"" class='DocSelTitle'>Select Network<input type='checkbox' id='ChkAll' runat='server' style='float: right;margin-right: 20px;margin-top: -1px;'/></span> <img id='imgInsnetClose' src='../Img/whiteclose.png' title='Close' class='BoxClose' style='background: rgb(100, 93, 93);width: 20px;height: 20px;margin-right: -3px;margin-top:-4px;opacity: 100;'>"
-                            For Each dr As DataRow In insurancedt.Rows
+                            For Each dr As DataRow In networkdt.Rows
                                 Dim clsActive As String = ""
                                 Dim chkd As String = ""
                                 Dim PO_CODE1 As String
