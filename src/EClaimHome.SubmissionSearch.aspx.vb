@@ -188,7 +188,7 @@ Partial Class Insurance_EClaimHome
             Dim strInsuDesc As String
             Dim strTpacode As String
             Dim strInscode As String
-            Dim uniqueno As String
+            Dim strfilename As String
 
             Dim Subno As Integer
             Dim strimgpath As String
@@ -219,7 +219,7 @@ Partial Class Insurance_EClaimHome
                 strTpacode = IIf(IsDBNull(subsearchdetails.Rows(iLoop)("CEC_TPCODE")), "", subsearchdetails.Rows(iLoop)("CEC_TPCODE"))
                 strInscode = IIf(IsDBNull(subsearchdetails.Rows(iLoop)("CEC_INCODE")), "", subsearchdetails.Rows(iLoop)("CEC_INCODE"))
                 ' CEC_PATH serves as both the shown file name and the last part of the link.
-                uniqueno = IIf(IsDBNull(subsearchdetails.Rows(iLoop)("CEC_PATH")), "", subsearchdetails.Rows(iLoop)("CEC_PATH"))
+                strfilename = IIf(IsDBNull(subsearchdetails.Rows(iLoop)("CEC_PATH")), "", subsearchdetails.Rows(iLoop)("CEC_PATH"))
 
                 If strTpacode <> "" Then
                     strTpaname = objeclm.GetTpaname(strTpacode)
@@ -233,11 +233,11 @@ Partial Class Insurance_EClaimHome
                 objSettingsDto = objSettingsDAL.GetHospitalSettings()
                 ' With a WebImagePath of "/img" and a CEC_PATH of "a.xml", the link becomes
                 ' "/img/EclaimSubDocs/a.xml".
-                strimgpath = objSettingsDto.WebImagePath & "/EclaimSubDocs/" & uniqueno
+                strimgpath = objSettingsDto.WebImagePath & "/EclaimSubDocs/" & strfilename
 
                 ' There are eight values for eight columns, because this table has no Uniqueid
                 ' column.
-                dtbCeedMoreResult.Rows.Add(iLoop + 1, Subno, strSubfrom, strSubto, strTpaname, strInsuDesc, uniqueno, strimgpath)
+                dtbCeedMoreResult.Rows.Add(iLoop + 1, Subno, strSubfrom, strSubto, strTpaname, strInsuDesc, strfilename, strimgpath)
             Next
 
             If dtbCeedMoreResult.Rows.Count > 0 Then
