@@ -83,8 +83,7 @@ Partial Class Insurance_EClaimHome
                         RunScript("$('#divNurseStationSel1').hide();", True)
                     End If
                 Catch ex As Exception
-                    Dim err As String = ex.Message
-                    RunScript("ShowError('Warning','" & HttpUtility.JavaScriptStringEncode(err) & "');", True)
+                    RunScript("ShowError('Warning','" & HttpUtility.JavaScriptStringEncode(ex.Message) & "');", True)
                 End Try
             Else
                 ' With no companies for this administrator, the insurance row is hidden and only a
