@@ -133,7 +133,7 @@ Partial Public Class Insurance_EClaimHome
     <WebMethod()>
     Public Shared Function LoadResponse(paramData As Dictionary(Of String, String)) As String
         Dim objCeedBll As New CeedBLL
-        Dim GoslineBll As New EClaimBLL
+        Dim objEClaimBll As New EClaimBLL
         Dim Table As New DataTable
         Dim sBuilder As String
         Dim ji As Integer
@@ -143,7 +143,7 @@ Partial Public Class Insurance_EClaimHome
             Dim subno As String = ""
             ji = "1"
             subno = paramData("Subno").Trim
-            Table = GoslineBll.LoadResponse(subno)
+            Table = objEClaimBll.LoadResponse(subno)
             If Table.Rows.Count > 0 Then
                 sBuilder = "<table style='width:100%;font-size: 13px !important;' class='TableData FS11 TableDataHover CommonTable1 dataTable table1'><thead><th>Sl#</th><th>Message</th></thead><tbody style='font-size: 12px !important;'>"
                 For Each row As DataRow In Table.Rows
@@ -168,7 +168,7 @@ Partial Public Class Insurance_EClaimHome
 
     Protected Sub hidden_button_Click(sender As Object, e As EventArgs) Handles hidden_button.ServerClick
         Dim Dt As New DataTable()
-        Dim blladsg As New InsuranceBLL()
+        Dim objInsuranceBll As New InsuranceBLL()
         Dim sBuilder As New StringBuilder()
         Dim sw As New System.IO.StringWriter(sBuilder)
         Dim hw As New HtmlTextWriter(sw)
@@ -180,7 +180,7 @@ Partial Public Class Insurance_EClaimHome
             litstr = New WebControls.Literal()
             litstr.Text = hdn_table.Value
             litstr.RenderControl(hw)
-            Dt = blladsg.GetHospitalDetails()
+            Dt = objInsuranceBll.GetHospitalDetails()
             If Dt.Rows.Count > 0 Then
                 Response.Write("<center><span style='color:Purple'><b>" & Dt.Rows(0).Item("hoc_name").ToString() & "</b><br/>" & Dt.Rows(0).Item("Address").ToString() & "<br />" & Dt.Rows(0).Item("hoc_phone").ToString() & "</span></center><br>")
             End If
