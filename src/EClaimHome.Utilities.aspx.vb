@@ -210,16 +210,16 @@ Partial Public Class Insurance_EClaimHome
             Table = objEClaimBll.GetLabResult(ModuleNo, BillMode, hdnhosMulti.Value)
             With Table
                 Dim i As Integer
-                Dim b1 As Object
-                Dim b2 As Object
-                Dim b3 As Object
+                Dim labFlag As Object
+                Dim itemDesc As Object
+                Dim labValue As Object
                 For i = 0 To Table.Rows.Count - 1
-                    b1 = IIf(IsDBNull(.Rows(i).Item("lab")), "N", .Rows(i).Item("lab"))
-                    b2 = IIf(IsDBNull(.Rows(i).Item("itemdesc")), "N", .Rows(i).Item("itemdesc"))
-                    If (b1 = "Y" Or b1 = "B") Then
-                        b3 = IIf(IsDBNull(.Rows(i).Item("LabResult")), "N", .Rows(i).Item("LabResult"))
-                        If b3 = "N" Then
-                            Result = "Lab result is empty in item " & b2
+                    labFlag = IIf(IsDBNull(.Rows(i).Item("lab")), "N", .Rows(i).Item("lab"))
+                    itemDesc = IIf(IsDBNull(.Rows(i).Item("itemdesc")), "N", .Rows(i).Item("itemdesc"))
+                    If (labFlag = "Y" Or labFlag = "B") Then
+                        labValue = IIf(IsDBNull(.Rows(i).Item("LabResult")), "N", .Rows(i).Item("LabResult"))
+                        If labValue = "N" Then
+                            Result = "Lab result is empty in item " & itemDesc
                         End If
                     End If
                 Next
