@@ -296,7 +296,7 @@ Partial Class Insurance_EClaimHome
     Public Shared Function PreviousVitals(ByVal sVscslno As String, ByVal sPtno As String) As String
         Dim objMN As New EClaimBLL
         Dim dtvisit As New DataTable
-        Dim stmultisp, admno, err As String
+        Dim stmultisp, admno, doctorCode As String
         Dim result As String = ""
         Dim sBps As Integer = 0
         Dim sBpd As Integer = 0
@@ -305,12 +305,12 @@ Partial Class Insurance_EClaimHome
         stmultisp = objMN.GetMultihosp
         Dim Msg As String = ""
         Dim puk_srno As String = ""
-        err = ""
+        doctorCode = ""
         Dim dtnas As New DataTable
         dtvisit = objMN.PreviousVisit(sPtno, sVscslno)
         If dtvisit.Rows.Count > 0 Then
             admno = dtvisit.Rows(0)(0).ToString
-            err = dtvisit.Rows(0)(1).ToString
+            doctorCode = dtvisit.Rows(0)(1).ToString
             dtnas = objMN.getnurseassessment(admno, "", "")
             If dtnas.Rows.Count > 0 Then
                 sBps = IIf(IsDBNull(dtnas.Rows(0)("opn_sbp")), 0, dtnas.Rows(0)("opn_sbp"))
@@ -326,7 +326,7 @@ Partial Class Insurance_EClaimHome
                 If sBps = 0 And sBpd = 0 Then
                     Dim hicdcount As DataTable
                     Dim dticdcode As DataTable = New DataTable
-                    dticdcode = objMN.GetOPIcdCode(admno, err, "", "")
+                    dticdcode = objMN.GetOPIcdCode(admno, doctorCode, "", "")
                     For i As Integer = 0 To dticdcode.Rows.Count - 1
                         Dim icdcode As Object
                         icdcode = IIf(IsDBNull(dticdcode.Rows(i)("Icd_Code")), "", dticdcode.Rows(i)("Icd_Code"))
