@@ -204,16 +204,16 @@ Partial Class Insurance_EClaimHome
                         Dim dr As DataRow
                         Dim dvsbXmlclass As String
                         Dim dvsbXmlchecked As String
-                        Dim Motherhosp As String
-                        Motherhosp = ""
+                        Dim htmlString As String
+                        htmlString = ""
                         dvsbXmlclass = ""
                         dvsbXmlchecked = ""
-                        Motherhosp = ""
+                        htmlString = ""
                         dvsbXmlclass = ""
                         sType = hidTPACode.Value
 
                         If dtTpaInsCode.Rows.Count > 0 Then
-                            Motherhosp = "<ul><span style=""line-height: 10px;margin-top: -10px;"" class='DocSelTitle'>Select Network<input type='checkbox' id='ChkAll' checked='checked' runat='server' style='float: right;margin-right: 30px;margin-top: -1px;'/></span> <img id='imgNurseClose' src='../Img/whiteclose.png' title='Close' class='BoxClose' style='background: rgb(100, 93, 93);width: 20px;height: 20px;margin-right: -3px;margin-top:-5px;opacity: 100;'>"
+                            htmlString = "<ul><span style=""line-height: 10px;margin-top: -10px;"" class='DocSelTitle'>Select Network<input type='checkbox' id='ChkAll' checked='checked' runat='server' style='float: right;margin-right: 30px;margin-top: -1px;'/></span> <img id='imgNurseClose' src='../Img/whiteclose.png' title='Close' class='BoxClose' style='background: rgb(100, 93, 93);width: 20px;height: 20px;margin-right: -3px;margin-top:-5px;opacity: 100;'>"
 
                             For Each dr In dtTpaInsCode.Select("", "Poc_Name")
                                 If hdnNscode.Value <> "" Then
@@ -232,16 +232,16 @@ Partial Class Insurance_EClaimHome
                                 Stextn = Stextn & IIf(Stextn <> "", ",", "") & "" & Trim(dr("PO_CODE").ToString) & ""
                                 Ttextn = Ttextn & IIf(Ttextn <> "", ",", "") & "" & Trim(dr("IN_CODE").ToString) & ""
                                 cnt = cnt + 1
-                                Motherhosp = Motherhosp & "<li data-Nscode=" & AttrValue(dr("Po_Code")) & " data-incname=" & AttrValue(dr("Poc_Name")) & " data-pocpayerid=" & AttrValue(dr("POC_payerid")) & " data-INcode=" & AttrValue(dr("IN_Code")) & "><a href='#' " & dvsbXmlclass & ">" & Server.HtmlEncode(Trim(StrConv(Trim(dr("Poc_Name")), vbProperCase)) & "-" & Trim(StrConv(Trim(IIf(IsDBNull(dr("INC_DESC")) = True, "", dr("INC_DESC"))), vbProperCase))) & "<input type='checkbox' " & dvsbXmlchecked & " id=chkProcedure" & cnt.ToString & " checked='checked' style='float: right;margin-right: 19px;top: 3px;'/>" & "</a></li>"
+                                htmlString = htmlString & "<li data-Nscode=" & AttrValue(dr("Po_Code")) & " data-incname=" & AttrValue(dr("Poc_Name")) & " data-pocpayerid=" & AttrValue(dr("POC_payerid")) & " data-INcode=" & AttrValue(dr("IN_Code")) & "><a href='#' " & dvsbXmlclass & ">" & Server.HtmlEncode(Trim(StrConv(Trim(dr("Poc_Name")), vbProperCase)) & "-" & Trim(StrConv(Trim(IIf(IsDBNull(dr("INC_DESC")) = True, "", dr("INC_DESC"))), vbProperCase))) & "<input type='checkbox' " & dvsbXmlchecked & " id=chkProcedure" & cnt.ToString & " checked='checked' style='float: right;margin-right: 19px;top: 3px;'/>" & "</a></li>"
                                 hdn_concat.Value = hdn_concat.Value & "||" & dr("Po_Code") & "#" & dr("Poc_Name") & "#" & dr("Poc_payerid")
                             Next
-                            Motherhosp = Motherhosp & "</ul>"
+                            htmlString = htmlString & "</ul>"
 
-                            Motherhosp = Motherhosp & "<div Style='background-color: #e4e4e4; text-align: right;'>"
-                            Motherhosp = Motherhosp & "<input type='button' class='NewButton' id='btnNurseOk' value='OK' runat='server' style='width: 55px;margin-top: 5px;margin-bottom: 5px;'/>"
-                            Motherhosp = Motherhosp & "<input type='button' class='NewButton' id='btnNurseClose' value='Cancel' runat='server' style='width: 55px;margin-left: 4px' />"
-                            Motherhosp = Motherhosp & "</div>"
-                            divNurseStationSel1.InnerHtml = Motherhosp
+                            htmlString = htmlString & "<div Style='background-color: #e4e4e4; text-align: right;'>"
+                            htmlString = htmlString & "<input type='button' class='NewButton' id='btnNurseOk' value='OK' runat='server' style='width: 55px;margin-top: 5px;margin-bottom: 5px;'/>"
+                            htmlString = htmlString & "<input type='button' class='NewButton' id='btnNurseClose' value='Cancel' runat='server' style='width: 55px;margin-left: 4px' />"
+                            htmlString = htmlString & "</div>"
+                            divNurseStationSel1.InnerHtml = htmlString
                             lblNurseStationName.Text = "Network"
                             BTNprocedure.Visible = True
 
@@ -270,17 +270,17 @@ Partial Class Insurance_EClaimHome
                         Dim dr As DataRow
                         Dim dvsbXmlclass As String
                         Dim dvsbXmlchecked As String
-                        Dim Motherhosp As String
-                        Motherhosp = ""
+                        Dim htmlString As String
+                        htmlString = ""
                         dvsbXmlclass = ""
                         dvsbXmlchecked = ""
-                        Motherhosp = ""
+                        htmlString = ""
                         dvsbXmlclass = ""
                         idx = 0
                         sType = hidTPACode.Value
                         If dtTpaInsCode.Rows.Count > 0 Then
 
-                            Motherhosp = "<ul><span style=""line-height: 10px;margin-top: -10px;"" class='DocSelTitle'>Select Insurance Company<input type='checkbox' id='ChkAll' runat='server' checked='checked' style='float: right;margin-right: 30px;margin-top: -1px;'/></span> <img id='imgNurseClose' src='../Img/whiteclose.png' title='Close' class='BoxClose' style='background: rgb(100, 93, 93);width: 20px;height: 20px;margin-right: -3px;margin-top:-5px;opacity: 100;'>"
+                            htmlString = "<ul><span style=""line-height: 10px;margin-top: -10px;"" class='DocSelTitle'>Select Insurance Company<input type='checkbox' id='ChkAll' runat='server' checked='checked' style='float: right;margin-right: 30px;margin-top: -1px;'/></span> <img id='imgNurseClose' src='../Img/whiteclose.png' title='Close' class='BoxClose' style='background: rgb(100, 93, 93);width: 20px;height: 20px;margin-right: -3px;margin-top:-5px;opacity: 100;'>"
                             For Each dr In dtTpaInsCode.Select("", "INC_DESC")
                                 If hdnNscode.Value <> "" Then
                                     If hdnNscode.Value.Contains(dr("IN_CODE").ToString()) Then
@@ -298,17 +298,17 @@ Partial Class Insurance_EClaimHome
 
                                 Stextn = Stextn & IIf(Stextn <> "", ",", "") & "" & Trim(dr("IN_CODE").ToString) & ""
                                 idx = idx + 1
-                                Motherhosp = Motherhosp & "<li data-Nscode=" & AttrValue(dr("IN_CODE")) & " data-incname=" & AttrValue(dr("INC_DESC")) & " data-pocpayerid=" & AttrValue(dr("InC_payerid")) & "><a href='#' " & dvsbXmlclass & ">" & Server.HtmlEncode(Trim(StrConv(Trim(dr("INC_DESC")), vbProperCase))) & "<input type='checkbox' " & dvsbXmlchecked & " id=chkProcedure" & idx.ToString & " checked='checked' style='float: right;margin-right: 19px;top: 3px;'/>" & "</a></li>"
+                                htmlString = htmlString & "<li data-Nscode=" & AttrValue(dr("IN_CODE")) & " data-incname=" & AttrValue(dr("INC_DESC")) & " data-pocpayerid=" & AttrValue(dr("InC_payerid")) & "><a href='#' " & dvsbXmlclass & ">" & Server.HtmlEncode(Trim(StrConv(Trim(dr("INC_DESC")), vbProperCase))) & "<input type='checkbox' " & dvsbXmlchecked & " id=chkProcedure" & idx.ToString & " checked='checked' style='float: right;margin-right: 19px;top: 3px;'/>" & "</a></li>"
                                 hdn_concat.Value = hdn_concat.Value & "||" & dr("IN_CODE") & "#" & dr("InC_payerid") & "#" & dr("INC_DESC")
 
                             Next
-                            Motherhosp = Motherhosp & "</ul>"
+                            htmlString = htmlString & "</ul>"
 
-                            Motherhosp = Motherhosp & "<div Style='background-color: #e4e4e4; text-align: right;'>"
-                            Motherhosp = Motherhosp & "<input type='button' class='NewButton' id='btnNurseOk' value='OK' runat='server' style='width: 55px;margin-top: 5px;margin-bottom: 5px;'/>"
-                            Motherhosp = Motherhosp & "<input type='button' class='NewButton' id='btnNurseClose' value='Cancel' runat='server' style='width: 55px;margin-left: 4px' />"
-                            Motherhosp = Motherhosp & "</div>"
-                            divNurseStationSel1.InnerHtml = Motherhosp
+                            htmlString = htmlString & "<div Style='background-color: #e4e4e4; text-align: right;'>"
+                            htmlString = htmlString & "<input type='button' class='NewButton' id='btnNurseOk' value='OK' runat='server' style='width: 55px;margin-top: 5px;margin-bottom: 5px;'/>"
+                            htmlString = htmlString & "<input type='button' class='NewButton' id='btnNurseClose' value='Cancel' runat='server' style='width: 55px;margin-left: 4px' />"
+                            htmlString = htmlString & "</div>"
+                            divNurseStationSel1.InnerHtml = htmlString
                             lblNurseStationName.Text = "Insurance Company"
 
                             BTNprocedure.Visible = True
@@ -345,15 +345,15 @@ Partial Class Insurance_EClaimHome
                         Dim dr As DataRow
                         Dim dvsbXmlclass As String
                         Dim dvsbXmlchecked As String
-                        Dim Motherhosp As String
-                        Motherhosp = ""
+                        Dim htmlString As String
+                        htmlString = ""
                         dvsbXmlclass = ""
                         dvsbXmlchecked = ""
-                        Motherhosp = ""
+                        htmlString = ""
                         dvsbXmlclass = ""
 
                         If dtTpaInsCode.Rows.Count > 0 Then
-                            Motherhosp = "<ul><span style=""line-height: 10px;margin-top: -10px;"" class='DocSelTitle'>Select Network<input type='checkbox' id='ChkAll' checked='checked'  runat='server' style='float: right;margin-right: 30px;margin-top: -1px;'/></span> <img id='imgInsnetClose' src='../Img/whiteclose.png' title='Close' class='BoxClose' style='background: rgb(100, 93, 93);width: 20px;height: 20px;margin-right: 4px;margin-top:-4px;opacity: 100;'>"
+                            htmlString = "<ul><span style=""line-height: 10px;margin-top: -10px;"" class='DocSelTitle'>Select Network<input type='checkbox' id='ChkAll' checked='checked'  runat='server' style='float: right;margin-right: 30px;margin-top: -1px;'/></span> <img id='imgInsnetClose' src='../Img/whiteclose.png' title='Close' class='BoxClose' style='background: rgb(100, 93, 93);width: 20px;height: 20px;margin-right: 4px;margin-top:-4px;opacity: 100;'>"
 
                             For Each dr In dtTpaInsCode.Select("", "Poc_Name")
                                 If hdnNscode.Value <> "" Then
@@ -370,16 +370,16 @@ Partial Class Insurance_EClaimHome
                                 End If
 
                                 cnt = cnt + 1
-                                Motherhosp = Motherhosp & "<li data-Nscode=" & AttrValue(dr("Po_Code")) & " data-incname=" & AttrValue(dr("Poc_Name")) & " data-pocpayerid=" & AttrValue(dr("Poc_payerid")) & "><a href='#' " & dvsbXmlclass & ">" & Server.HtmlEncode(Trim(StrConv(Trim(dr("Poc_Name")), vbProperCase))) & "<input type='checkbox' " & dvsbXmlchecked & " id=chkProcedure" & cnt.ToString & " style='float: right;margin-right: 19px;top: 3px;'/>" & "</a></li>"
+                                htmlString = htmlString & "<li data-Nscode=" & AttrValue(dr("Po_Code")) & " data-incname=" & AttrValue(dr("Poc_Name")) & " data-pocpayerid=" & AttrValue(dr("Poc_payerid")) & "><a href='#' " & dvsbXmlclass & ">" & Server.HtmlEncode(Trim(StrConv(Trim(dr("Poc_Name")), vbProperCase))) & "<input type='checkbox' " & dvsbXmlchecked & " id=chkProcedure" & cnt.ToString & " style='float: right;margin-right: 19px;top: 3px;'/>" & "</a></li>"
                                 hdn_concat.Value = hdn_concat.Value & "||" & dr("Po_Code") & "#" & dr("Poc_Name") & "#" & dr("Poc_payerid")
                             Next
-                            Motherhosp = Motherhosp & "</ul>"
+                            htmlString = htmlString & "</ul>"
 
-                            Motherhosp = Motherhosp & "<div Style='background-color: #e4e4e4; text-align: right;'>"
-                            Motherhosp = Motherhosp & "<input type='button' class='NewButton' id='btnInsnetOk' value='OK' runat='server' style='width: 55px;margin-top: 5px;margin-bottom: 5px;'/>"
-                            Motherhosp = Motherhosp & "<input type='button' class='NewButton' id='btnInsnetClose' value='Cancel' runat='server' style='width: 55px;margin-left: 4px' />"
-                            Motherhosp = Motherhosp & "</div>"
-                            divInNetwork.InnerHtml = Motherhosp
+                            htmlString = htmlString & "<div Style='background-color: #e4e4e4; text-align: right;'>"
+                            htmlString = htmlString & "<input type='button' class='NewButton' id='btnInsnetOk' value='OK' runat='server' style='width: 55px;margin-top: 5px;margin-bottom: 5px;'/>"
+                            htmlString = htmlString & "<input type='button' class='NewButton' id='btnInsnetClose' value='Cancel' runat='server' style='width: 55px;margin-left: 4px' />"
+                            htmlString = htmlString & "</div>"
+                            divInNetwork.InnerHtml = htmlString
                             lblInsNetwork.Text = "Network"
                             BtnInsurane.Visible = True
 
