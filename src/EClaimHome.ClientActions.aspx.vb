@@ -113,7 +113,7 @@ Partial Class Insurance_EClaimHome
                         sbXml.AppendLine("<Ul>")
                     End If
                     For Each dr In dt.Rows
-                        sbXml.AppendLine("<li><a href=""javascript:InsertIcd('" + JsArg(dr("IC_CODE").ToString()) + "','" & JsArg(dr("ICC_DESC").ToString()) & "','" & JsArg(paramData.Item("Base")) & "');"">" & HighlightFilter(dr("IC_CODE").ToString(), paramData.Item("sFilter").ToString()) & "</a></li>")
+                        sbXml.AppendLine("<li><a href=""javascript:InsertIcd('" + JsArg(dr("IC_CODE").ToString()) + "','" & JsArg(dr("ICC_DESC").ToString()) & "','" & JsArg(paramData.Item("Base")) & "');"">" & HighlightFilter(dr("IC_CODE").ToString(), paramData.Item("sFilter")) & "</a></li>")
                     Next
                     If dt.Rows.Count > 0 Then
                         sbXml.AppendLine("</Ul>")
@@ -123,7 +123,7 @@ Partial Class Insurance_EClaimHome
                         sbXml.AppendLine("<Ul>")
                     End If
                     For Each dr1 In dt.Rows
-                        sbXml.AppendLine("<li><a href=""javascript:InsertDiagnosis('" + JsArg(dr1("ICC_DESC").ToString()) + "','" & JsArg(dr1("IC_CODE").ToString()) & "','" & JsArg(paramData.Item("Base")) & "');"">" & HighlightFilter(dr1("ICC_DESC").ToString(), paramData.Item("sFilter").ToString()) & "</a></li>")
+                        sbXml.AppendLine("<li><a href=""javascript:InsertDiagnosis('" + JsArg(dr1("ICC_DESC").ToString()) + "','" & JsArg(dr1("IC_CODE").ToString()) & "','" & JsArg(paramData.Item("Base")) & "');"">" & HighlightFilter(dr1("ICC_DESC").ToString(), paramData.Item("sFilter")) & "</a></li>")
                     Next
                     If dt.Rows.Count > 0 Then
                         sbXml.AppendLine("</Ul>")
