@@ -113,7 +113,6 @@ Partial Class Insurance_EClaimHome
         multiplecode = New DataSet
         Dim sb As System.Text.StringBuilder
         Dim payerstr As System.Text.StringBuilder
-        Dim StHdn1 As String
         Dim Tran_Code As DataTable
         ' claimReq is assigned only here, in exclude mode. When ECLAIMFORMNOREQUIRED is not empty,
         ' every IP, OP and PBL line below must carry a claim form number.
@@ -173,13 +172,11 @@ Partial Class Insurance_EClaimHome
         DS7 = New DataSet
         objinvoice = New ClassInvoices
 
-        StHdn1 = hdn_concat.Value
-
         ' hdn_concat holds the selected entries separated by "||", each entry holding fields
         ' separated by "#". With three fields they are the code, the payer ID and the label used
         ' in the payer message. For example, "P1#H1#Name A||P2##Name B" gives two entries, and the
         ' second has no payer ID.
-        arrhdn = Split(StHdn1, "||")
+        arrhdn = Split(hdn_concat.Value, "||")
         'Network
         If chkNetwork.Checked And rdobtnExclude.Checked Then
             If hdnNscode.Value <> "" Then
