@@ -82,7 +82,7 @@ Partial Class Insurance_EClaimHome
         Dim Errorcnt As Integer
         Dim strmulti As String
         Dim DtData As DataTable
-        Dim billnoPh As String
+        Dim entrycode As String
         Dim Fromdate As String
         Dim Todate As String
 
@@ -221,11 +221,11 @@ Partial Class Insurance_EClaimHome
             TopUpfalg = "N"
         End If
         Dim mystring As String
-        Dim stPh As String
-        Dim hosPh As String
-        Dim ipmPh As String
-        Dim hospono As String
-        Dim stPo As String
+        Dim netcode As String
+        Dim netpayer As String
+        Dim netname As String
+        Dim inspayer As String
+        Dim insname As String
         Dim nerror As Integer
         Dim Striptpacode As Integer
         Dim i As Integer
@@ -319,18 +319,18 @@ Partial Class Insurance_EClaimHome
                     arrnetwork = Split(arrhdn(i), "#")
 
                     If arrnetwork.Length = 3 Then
-                        stPh = arrnetwork(0)
-                        hosPh = arrnetwork(1)
-                        ipmPh = arrnetwork(2)
+                        netcode = arrnetwork(0)
+                        netpayer = arrnetwork(1)
+                        netname = arrnetwork(2)
                     Else
-                        billnoPh = arrnetwork(0)
+                        entrycode = arrnetwork(0)
                     End If
 
-                    If (hosPh = "") Then
-                        payerstr.AppendLine("Payer Id Not Found For " + ipmPh)
+                    If (netpayer = "") Then
+                        payerstr.AppendLine("Payer Id Not Found For " + netname)
                     End If
 
-                    mystring = mystring & IIf(mystring <> "", ",", "") & "" & Trim(stPh) & ""
+                    mystring = mystring & IIf(mystring <> "", ",", "") & "" & Trim(netcode) & ""
                 Next
             End If
             nerror = arrhdn.Count
@@ -362,15 +362,15 @@ Partial Class Insurance_EClaimHome
                 For i = 0 To arrhdn.Length - 1
                     arrnetwork = Split(arrhdn(i), "#")
                     If arrnetwork.Length = 3 Then
-                        billnoPh = arrnetwork(0)
-                        hospono = arrnetwork(1)
-                        stPo = arrnetwork(2)
+                        entrycode = arrnetwork(0)
+                        inspayer = arrnetwork(1)
+                        insname = arrnetwork(2)
                     Else
-                        billnoPh = arrnetwork(0)
+                        entrycode = arrnetwork(0)
                     End If
 
-                    If (hospono = "") Then
-                        payerstr.AppendLine("Payer Id Not Found For " + stPo)
+                    If (inspayer = "") Then
+                        payerstr.AppendLine("Payer Id Not Found For " + insname)
                     End If
                 Next
             End If
