@@ -226,8 +226,8 @@ Partial Class Insurance_EClaimHome
         Dim netname As String
         Dim inspayer As String
         Dim insname As String
-        Dim nerror As Integer
-        Dim Striptpacode As Integer
+        Dim netCount As Integer
+        Dim selCount As Integer
         Dim i As Integer
         ' Include mode without networks. Ttextn ends as a quoted list of insurer codes, or, when
         ' all are selected, a subquery of every insurer linked in tpadetl.
@@ -333,26 +333,26 @@ Partial Class Insurance_EClaimHome
                     mystring = mystring & IIf(mystring <> "", ",", "") & "" & Trim(netcode) & ""
                 Next
             End If
-            nerror = arrhdn.Count
+            netCount = arrhdn.Count
             If arrhdn.Count = 0 Then
                 RunScript("ShowError('Warning','No network data found.. ');", True)
                 Exit Sub
             Else
-                If nerror = 0 Then
+                If netCount = 0 Then
                     RunScript("ShowError('Warning','Select any network.. ');", True)
                     Exit Sub
                 End If
             End If
             ' When hdn_count equals the entry count, all policies are taken through a subquery
             ' instead of the list.
-            Striptpacode = If(hdn_count.Value <> "", CInt(hdn_count.Value), 0)
-            If nerror = Striptpacode Then
+            selCount = If(hdn_count.Value <> "", CInt(hdn_count.Value), 0)
+            If netCount = selCount Then
                 mystring = "Select Po_Code From Policymaster"
             Else
                 mystring = mystring.Replace("'", "''").Replace(",", "','")
                 mystring = mystring.Insert(0, "'")
-                nerror = mystring.Length
-                mystring = mystring.Insert(nerror, "'")
+                netCount = mystring.Length
+                mystring = mystring.Insert(netCount, "'")
             End If
         End If
 
