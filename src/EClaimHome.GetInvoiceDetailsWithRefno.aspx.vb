@@ -16,7 +16,7 @@ Partial Class Insurance_EClaimHome
         ' or finds no problems.
         hidErrorpath.Value = ""
         Dim DSBildetails As DataTable
-        Dim objhomulti As DataTable
+        Dim DSConcode As DataTable
         Dim DSSenderID As DataTable
         Dim DSIpdetails As DataTable
         Dim DSOPdetails As DataTable
@@ -113,22 +113,22 @@ Partial Class Insurance_EClaimHome
         multiplecode = New DataSet
         Dim sb As System.Text.StringBuilder
         Dim payerstr As System.Text.StringBuilder
-        Dim Tran_Code As DataTable
+        Dim DSClaimformno As DataTable
         ' claimReq is assigned only here, in exclude mode. When ECLAIMFORMNOREQUIRED is not empty,
         ' every IP, OP and PBL line below must carry a claim form number.
         If rdobtnExclude.Checked Then
-            Tran_Code = New DataTable
-            Tran_Code = objbillcon.GetCalimformno(HidInsCode.Value)
-            If Tran_Code.Rows.Count > 0 Then
-                claimReq = IIf(IsDBNull(Tran_Code.Rows(0)("ECLAIMFORMNOREQUIRED")), "", Tran_Code.Rows(0)("ECLAIMFORMNOREQUIRED"))
+            DSClaimformno = New DataTable
+            DSClaimformno = objbillcon.GetCalimformno(HidInsCode.Value)
+            If DSClaimformno.Rows.Count > 0 Then
+                claimReq = IIf(IsDBNull(DSClaimformno.Rows(0)("ECLAIMFORMNOREQUIRED")), "", DSClaimformno.Rows(0)("ECLAIMFORMNOREQUIRED"))
             End If
         End If
-        objhomulti = New DataTable
+        DSConcode = New DataTable
         ' opcConcode is later compared with OP and OPR item codes to decide when the doctor
         ' concept replaces the item description.
-        objhomulti = objbillcon.GetConcode(hdnhosMulti.Value, Trim(Session("HoCode")))
-        If objhomulti.Rows.Count > 0 Then
-            opcConcode = IIf(IsDBNull(objhomulti.Rows(0)("Opc_Concode")), "", objhomulti.Rows(0)("Opc_Concode"))
+        DSConcode = objbillcon.GetConcode(hdnhosMulti.Value, Trim(Session("HoCode")))
+        If DSConcode.Rows.Count > 0 Then
+            opcConcode = IIf(IsDBNull(DSConcode.Rows(0)("Opc_Concode")), "", DSConcode.Rows(0)("Opc_Concode"))
         End If
 
         If chkPharmOnly.Checked = True Then
