@@ -733,7 +733,7 @@ Partial Class Insurance_EClaimHome
             End If
             Dim Slnmodule As String
             Dim bncnt As Integer
-            Dim valin As String
+            Dim MemId As String
             Dim PrimaryCheck As Boolean
             Dim Ptname As String
             Dim msh_code As String
@@ -752,11 +752,11 @@ Partial Class Insurance_EClaimHome
             Dim newgrs As Double
             Dim totcrd As Double
             Dim pspercent As Double
-            Dim Ipoporpsl As String
+            Dim admitdate As String
             Dim visitno As String
             Dim visitdate As String
-            Dim Cvalue As String
-            Dim Cardnumber As String
+            Dim CCardno As String
+            Dim Insslno As String
             Dim sc_code As String
             Dim doctorid As String
             Dim Ipstdate As String
@@ -813,7 +813,7 @@ Partial Class Insurance_EClaimHome
             Dim Dquantitty1 As Integer
             bncnt = 0
             PrimaryCheck = False
-            Ipoporpsl = ""
+            admitdate = ""
             visitno = ""
             visitdate = ""
             ModuleSplitError = ""
@@ -834,9 +834,9 @@ Partial Class Insurance_EClaimHome
                         ip_no = IIf(IsDBNull(DSIpdetails.Rows(i)("Ip_No")), "", DSIpdetails.Rows(i)("Ip_No"))
                         Pt = IIf(IsDBNull(DSIpdetails.Rows(i)("Pt_No")), "", DSIpdetails.Rows(i)("Pt_No"))
                         ptype = IIf(IsDBNull(DSIpdetails.Rows(i)("ptype")), "", DSIpdetails.Rows(i)("ptype"))
-                        valin = IIf(IsDBNull(DSIpdetails.Rows(i)("Inc_Memberid")), "", DSIpdetails.Rows(i)("Inc_Memberid"))
-                        Cvalue = IIf(IsDBNull(DSIpdetails.Rows(i)("Ptc_Civilcardno")), "", DSIpdetails.Rows(i)("Ptc_Civilcardno"))
-                        Ipoporpsl = IIf(IsDBNull(DSIpdetails.Rows(i)("admitdate")), "", DSIpdetails.Rows(i)("admitdate"))
+                        MemId = IIf(IsDBNull(DSIpdetails.Rows(i)("Inc_Memberid")), "", DSIpdetails.Rows(i)("Inc_Memberid"))
+                        CCardno = IIf(IsDBNull(DSIpdetails.Rows(i)("Ptc_Civilcardno")), "", DSIpdetails.Rows(i)("Ptc_Civilcardno"))
+                        admitdate = IIf(IsDBNull(DSIpdetails.Rows(i)("admitdate")), "", DSIpdetails.Rows(i)("admitdate"))
                         visitno = "" : visitdate = ""
                         If Not IsDBNull(DSIpdetails.Rows(i)("StartDate")) Then
                             Ipstdate = Format(DSIpdetails.Rows(i)("StartDate"), "dd/MM/yyyy hh:mm:ss tt")
@@ -857,7 +857,7 @@ Partial Class Insurance_EClaimHome
                         ' module IPC, mode R, Slno ABCD0012 and bill 345 give IPC-R-ABCD-345.
                         msh_code = Slnmodule.Substring(0, 4)
                         Ptname = IIf(IsDBNull(DSIpdetails.Rows(i)("Ptname")), "", DSIpdetails.Rows(i)("Ptname"))
-                        Cardnumber = IIf(IsDBNull(DSIpdetails.Rows(i)("Ins_Slno")), "", DSIpdetails.Rows(i)("Ins_Slno"))
+                        Insslno = IIf(IsDBNull(DSIpdetails.Rows(i)("Ins_Slno")), "", DSIpdetails.Rows(i)("Ins_Slno"))
                         [Type] = IIf(IsDBNull(DSIpdetails.Rows(i)("Type")), "", DSIpdetails.Rows(i)("Type"))
                         sc_code = IIf(IsDBNull(DSIpdetails.Rows(i)("SC_code")), "", DSIpdetails.Rows(i)("SC_code"))
                         rmsrk = IIf(IsDBNull(DSIpdetails.Rows(i)("Hremarks")), "", DSIpdetails.Rows(i)("Hremarks"))
@@ -867,7 +867,7 @@ Partial Class Insurance_EClaimHome
                         ' principal diagnosis, F line without item description, G line without
                         ' clinician or claim form number. Any letter sets Status to N and counts
                         ' the bill once in Errorcnt.
-                        If Trim(valin) = "" Then
+                        If Trim(MemId) = "" Then
                             sb.AppendLine("MemberID not found for " & bnid)
                             bnerror = "A"
                         End If
@@ -1161,9 +1161,9 @@ Partial Class Insurance_EClaimHome
                             If ChkTop.Checked = False Then
                                 ' bncnt + 1 numbers the rows across all modules in the order IP,
                                 ' OP, OPR, BIL, PBL; bncnt is never reset inside this method.
-                                DtData.Rows.Add(Slnmodule, bncnt + 1, "IPC", billno, Format(DSIpdetails.Rows(i)("BillDate"), "dd/MM/yyyy"), Pt, Ptname, Format(Double.Parse(net), hdnDecimal.Value), Format(Double.Parse(pspercent), hdnDecimal.Value), Format(Double.Parse(totcrd), hdnDecimal.Value), Format(Double.Parse(pspercent), hdnDecimal.Value), Format(Double.Parse(totcrd), hdnDecimal.Value), IIf(bnerror = "", "Y", "N"), bnerror, bnid, Cardnumber, Refund, [Type], ip_no, VAlexcludeicd, rmsrk, ptype, Ipoporpsl, visitno, visitdate, doctorid)
+                                DtData.Rows.Add(Slnmodule, bncnt + 1, "IPC", billno, Format(DSIpdetails.Rows(i)("BillDate"), "dd/MM/yyyy"), Pt, Ptname, Format(Double.Parse(net), hdnDecimal.Value), Format(Double.Parse(pspercent), hdnDecimal.Value), Format(Double.Parse(totcrd), hdnDecimal.Value), Format(Double.Parse(pspercent), hdnDecimal.Value), Format(Double.Parse(totcrd), hdnDecimal.Value), IIf(bnerror = "", "Y", "N"), bnerror, bnid, Insslno, Refund, [Type], ip_no, VAlexcludeicd, rmsrk, ptype, admitdate, visitno, visitdate, doctorid)
                             Else
-                                DtData.Rows.Add(Slnmodule, bncnt + 1, "IPC", billno, Format(DSIpdetails.Rows(i)("BillDate"), "dd/MM/yyyy"), Pt, Ptname, Format(Double.Parse(net), hdnDecimal.Value), Format(Double.Parse(totcrd), hdnDecimal.Value), Format(Double.Parse(pspercent), hdnDecimal.Value), Format(Double.Parse(totcrd), hdnDecimal.Value), Format(Double.Parse(pspercent), hdnDecimal.Value), IIf(bnerror = "", "Y", "N"), bnerror, bnid, Cardnumber, Refund, [Type], ip_no, VAlexcludeicd, rmsrk, ptype, Ipoporpsl, visitno, visitdate, doctorid)
+                                DtData.Rows.Add(Slnmodule, bncnt + 1, "IPC", billno, Format(DSIpdetails.Rows(i)("BillDate"), "dd/MM/yyyy"), Pt, Ptname, Format(Double.Parse(net), hdnDecimal.Value), Format(Double.Parse(totcrd), hdnDecimal.Value), Format(Double.Parse(pspercent), hdnDecimal.Value), Format(Double.Parse(totcrd), hdnDecimal.Value), Format(Double.Parse(pspercent), hdnDecimal.Value), IIf(bnerror = "", "Y", "N"), bnerror, bnid, Insslno, Refund, [Type], ip_no, VAlexcludeicd, rmsrk, ptype, admitdate, visitno, visitdate, doctorid)
 
                             End If
                             bncnt = bncnt + 1
@@ -1190,12 +1190,12 @@ Partial Class Insurance_EClaimHome
                         ip_no = IIf(IsDBNull(DSOPdetails.Rows(i)("Vsc_Slno")), "", DSOPdetails.Rows(i)("Vsc_Slno"))
                         Pt = IIf(IsDBNull(DSOPdetails.Rows(i)("Pt_No")), "", DSOPdetails.Rows(i)("Pt_No"))
                         ptype = IIf(IsDBNull(DSOPdetails.Rows(i)("ptype")), "", DSOPdetails.Rows(i)("ptype"))
-                        valin = IIf(IsDBNull(DSOPdetails.Rows(i)("Inc_Memberid")), "", DSOPdetails.Rows(i)("Inc_Memberid"))
-                        Cvalue = IIf(IsDBNull(DSOPdetails.Rows(i)("Ptc_Civilcardno")), "", DSOPdetails.Rows(i)("Ptc_Civilcardno"))
+                        MemId = IIf(IsDBNull(DSOPdetails.Rows(i)("Inc_Memberid")), "", DSOPdetails.Rows(i)("Inc_Memberid"))
+                        CCardno = IIf(IsDBNull(DSOPdetails.Rows(i)("Ptc_Civilcardno")), "", DSOPdetails.Rows(i)("Ptc_Civilcardno"))
                         doctorid = IIf(IsDBNull(DSOPdetails.Rows(i)("Do_Code")), "", DSOPdetails.Rows(i)("Do_Code"))
                         sc_code = IIf(IsDBNull(DSOPdetails.Rows(i)("sc_Code")), "", DSOPdetails.Rows(i)("sc_Code"))
                         rmsrk = IIf(IsDBNull(DSOPdetails.Rows(i)("Hremarks")), "", DSOPdetails.Rows(i)("Hremarks"))
-                        Ipoporpsl = ""
+                        admitdate = ""
                         visitno = IIf(IsDBNull(DSOPdetails.Rows(i)("visitno")), "", DSOPdetails.Rows(i)("visitno"))
                         visitdate = IIf(IsDBNull(DSOPdetails.Rows(i)("VisitDate")), "", DSOPdetails.Rows(i)("VisitDate"))
                         If Not IsDBNull(DSOPdetails.Rows(i)("StartDate")) Then
@@ -1245,10 +1245,10 @@ Partial Class Insurance_EClaimHome
                         End If
 
                         Ptname = IIf(IsDBNull(DSOPdetails.Rows(i)("Ptname")), "", DSOPdetails.Rows(i)("Ptname"))
-                        Cardnumber = IIf(IsDBNull(DSOPdetails.Rows(i)("Ins_Slno")), "", DSOPdetails.Rows(i)("Ins_Slno"))
+                        Insslno = IIf(IsDBNull(DSOPdetails.Rows(i)("Ins_Slno")), "", DSOPdetails.Rows(i)("Ins_Slno"))
                         [Type] = IIf(IsDBNull(DSOPdetails.Rows(i)("Type")), "", DSOPdetails.Rows(i)("Type"))
                         bnid = "OPC" + "-" + billmode + "-" + msh_code + "-" + billno
-                        If Trim(valin) = "" Then
+                        If Trim(MemId) = "" Then
                             sb.AppendLine("MemberID not found for " & bnid)
                             bnerror = bnerror & "A"
                         End If
@@ -1518,9 +1518,9 @@ Partial Class Insurance_EClaimHome
                             End If
                             If ChkTop.Checked = False Then
                                 ' Same column layout and top-up swap as the IP rows.
-                                DtData.Rows.Add(Slnmodule, bncnt + 1, "OPC", billno, Format(DSOPdetails.Rows(i)("BillDate"), "dd/MM/yyyy"), Pt, Ptname, Format(Double.Parse(net), hdnDecimal.Value), Format(Double.Parse(pspercent), hdnDecimal.Value), Format(Double.Parse(totcrd), hdnDecimal.Value), Format(Double.Parse(pspercent), hdnDecimal.Value), Format(Double.Parse(totcrd), hdnDecimal.Value), IIf(bnerror = "", "Y", "N"), bnerror, bnid, Cardnumber, Refund, [Type], ip_no, VAlexcludeicd, rmsrk, ptype, Ipoporpsl, visitno, visitdate, doctorid)
+                                DtData.Rows.Add(Slnmodule, bncnt + 1, "OPC", billno, Format(DSOPdetails.Rows(i)("BillDate"), "dd/MM/yyyy"), Pt, Ptname, Format(Double.Parse(net), hdnDecimal.Value), Format(Double.Parse(pspercent), hdnDecimal.Value), Format(Double.Parse(totcrd), hdnDecimal.Value), Format(Double.Parse(pspercent), hdnDecimal.Value), Format(Double.Parse(totcrd), hdnDecimal.Value), IIf(bnerror = "", "Y", "N"), bnerror, bnid, Insslno, Refund, [Type], ip_no, VAlexcludeicd, rmsrk, ptype, admitdate, visitno, visitdate, doctorid)
                             Else
-                                DtData.Rows.Add(Slnmodule, bncnt + 1, "OPC", billno, Format(DSOPdetails.Rows(i)("BillDate"), "dd/MM/yyyy"), Pt, Ptname, Format(Double.Parse(net), hdnDecimal.Value), Format(Double.Parse(totcrd), hdnDecimal.Value), Format(Double.Parse(pspercent), hdnDecimal.Value), Format(Double.Parse(totcrd), hdnDecimal.Value), Format(Double.Parse(pspercent), hdnDecimal.Value), IIf(bnerror = "", "Y", "N"), bnerror, bnid, Cardnumber, Refund, [Type], ip_no, VAlexcludeicd, rmsrk, ptype, Ipoporpsl, visitno, visitdate, doctorid)
+                                DtData.Rows.Add(Slnmodule, bncnt + 1, "OPC", billno, Format(DSOPdetails.Rows(i)("BillDate"), "dd/MM/yyyy"), Pt, Ptname, Format(Double.Parse(net), hdnDecimal.Value), Format(Double.Parse(totcrd), hdnDecimal.Value), Format(Double.Parse(pspercent), hdnDecimal.Value), Format(Double.Parse(totcrd), hdnDecimal.Value), Format(Double.Parse(pspercent), hdnDecimal.Value), IIf(bnerror = "", "Y", "N"), bnerror, bnid, Insslno, Refund, [Type], ip_no, VAlexcludeicd, rmsrk, ptype, admitdate, visitno, visitdate, doctorid)
                             End If
                             bncnt = bncnt + 1
                             newgrs = 0 : newpat = 0 : totcrd = 0 : pspercent = 0
@@ -1545,12 +1545,12 @@ Partial Class Insurance_EClaimHome
                             ip_no = IIf(IsDBNull(DSOprdetails.Rows(i)("Vsc_Slno")), "", DSOprdetails.Rows(i)("Vsc_Slno"))
                             Pt = IIf(IsDBNull(DSOprdetails.Rows(i)("Pt_No")), "", DSOprdetails.Rows(i)("Pt_No"))
                             ptype = IIf(IsDBNull(DSOprdetails.Rows(i)("ptype")), "", DSOprdetails.Rows(i)("ptype"))
-                            valin = IIf(IsDBNull(DSOprdetails.Rows(i)("Inc_Memberid")), "", DSOprdetails.Rows(i)("Inc_Memberid"))
-                            Cvalue = IIf(IsDBNull(DSOprdetails.Rows(i)("Ptc_Civilcardno")), "", DSOprdetails.Rows(i)("Ptc_Civilcardno"))
+                            MemId = IIf(IsDBNull(DSOprdetails.Rows(i)("Inc_Memberid")), "", DSOprdetails.Rows(i)("Inc_Memberid"))
+                            CCardno = IIf(IsDBNull(DSOprdetails.Rows(i)("Ptc_Civilcardno")), "", DSOprdetails.Rows(i)("Ptc_Civilcardno"))
                             doctorid = IIf(IsDBNull(DSOprdetails.Rows(i)("Do_Code")), "", DSOprdetails.Rows(i)("Do_Code"))
                             sc_code = IIf(IsDBNull(DSOprdetails.Rows(i)("sc_Code")), "", DSOprdetails.Rows(i)("sc_Code"))
                             rmsrk = IIf(IsDBNull(DSOprdetails.Rows(i)("Hremarks")), "", DSOprdetails.Rows(i)("Hremarks"))
-                            Ipoporpsl = ""
+                            admitdate = ""
                             visitno = IIf(IsDBNull(DSOprdetails.Rows(i)("visitno")), "", DSOprdetails.Rows(i)("visitno"))
                             visitdate = IIf(IsDBNull(DSOprdetails.Rows(i)("VisitDate")), "", DSOprdetails.Rows(i)("VisitDate"))
                             If Not IsDBNull(DSOprdetails.Rows(i)("StartDate")) Then
@@ -1598,10 +1598,10 @@ Partial Class Insurance_EClaimHome
                             End If
 
                             Ptname = IIf(IsDBNull(DSOprdetails.Rows(i)("Ptname")), "", DSOprdetails.Rows(i)("Ptname"))
-                            Cardnumber = IIf(IsDBNull(DSOprdetails.Rows(i)("Ins_Slno")), "", DSOprdetails.Rows(i)("Ins_Slno"))
+                            Insslno = IIf(IsDBNull(DSOprdetails.Rows(i)("Ins_Slno")), "", DSOprdetails.Rows(i)("Ins_Slno"))
                             [Type] = IIf(IsDBNull(DSOprdetails.Rows(i)("Type")), "", DSOprdetails.Rows(i)("Type"))
                             bnid = "OPR" + "-" + billmode + "-" + msh_code + "-" + billno
-                            If Trim(valin) = "" Then
+                            If Trim(MemId) = "" Then
                                 sb.AppendLine("MemberID not found for " & bnid)
                                 bnerror = bnerror & "A"
                             End If
@@ -1842,7 +1842,7 @@ Partial Class Insurance_EClaimHome
 
                                 ' Receipt rows always use the normal column order, since they
                                 ' never appear in top-up mode.
-                                DtData.Rows.Add(Slnmodule, bncnt + 1, "OPR", billno, Format(DSOprdetails.Rows(i)("BillDate"), "dd/MM/yyyy"), Pt, Ptname, Format(Double.Parse(net), hdnDecimal.Value), Format(Double.Parse(pspercent), hdnDecimal.Value), Format(Double.Parse(totcrd), hdnDecimal.Value), Format(Double.Parse(pspercent), hdnDecimal.Value), Format(Double.Parse(totcrd), hdnDecimal.Value), IIf(bnerror = "", "Y", "N"), bnerror, bnid, Cardnumber, Refund, [Type], ip_no, VAlexcludeicd, rmsrk, ptype, Ipoporpsl, visitno, visitdate, doctorid)
+                                DtData.Rows.Add(Slnmodule, bncnt + 1, "OPR", billno, Format(DSOprdetails.Rows(i)("BillDate"), "dd/MM/yyyy"), Pt, Ptname, Format(Double.Parse(net), hdnDecimal.Value), Format(Double.Parse(pspercent), hdnDecimal.Value), Format(Double.Parse(totcrd), hdnDecimal.Value), Format(Double.Parse(pspercent), hdnDecimal.Value), Format(Double.Parse(totcrd), hdnDecimal.Value), IIf(bnerror = "", "Y", "N"), bnerror, bnid, Insslno, Refund, [Type], ip_no, VAlexcludeicd, rmsrk, ptype, admitdate, visitno, visitdate, doctorid)
 
                                 bncnt = bncnt + 1
                                 newgrs = 0 : newpat = 0 : totcrd = 0 : pspercent = 0
@@ -1869,13 +1869,13 @@ Partial Class Insurance_EClaimHome
                             ip_no = IIf(IsDBNull(DSBildetails.Rows(i)("Vsc_Slno")), "", DSBildetails.Rows(i)("Vsc_Slno"))
                             Pt = IIf(IsDBNull(DSBildetails.Rows(i)("Pt_No")), "", DSBildetails.Rows(i)("Pt_No"))
                             ptype = IIf(IsDBNull(DSBildetails.Rows(i)("ptype")), "", DSBildetails.Rows(i)("ptype"))
-                            valin = IIf(IsDBNull(DSBildetails.Rows(i)("Inc_Memberid")), "", DSBildetails.Rows(i)("Inc_Memberid"))
-                            Cvalue = IIf(IsDBNull(DSBildetails.Rows(i)("Ptc_Civilcardno")), "", DSBildetails.Rows(i)("Ptc_Civilcardno"))
+                            MemId = IIf(IsDBNull(DSBildetails.Rows(i)("Inc_Memberid")), "", DSBildetails.Rows(i)("Inc_Memberid"))
+                            CCardno = IIf(IsDBNull(DSBildetails.Rows(i)("Ptc_Civilcardno")), "", DSBildetails.Rows(i)("Ptc_Civilcardno"))
                             doctorid = IIf(IsDBNull(DSBildetails.Rows(i)("Do_Code")), "", DSBildetails.Rows(i)("Do_Code"))
                             sc_code = IIf(IsDBNull(DSBildetails.Rows(i)("sc_Code")), "", DSBildetails.Rows(i)("sc_Code"))
                             rmsrk = IIf(IsDBNull(DSBildetails.Rows(i)("Hremarks")), "", DSBildetails.Rows(i)("Hremarks"))
 
-                            Ipoporpsl = ""
+                            admitdate = ""
                             visitno = IIf(IsDBNull(DSBildetails.Rows(i)("visitno")), "", DSBildetails.Rows(i)("visitno"))
                             visitdate = IIf(IsDBNull(DSBildetails.Rows(i)("VisitDate")), "", DSBildetails.Rows(i)("VisitDate"))
                             If Not IsDBNull(DSBildetails.Rows(i)("StartDate")) Then
@@ -1922,10 +1922,10 @@ Partial Class Insurance_EClaimHome
                             End If
 
                             Ptname = IIf(IsDBNull(DSBildetails.Rows(i)("Ptname")), "", DSBildetails.Rows(i)("Ptname"))
-                            Cardnumber = IIf(IsDBNull(DSBildetails.Rows(i)("Ins_Slno")), "", DSBildetails.Rows(i)("Ins_Slno"))
+                            Insslno = IIf(IsDBNull(DSBildetails.Rows(i)("Ins_Slno")), "", DSBildetails.Rows(i)("Ins_Slno"))
                             [Type] = IIf(IsDBNull(DSBildetails.Rows(i)("Type")), "", DSBildetails.Rows(i)("Type"))
                             bnid = "BIL" + "-" + billmode + "-" + msh_code + "-" + billno
-                            If Trim(valin) = "" Then
+                            If Trim(MemId) = "" Then
                                 sb.AppendLine("MemberID not found for " & bnid)
                                 bnerror = bnerror & "A"
                             End If
@@ -2164,7 +2164,7 @@ Partial Class Insurance_EClaimHome
                                 End If
                                 ' Billing rows always use the normal column order, since they
                                 ' never appear in top-up mode.
-                                DtData.Rows.Add(Slnmodule, bncnt + 1, "BIL", billno, Format(DSBildetails.Rows(i)("BillDate"), "dd/MM/yyyy"), Pt, Ptname, Format(Double.Parse(net), hdnDecimal.Value), Format(Double.Parse(pspercent), hdnDecimal.Value), Format(Double.Parse(totcrd), hdnDecimal.Value), Format(Double.Parse(pspercent), hdnDecimal.Value), Format(Double.Parse(totcrd), hdnDecimal.Value), IIf(bnerror = "", "Y", "N"), bnerror, bnid, Cardnumber, Refund, [Type], ip_no, VAlexcludeicd, rmsrk, ptype, Ipoporpsl, visitno, visitdate, doctorid)
+                                DtData.Rows.Add(Slnmodule, bncnt + 1, "BIL", billno, Format(DSBildetails.Rows(i)("BillDate"), "dd/MM/yyyy"), Pt, Ptname, Format(Double.Parse(net), hdnDecimal.Value), Format(Double.Parse(pspercent), hdnDecimal.Value), Format(Double.Parse(totcrd), hdnDecimal.Value), Format(Double.Parse(pspercent), hdnDecimal.Value), Format(Double.Parse(totcrd), hdnDecimal.Value), IIf(bnerror = "", "Y", "N"), bnerror, bnid, Insslno, Refund, [Type], ip_no, VAlexcludeicd, rmsrk, ptype, admitdate, visitno, visitdate, doctorid)
 
                                 bncnt = bncnt + 1
                                 newgrs = 0 : newpat = 0 : totcrd = 0 : pspercent = 0
@@ -2195,12 +2195,12 @@ Partial Class Insurance_EClaimHome
                         ip_no = IIf(IsDBNull(DSPHdetails.Rows(i)("Vsc_Slno")), "", DSPHdetails.Rows(i)("Vsc_Slno"))
                         Pt = IIf(IsDBNull(DSPHdetails.Rows(i)("Pt_No")), "", DSPHdetails.Rows(i)("Pt_No"))
                         ptype = IIf(IsDBNull(DSPHdetails.Rows(i)("ptype")), "", DSPHdetails.Rows(i)("ptype"))
-                        valin = IIf(IsDBNull(DSPHdetails.Rows(i)("Inc_Memberid")), "", DSPHdetails.Rows(i)("Inc_Memberid"))
-                        Cvalue = IIf(IsDBNull(DSPHdetails.Rows(i)("Ptc_Civilcardno")), "", DSPHdetails.Rows(i)("Ptc_Civilcardno"))
+                        MemId = IIf(IsDBNull(DSPHdetails.Rows(i)("Inc_Memberid")), "", DSPHdetails.Rows(i)("Inc_Memberid"))
+                        CCardno = IIf(IsDBNull(DSPHdetails.Rows(i)("Ptc_Civilcardno")), "", DSPHdetails.Rows(i)("Ptc_Civilcardno"))
                         doctorid = IIf(IsDBNull(DSPHdetails.Rows(i)("Do_Code")), "", DSPHdetails.Rows(i)("Do_Code"))
                         sc_code = IIf(IsDBNull(DSPHdetails.Rows(i)("sc_Code")), "", DSPHdetails.Rows(i)("sc_Code"))
                         rmsrk = IIf(IsDBNull(DSPHdetails.Rows(i)("Hremarks")), "", DSPHdetails.Rows(i)("Hremarks"))
-                        Ipoporpsl = ""
+                        admitdate = ""
                         visitno = IIf(IsDBNull(DSPHdetails.Rows(i)("visitno")), "", DSPHdetails.Rows(i)("visitno"))
                         visitdate = IIf(IsDBNull(DSPHdetails.Rows(i)("VisitDate")), "", DSPHdetails.Rows(i)("VisitDate"))
                         If Not IsDBNull(DSPHdetails.Rows(i)("StartDate")) Then
@@ -2248,10 +2248,10 @@ Partial Class Insurance_EClaimHome
                         End If
 
                         Ptname = IIf(IsDBNull(DSPHdetails.Rows(i)("Ptname")), "", DSPHdetails.Rows(i)("Ptname"))
-                        Cardnumber = IIf(IsDBNull(DSPHdetails.Rows(i)("Ins_Slno")), "", DSPHdetails.Rows(i)("Ins_Slno"))
+                        Insslno = IIf(IsDBNull(DSPHdetails.Rows(i)("Ins_Slno")), "", DSPHdetails.Rows(i)("Ins_Slno"))
                         [Type] = IIf(IsDBNull(DSPHdetails.Rows(i)("Type")), "", DSPHdetails.Rows(i)("Type"))
                         bnid = "PBL" + "-" + billmode + "-" + msh_code + "-" + billno
-                        If Trim(valin) = "" Then
+                        If Trim(MemId) = "" Then
                             sb.AppendLine("MemberID not found for " & bnid)
                             bnerror = bnerror & "A"
                         End If
@@ -2498,9 +2498,9 @@ Partial Class Insurance_EClaimHome
                             End If
                             If ChkTop.Checked = False Then
                                 ' Same column layout and top-up swap as the IP rows.
-                                DtData.Rows.Add(Slnmodule, bncnt + 1, "PBL", billno, Format(DSPHdetails.Rows(i)("BillDate"), "dd/MM/yyyy"), Pt, Ptname, Format(Double.Parse(net), hdnDecimal.Value), Format(Double.Parse(pspercent), hdnDecimal.Value), Format(Double.Parse(totcrd), hdnDecimal.Value), Format(Double.Parse(pspercent), hdnDecimal.Value), Format(Double.Parse(totcrd), hdnDecimal.Value), IIf(bnerror = "", "Y", "N"), bnerror, bnid, Cardnumber, Refund, [Type], ip_no, VAlexcludeicd, rmsrk, ptype, Ipoporpsl, visitno, visitdate, doctorid)
+                                DtData.Rows.Add(Slnmodule, bncnt + 1, "PBL", billno, Format(DSPHdetails.Rows(i)("BillDate"), "dd/MM/yyyy"), Pt, Ptname, Format(Double.Parse(net), hdnDecimal.Value), Format(Double.Parse(pspercent), hdnDecimal.Value), Format(Double.Parse(totcrd), hdnDecimal.Value), Format(Double.Parse(pspercent), hdnDecimal.Value), Format(Double.Parse(totcrd), hdnDecimal.Value), IIf(bnerror = "", "Y", "N"), bnerror, bnid, Insslno, Refund, [Type], ip_no, VAlexcludeicd, rmsrk, ptype, admitdate, visitno, visitdate, doctorid)
                             Else
-                                DtData.Rows.Add(Slnmodule, bncnt + 1, "PBL", billno, Format(DSPHdetails.Rows(i)("BillDate"), "dd/MM/yyyy"), Pt, Ptname, Format(Double.Parse(net), hdnDecimal.Value), Format(Double.Parse(totcrd), hdnDecimal.Value), Format(Double.Parse(pspercent), hdnDecimal.Value), Format(Double.Parse(totcrd), hdnDecimal.Value), Format(Double.Parse(pspercent), hdnDecimal.Value), IIf(bnerror = "", "Y", "N"), bnerror, bnid, Cardnumber, Refund, [Type], ip_no, VAlexcludeicd, rmsrk, ptype, Ipoporpsl, visitno, visitdate, doctorid)
+                                DtData.Rows.Add(Slnmodule, bncnt + 1, "PBL", billno, Format(DSPHdetails.Rows(i)("BillDate"), "dd/MM/yyyy"), Pt, Ptname, Format(Double.Parse(net), hdnDecimal.Value), Format(Double.Parse(totcrd), hdnDecimal.Value), Format(Double.Parse(pspercent), hdnDecimal.Value), Format(Double.Parse(totcrd), hdnDecimal.Value), Format(Double.Parse(pspercent), hdnDecimal.Value), IIf(bnerror = "", "Y", "N"), bnerror, bnid, Insslno, Refund, [Type], ip_no, VAlexcludeicd, rmsrk, ptype, admitdate, visitno, visitdate, doctorid)
                             End If
                             bncnt = bncnt + 1
                             newgrs = 0 : newpat = 0 : totcrd = 0 : pspercent = 0
