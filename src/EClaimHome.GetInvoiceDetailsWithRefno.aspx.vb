@@ -751,7 +751,7 @@ Partial Class Insurance_EClaimHome
             Dim ptype As String
             Dim newgrs As Double
             Dim totcrd As Double
-            Dim pspercent As Double
+            Dim totptshare As Double
             Dim admitdate As String
             Dim visitno As String
             Dim visitdate As String
@@ -820,7 +820,7 @@ Partial Class Insurance_EClaimHome
             If chkPharmOnly.Checked = False Or hidSplit.Value = "N" Then
                 If chkIP.Checked = True Then
                     For i = 0 To DSIpdetails.Rows.Count - 1
-                        ' Per-bill state is reset here. totcrd, pspercent, newgrs and newpat are
+                        ' Per-bill state is reset here. totcrd, totptshare, newgrs and newpat are
                         ' reset only after a row is added.
                         recordcnt = 1
                         PrimaryCheck = False
@@ -1077,9 +1077,9 @@ Partial Class Insurance_EClaimHome
                                             Dptshare = Val(dsData.Tables("Data").Rows(i2)("Ptpay"))
                                         End If
 
-                                        ' pspercent sums the lines' patient shares. It becomes the
+                                        ' totptshare sums the lines' patient shares. It becomes the
                                         ' Patientpay column, or the Credit column in top-up mode.
-                                        pspercent = pspercent + Dptshare
+                                        totptshare = totptshare + Dptshare
 
                                         If Dositem = "" Then
                                             sb.AppendLine("Code not found for " & bnid & " In Activity " & recordcnt & "(" & ServDesc & ")")
@@ -1161,13 +1161,13 @@ Partial Class Insurance_EClaimHome
                             If ChkTop.Checked = False Then
                                 ' bncnt + 1 numbers the rows across all modules in the order IP,
                                 ' OP, OPR, BIL, PBL; bncnt is never reset inside this method.
-                                DtData.Rows.Add(Slnmodule, bncnt + 1, "IPC", billno, Format(DSIpdetails.Rows(i)("BillDate"), "dd/MM/yyyy"), Pt, Ptname, Format(Double.Parse(net), hdnDecimal.Value), Format(Double.Parse(pspercent), hdnDecimal.Value), Format(Double.Parse(totcrd), hdnDecimal.Value), Format(Double.Parse(pspercent), hdnDecimal.Value), Format(Double.Parse(totcrd), hdnDecimal.Value), IIf(bnerror = "", "Y", "N"), bnerror, bnid, Insslno, Refund, [Type], ip_no, VAlexcludeicd, rmsrk, ptype, admitdate, visitno, visitdate, doctorid)
+                                DtData.Rows.Add(Slnmodule, bncnt + 1, "IPC", billno, Format(DSIpdetails.Rows(i)("BillDate"), "dd/MM/yyyy"), Pt, Ptname, Format(Double.Parse(net), hdnDecimal.Value), Format(Double.Parse(totptshare), hdnDecimal.Value), Format(Double.Parse(totcrd), hdnDecimal.Value), Format(Double.Parse(totptshare), hdnDecimal.Value), Format(Double.Parse(totcrd), hdnDecimal.Value), IIf(bnerror = "", "Y", "N"), bnerror, bnid, Insslno, Refund, [Type], ip_no, VAlexcludeicd, rmsrk, ptype, admitdate, visitno, visitdate, doctorid)
                             Else
-                                DtData.Rows.Add(Slnmodule, bncnt + 1, "IPC", billno, Format(DSIpdetails.Rows(i)("BillDate"), "dd/MM/yyyy"), Pt, Ptname, Format(Double.Parse(net), hdnDecimal.Value), Format(Double.Parse(totcrd), hdnDecimal.Value), Format(Double.Parse(pspercent), hdnDecimal.Value), Format(Double.Parse(totcrd), hdnDecimal.Value), Format(Double.Parse(pspercent), hdnDecimal.Value), IIf(bnerror = "", "Y", "N"), bnerror, bnid, Insslno, Refund, [Type], ip_no, VAlexcludeicd, rmsrk, ptype, admitdate, visitno, visitdate, doctorid)
+                                DtData.Rows.Add(Slnmodule, bncnt + 1, "IPC", billno, Format(DSIpdetails.Rows(i)("BillDate"), "dd/MM/yyyy"), Pt, Ptname, Format(Double.Parse(net), hdnDecimal.Value), Format(Double.Parse(totcrd), hdnDecimal.Value), Format(Double.Parse(totptshare), hdnDecimal.Value), Format(Double.Parse(totcrd), hdnDecimal.Value), Format(Double.Parse(totptshare), hdnDecimal.Value), IIf(bnerror = "", "Y", "N"), bnerror, bnid, Insslno, Refund, [Type], ip_no, VAlexcludeicd, rmsrk, ptype, admitdate, visitno, visitdate, doctorid)
 
                             End If
                             bncnt = bncnt + 1
-                            newgrs = 0 : newpat = 0 : totcrd = 0 : pspercent = 0
+                            newgrs = 0 : newpat = 0 : totcrd = 0 : totptshare = 0
                         End If
                     Next
                 End If
@@ -1458,7 +1458,7 @@ Partial Class Insurance_EClaimHome
                                             Dptshare = Val(dsData.Tables("Data").Rows(i2)("Ptpay"))
 
                                         End If
-                                        pspercent = pspercent + Dptshare
+                                        totptshare = totptshare + Dptshare
 
                                         If Dositem = "" Then
                                             sb.AppendLine("Code not found for " & bnid & " In Activity " & recordcnt & "(" & ServDesc & ")")
@@ -1518,12 +1518,12 @@ Partial Class Insurance_EClaimHome
                             End If
                             If ChkTop.Checked = False Then
                                 ' Same column layout and top-up swap as the IP rows.
-                                DtData.Rows.Add(Slnmodule, bncnt + 1, "OPC", billno, Format(DSOPdetails.Rows(i)("BillDate"), "dd/MM/yyyy"), Pt, Ptname, Format(Double.Parse(net), hdnDecimal.Value), Format(Double.Parse(pspercent), hdnDecimal.Value), Format(Double.Parse(totcrd), hdnDecimal.Value), Format(Double.Parse(pspercent), hdnDecimal.Value), Format(Double.Parse(totcrd), hdnDecimal.Value), IIf(bnerror = "", "Y", "N"), bnerror, bnid, Insslno, Refund, [Type], ip_no, VAlexcludeicd, rmsrk, ptype, admitdate, visitno, visitdate, doctorid)
+                                DtData.Rows.Add(Slnmodule, bncnt + 1, "OPC", billno, Format(DSOPdetails.Rows(i)("BillDate"), "dd/MM/yyyy"), Pt, Ptname, Format(Double.Parse(net), hdnDecimal.Value), Format(Double.Parse(totptshare), hdnDecimal.Value), Format(Double.Parse(totcrd), hdnDecimal.Value), Format(Double.Parse(totptshare), hdnDecimal.Value), Format(Double.Parse(totcrd), hdnDecimal.Value), IIf(bnerror = "", "Y", "N"), bnerror, bnid, Insslno, Refund, [Type], ip_no, VAlexcludeicd, rmsrk, ptype, admitdate, visitno, visitdate, doctorid)
                             Else
-                                DtData.Rows.Add(Slnmodule, bncnt + 1, "OPC", billno, Format(DSOPdetails.Rows(i)("BillDate"), "dd/MM/yyyy"), Pt, Ptname, Format(Double.Parse(net), hdnDecimal.Value), Format(Double.Parse(totcrd), hdnDecimal.Value), Format(Double.Parse(pspercent), hdnDecimal.Value), Format(Double.Parse(totcrd), hdnDecimal.Value), Format(Double.Parse(pspercent), hdnDecimal.Value), IIf(bnerror = "", "Y", "N"), bnerror, bnid, Insslno, Refund, [Type], ip_no, VAlexcludeicd, rmsrk, ptype, admitdate, visitno, visitdate, doctorid)
+                                DtData.Rows.Add(Slnmodule, bncnt + 1, "OPC", billno, Format(DSOPdetails.Rows(i)("BillDate"), "dd/MM/yyyy"), Pt, Ptname, Format(Double.Parse(net), hdnDecimal.Value), Format(Double.Parse(totcrd), hdnDecimal.Value), Format(Double.Parse(totptshare), hdnDecimal.Value), Format(Double.Parse(totcrd), hdnDecimal.Value), Format(Double.Parse(totptshare), hdnDecimal.Value), IIf(bnerror = "", "Y", "N"), bnerror, bnid, Insslno, Refund, [Type], ip_no, VAlexcludeicd, rmsrk, ptype, admitdate, visitno, visitdate, doctorid)
                             End If
                             bncnt = bncnt + 1
-                            newgrs = 0 : newpat = 0 : totcrd = 0 : pspercent = 0
+                            newgrs = 0 : newpat = 0 : totcrd = 0 : totptshare = 0
                         End If
                     Next
 
@@ -1787,7 +1787,7 @@ Partial Class Insurance_EClaimHome
                                             Else
                                                 Dptshare = Val(DtMultiCredit.Rows(rl)("Ptpay"))
                                             End If
-                                            pspercent = pspercent + Dptshare
+                                            totptshare = totptshare + Dptshare
 
                                             ' Receipt lines are not checked for a claim form
                                             ' number.
@@ -1842,10 +1842,10 @@ Partial Class Insurance_EClaimHome
 
                                 ' Receipt rows always use the normal column order, since they
                                 ' never appear in top-up mode.
-                                DtData.Rows.Add(Slnmodule, bncnt + 1, "OPR", billno, Format(DSOprdetails.Rows(i)("BillDate"), "dd/MM/yyyy"), Pt, Ptname, Format(Double.Parse(net), hdnDecimal.Value), Format(Double.Parse(pspercent), hdnDecimal.Value), Format(Double.Parse(totcrd), hdnDecimal.Value), Format(Double.Parse(pspercent), hdnDecimal.Value), Format(Double.Parse(totcrd), hdnDecimal.Value), IIf(bnerror = "", "Y", "N"), bnerror, bnid, Insslno, Refund, [Type], ip_no, VAlexcludeicd, rmsrk, ptype, admitdate, visitno, visitdate, doctorid)
+                                DtData.Rows.Add(Slnmodule, bncnt + 1, "OPR", billno, Format(DSOprdetails.Rows(i)("BillDate"), "dd/MM/yyyy"), Pt, Ptname, Format(Double.Parse(net), hdnDecimal.Value), Format(Double.Parse(totptshare), hdnDecimal.Value), Format(Double.Parse(totcrd), hdnDecimal.Value), Format(Double.Parse(totptshare), hdnDecimal.Value), Format(Double.Parse(totcrd), hdnDecimal.Value), IIf(bnerror = "", "Y", "N"), bnerror, bnid, Insslno, Refund, [Type], ip_no, VAlexcludeicd, rmsrk, ptype, admitdate, visitno, visitdate, doctorid)
 
                                 bncnt = bncnt + 1
-                                newgrs = 0 : newpat = 0 : totcrd = 0 : pspercent = 0
+                                newgrs = 0 : newpat = 0 : totcrd = 0 : totptshare = 0
                             End If
                         Next
                     End If
@@ -2109,7 +2109,7 @@ Partial Class Insurance_EClaimHome
                                                 Dptshare = Val(recBilInvoice.Rows(i2)("Ptpay"))
 
                                             End If
-                                            pspercent = pspercent + Dptshare
+                                            totptshare = totptshare + Dptshare
 
                                             If Dositem = "" Then
                                                 sb.AppendLine("Code not found for " & bnid & " In Activity " & recordcnt & "(" & ServDesc & ")")
@@ -2164,10 +2164,10 @@ Partial Class Insurance_EClaimHome
                                 End If
                                 ' Billing rows always use the normal column order, since they
                                 ' never appear in top-up mode.
-                                DtData.Rows.Add(Slnmodule, bncnt + 1, "BIL", billno, Format(DSBildetails.Rows(i)("BillDate"), "dd/MM/yyyy"), Pt, Ptname, Format(Double.Parse(net), hdnDecimal.Value), Format(Double.Parse(pspercent), hdnDecimal.Value), Format(Double.Parse(totcrd), hdnDecimal.Value), Format(Double.Parse(pspercent), hdnDecimal.Value), Format(Double.Parse(totcrd), hdnDecimal.Value), IIf(bnerror = "", "Y", "N"), bnerror, bnid, Insslno, Refund, [Type], ip_no, VAlexcludeicd, rmsrk, ptype, admitdate, visitno, visitdate, doctorid)
+                                DtData.Rows.Add(Slnmodule, bncnt + 1, "BIL", billno, Format(DSBildetails.Rows(i)("BillDate"), "dd/MM/yyyy"), Pt, Ptname, Format(Double.Parse(net), hdnDecimal.Value), Format(Double.Parse(totptshare), hdnDecimal.Value), Format(Double.Parse(totcrd), hdnDecimal.Value), Format(Double.Parse(totptshare), hdnDecimal.Value), Format(Double.Parse(totcrd), hdnDecimal.Value), IIf(bnerror = "", "Y", "N"), bnerror, bnid, Insslno, Refund, [Type], ip_no, VAlexcludeicd, rmsrk, ptype, admitdate, visitno, visitdate, doctorid)
 
                                 bncnt = bncnt + 1
-                                newgrs = 0 : newpat = 0 : totcrd = 0 : pspercent = 0
+                                newgrs = 0 : newpat = 0 : totcrd = 0 : totptshare = 0
                             End If
                         Next
 
@@ -2437,7 +2437,7 @@ Partial Class Insurance_EClaimHome
 
                                         End If
 
-                                        pspercent = pspercent + Dptshare
+                                        totptshare = totptshare + Dptshare
                                         If Dositem = "" Then
                                             sb.AppendLine("Code not found for " & bnid & " In Activity " & recordcnt & "(" & ServDesc & ")")
                                             If Not bnerror.Contains("F") Then
@@ -2498,12 +2498,12 @@ Partial Class Insurance_EClaimHome
                             End If
                             If ChkTop.Checked = False Then
                                 ' Same column layout and top-up swap as the IP rows.
-                                DtData.Rows.Add(Slnmodule, bncnt + 1, "PBL", billno, Format(DSPHdetails.Rows(i)("BillDate"), "dd/MM/yyyy"), Pt, Ptname, Format(Double.Parse(net), hdnDecimal.Value), Format(Double.Parse(pspercent), hdnDecimal.Value), Format(Double.Parse(totcrd), hdnDecimal.Value), Format(Double.Parse(pspercent), hdnDecimal.Value), Format(Double.Parse(totcrd), hdnDecimal.Value), IIf(bnerror = "", "Y", "N"), bnerror, bnid, Insslno, Refund, [Type], ip_no, VAlexcludeicd, rmsrk, ptype, admitdate, visitno, visitdate, doctorid)
+                                DtData.Rows.Add(Slnmodule, bncnt + 1, "PBL", billno, Format(DSPHdetails.Rows(i)("BillDate"), "dd/MM/yyyy"), Pt, Ptname, Format(Double.Parse(net), hdnDecimal.Value), Format(Double.Parse(totptshare), hdnDecimal.Value), Format(Double.Parse(totcrd), hdnDecimal.Value), Format(Double.Parse(totptshare), hdnDecimal.Value), Format(Double.Parse(totcrd), hdnDecimal.Value), IIf(bnerror = "", "Y", "N"), bnerror, bnid, Insslno, Refund, [Type], ip_no, VAlexcludeicd, rmsrk, ptype, admitdate, visitno, visitdate, doctorid)
                             Else
-                                DtData.Rows.Add(Slnmodule, bncnt + 1, "PBL", billno, Format(DSPHdetails.Rows(i)("BillDate"), "dd/MM/yyyy"), Pt, Ptname, Format(Double.Parse(net), hdnDecimal.Value), Format(Double.Parse(totcrd), hdnDecimal.Value), Format(Double.Parse(pspercent), hdnDecimal.Value), Format(Double.Parse(totcrd), hdnDecimal.Value), Format(Double.Parse(pspercent), hdnDecimal.Value), IIf(bnerror = "", "Y", "N"), bnerror, bnid, Insslno, Refund, [Type], ip_no, VAlexcludeicd, rmsrk, ptype, admitdate, visitno, visitdate, doctorid)
+                                DtData.Rows.Add(Slnmodule, bncnt + 1, "PBL", billno, Format(DSPHdetails.Rows(i)("BillDate"), "dd/MM/yyyy"), Pt, Ptname, Format(Double.Parse(net), hdnDecimal.Value), Format(Double.Parse(totcrd), hdnDecimal.Value), Format(Double.Parse(totptshare), hdnDecimal.Value), Format(Double.Parse(totcrd), hdnDecimal.Value), Format(Double.Parse(totptshare), hdnDecimal.Value), IIf(bnerror = "", "Y", "N"), bnerror, bnid, Insslno, Refund, [Type], ip_no, VAlexcludeicd, rmsrk, ptype, admitdate, visitno, visitdate, doctorid)
                             End If
                             bncnt = bncnt + 1
-                            newgrs = 0 : newpat = 0 : totcrd = 0 : pspercent = 0
+                            newgrs = 0 : newpat = 0 : totcrd = 0 : totptshare = 0
                         End If
 
                     Next
