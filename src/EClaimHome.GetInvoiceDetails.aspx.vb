@@ -774,8 +774,8 @@ Partial Class Insurance_EClaimHome
                                 Dim dedesc As String = IIf(IsDBNull(dsData.Tables("Data").Rows(j)("Servdesc")), "", dsData.Tables("Data").Rows(j)("Servdesc"))
                                 Dim Clinicianname As String = IIf(IsDBNull(dsData.Tables("Data").Rows(j)("Doc_Name")), "", dsData.Tables("Data").Rows(j)("Doc_Name"))
                                 Dim claimNum As String = IIf(IsDBNull(dsData.Tables("Data").Rows(j)("claimFormNo")), "", dsData.Tables("Data").Rows(j)("claimFormNo"))
-                                Dim DOcode As String = ""
-                                DOcode = IIf(IsDBNull(dsData.Tables("Data").Rows(j)("Labresult")), "", dsData.Tables("Data").Rows(j)("Labresult"))
+                                Dim Labresult1 As String = ""
+                                Labresult1 = IIf(IsDBNull(dsData.Tables("Data").Rows(j)("Labresult")), "", dsData.Tables("Data").Rows(j)("Labresult"))
                                 Dim eclaimtype As Integer
                                 If ModuleTyp1 = "PBL" Then
                                     eclaimtype = IIf(IsDBNull(dsData.Tables("Data").Rows(j)("Eclaimtype")), 5, dsData.Tables("Data").Rows(j)("Eclaimtype"))
@@ -1153,8 +1153,8 @@ Partial Class Insurance_EClaimHome
                                 Dim Clinicianname As String = IIf(IsDBNull(dsData.Tables("Data").Rows(j)("Doc_Name")), "", dsData.Tables("Data").Rows(j)("Doc_Name"))
                                 Dim dedesc As String = IIf(IsDBNull(dsData.Tables("Data").Rows(j)("Servdesc")), "", dsData.Tables("Data").Rows(j)("Servdesc"))
                                 Dim claimNum As String = IIf(IsDBNull(dsData.Tables("Data").Rows(j)("claimFormNo")), "", dsData.Tables("Data").Rows(j)("claimFormNo"))
-                                Dim DOcode As String = ""
-                                DOcode = IIf(IsDBNull(dsData.Tables("Data").Rows(j)("Labresult")), "", dsData.Tables("Data").Rows(j)("Labresult"))
+                                Dim Labresult1 As String = ""
+                                Labresult1 = IIf(IsDBNull(dsData.Tables("Data").Rows(j)("Labresult")), "", dsData.Tables("Data").Rows(j)("Labresult"))
                                 Dim Doc_concpt As String = IIf(IsDBNull(dsData.Tables("Data").Rows(j)("Doc_Concpt")), "", dsData.Tables("Data").Rows(j)("Doc_Concpt"))
                                 If itemCodeValue = opcConcode And ModuleTyp = "OPR" AndAlso Not Doc_concpt.Trim = "" Then
                                     ItemPrescptvalue = Doc_concpt
