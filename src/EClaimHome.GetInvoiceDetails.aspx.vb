@@ -61,7 +61,7 @@ Partial Class Insurance_EClaimHome
         Dim strvitals As String
         Dim errcnt As Integer
         Dim errorcnt As Integer
-        Dim strReason As String
+        Dim errbillno As String
         Dim tmp As String
         Dim errval As String
         Dim modeflag As String = ""
@@ -2273,20 +2273,20 @@ Partial Class Insurance_EClaimHome
                         line = lines(i).Split("#"c)
                         errval = line(0)
                         tmp = ""
-                        strReason = ""
+                        errbillno = ""
                         If line.Length > 1 Then
-                            strReason = line(1)
+                            errbillno = line(1)
                             tmp = line(2)
-                            hdnerrorlogbill.Value = hdnerrorlogbill.Value & strReason & ","
+                            hdnerrorlogbill.Value = hdnerrorlogbill.Value & errbillno & ","
                         Else
-                            strReason = ""
+                            errbillno = ""
                             tmp = ""
                         End If
                         errcnt = errcnt + 1
                         strvitals = strvitals + "<tr title='ItemClass' >"
                         strvitals = strvitals + "<td Style='text-align: left !important;width:2%' >" & errcnt & "</td>"
                         strvitals = strvitals + "<td Style='text-align: left !important;width:2%;' >" + tmp + "</td>"
-                        strvitals = strvitals + "<td Style='text-align: left !important;width:2%' >" + strReason + "</td>"
+                        strvitals = strvitals + "<td Style='text-align: left !important;width:2%' >" + errbillno + "</td>"
                         strvitals = strvitals + "<td Style='text-align: left !important;width:40%' >" + errval + "</td>"
 
                         strvitals = strvitals + "<td Style='text-align: left !important;width:10%' ></td>"
