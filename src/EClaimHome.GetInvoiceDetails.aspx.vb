@@ -2352,7 +2352,7 @@ Partial Class Insurance_EClaimHome
                 chkPharmacy.Enabled = False
                 GenerateSubRefNo()
             End If
-            Dim bidx As String, pattype As Object, dsTPA As DataTable
+            Dim bidx As String, pattype As Object, dtAttach As DataTable
             For l = 0 To Me.dgEclaim.Items.Count - 1
                 Dim chkSelect1 As CheckBox
                 Dim ptresult As HtmlControls.HtmlTextArea = CType(dgEclaim.Items(l).FindControl("txtremarks"), HtmlControls.HtmlTextArea)
@@ -2370,11 +2370,11 @@ Partial Class Insurance_EClaimHome
                 ElseIf ChkTop.Checked = False Then
                     billmodename = ""
                 End If
-                dsTPA = New DataTable
-                dsTPA = bpl.GetAttachment(bidx, billmodename, modl)
-                CType(dgEclaim.Items(l).FindControl("lblfilename"), HtmlControls.HtmlInputText).Value = IIf(IsDBNull(dsTPA.Rows(0)(0).ToString), "", dsTPA.Rows(0)(0).ToString)
-                CType(dgEclaim.Items(l).FindControl("hdnfiledata"), HtmlControls.HtmlInputHidden).Value = IIf(IsDBNull(dsTPA.Rows(0)(0).ToString), "", dsTPA.Rows(0)(0).ToString)
-                CType(dgEclaim.Items(l).FindControl("lblfilename"), HtmlControls.HtmlInputText).Attributes.Item("title") = IIf(IsDBNull(dsTPA.Rows(0)(0).ToString), "", dsTPA.Rows(0)(0).ToString)
+                dtAttach = New DataTable
+                dtAttach = bpl.GetAttachment(bidx, billmodename, modl)
+                CType(dgEclaim.Items(l).FindControl("lblfilename"), HtmlControls.HtmlInputText).Value = IIf(IsDBNull(dtAttach.Rows(0)(0).ToString), "", dtAttach.Rows(0)(0).ToString)
+                CType(dgEclaim.Items(l).FindControl("hdnfiledata"), HtmlControls.HtmlInputHidden).Value = IIf(IsDBNull(dtAttach.Rows(0)(0).ToString), "", dtAttach.Rows(0)(0).ToString)
+                CType(dgEclaim.Items(l).FindControl("lblfilename"), HtmlControls.HtmlInputText).Attributes.Item("title") = IIf(IsDBNull(dtAttach.Rows(0)(0).ToString), "", dtAttach.Rows(0)(0).ToString)
                 pattype = IIf(IsDBNull(CType(dgEclaim.Items(l).FindControl("hdnpattype"), HtmlControls.HtmlInputHidden).Value), "", CType(dgEclaim.Items(l).FindControl("hdnpattype"), HtmlControls.HtmlInputHidden).Value)
                 If pattype = "Vi" Then
                     CType(dgEclaim.Items(l).FindControl("imgPattype"), System.Web.UI.WebControls.Image).ImageUrl = "../Img/vip.png"
