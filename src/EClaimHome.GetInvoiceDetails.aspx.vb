@@ -2355,12 +2355,12 @@ Partial Class Insurance_EClaimHome
             Dim bidx As String, pattype As Object, dtAttach As DataTable
             For l = 0 To Me.dgEclaim.Items.Count - 1
                 Dim chkSelect1 As CheckBox
-                Dim ptresult As HtmlControls.HtmlTextArea = CType(dgEclaim.Items(l).FindControl("txtremarks"), HtmlControls.HtmlTextArea)
+                Dim Remarkstext As HtmlControls.HtmlTextArea = CType(dgEclaim.Items(l).FindControl("txtremarks"), HtmlControls.HtmlTextArea)
                 chkSelect1 = CType(dgEclaim.Items(l).FindControl("chkSelect"), CheckBox)
                 If chkSelect1.Checked = False Then
-                    ptresult.Attributes("disabled") = ""
+                    Remarkstext.Attributes("disabled") = ""
                 Else
-                    ptresult.Attributes("disabled") = "disabled"
+                    Remarkstext.Attributes("disabled") = "disabled"
                 End If
                 bidx = CType(dgEclaim.Items(l).FindControl("hdnbillno"), HtmlControls.HtmlInputHidden).Value
                 Dim modl As String = CType(dgEclaim.Items(l).FindControl("hdnModule"), HtmlControls.HtmlInputHidden).Value
