@@ -38,7 +38,7 @@ Partial Class Insurance_EClaimHome
         Dim l As Integer
         Dim i As Integer
         Dim value As String()
-        Dim filename As String()
+        Dim arrnetwork As String()
         Dim seg As String
         Dim tpacode As String
         Dim nwTpaCode As String
@@ -140,8 +140,8 @@ Partial Class Insurance_EClaimHome
             '''''''' PART INCLUDE 
             If value.Length > 0 Then
                 For i = 0 To value.Length - 1
-                    filename = Split(value(i), "#")
-                    Stextn = Stextn & IIf(Not Stextn = "", ",", "") & "" & filename(0) & ""
+                    arrnetwork = Split(value(i), "#")
+                    Stextn = Stextn & IIf(Not Stextn = "", ",", "") & "" & arrnetwork(0) & ""
                     Mtextn = hdn_Incode.Value
                 Next
             End If
@@ -187,13 +187,13 @@ Partial Class Insurance_EClaimHome
         If chkNetwork.Checked Then
             If value.Length > 0 Then
                 For i = 0 To value.Length - 1
-                    filename = Split(value(i), "#")
-                    If filename.Length = 3 Then
-                        nwTpaCode = filename(0)
-                        InCode = filename(1)
-                        PoCode = filename(2)
+                    arrnetwork = Split(value(i), "#")
+                    If arrnetwork.Length = 3 Then
+                        nwTpaCode = arrnetwork(0)
+                        InCode = arrnetwork(1)
+                        PoCode = arrnetwork(2)
                     Else
-                        tpacode = filename(0)
+                        tpacode = arrnetwork(0)
                     End If
                     If InCode = "" Then
                         strnetwrkerr.AppendLine("Payer Id Not Found For " & PoCode)
@@ -224,13 +224,13 @@ Partial Class Insurance_EClaimHome
         If chkNetwork.Checked = False And rdobtnInclude.Checked Then
             If value.Length > 0 Then
                 For i = 0 To value.Length - 1
-                    filename = Split(value(i), "#")
-                    If filename.Length = 3 Then
-                        tpacode = filename(0)
-                        InCode = filename(1)
-                        PoCode = filename(2)
+                    arrnetwork = Split(value(i), "#")
+                    If arrnetwork.Length = 3 Then
+                        tpacode = arrnetwork(0)
+                        InCode = arrnetwork(1)
+                        PoCode = arrnetwork(2)
                     Else
-                        tpacode = filename(0)
+                        tpacode = arrnetwork(0)
                     End If
                     If InCode = "" Then
                         strnetwrkerr.AppendLine("Payer Id Not Found For " & PoCode)
