@@ -571,7 +571,7 @@ Partial Class Insurance_EClaimHome
                 End If
             End If
 
-            Dim BillNo As Integer = 0
+            Dim bncnt As Integer = 0
             Dim flag1 As Boolean = False
             Dim admitdate As String = ""
             Dim vitalVisitNo As String = ""
@@ -874,11 +874,11 @@ Partial Class Insurance_EClaimHome
                             errorcnt = errorcnt + 1
                         End If
                         If Not ChkTop.Checked Then
-                            dt.Rows.Add(Moduleslno, BillNo + 1, "IPC", Moduleslno1, Format(dtIpc.Rows(Z).Item("BillDate"), "dd/MM/yyyy"), Moduleslno3, Pname, Format(Double.Parse(grosss), hdnDecimal.Value), Format(Double.Parse(patientpay), hdnDecimal.Value), Format(Double.Parse(balance), hdnDecimal.Value), Format(Double.Parse(patientpay), hdnDecimal.Value), Format(Double.Parse(balance), hdnDecimal.Value), IIf(strModuleError = "", "Y", "N"), strModuleError, modid, Insslno, refundval, utype, vipval, eicdcode, hremark, ptype, admitdate, vitalVisitNo, vitalvisitDate, scode)
+                            dt.Rows.Add(Moduleslno, bncnt + 1, "IPC", Moduleslno1, Format(dtIpc.Rows(Z).Item("BillDate"), "dd/MM/yyyy"), Moduleslno3, Pname, Format(Double.Parse(grosss), hdnDecimal.Value), Format(Double.Parse(patientpay), hdnDecimal.Value), Format(Double.Parse(balance), hdnDecimal.Value), Format(Double.Parse(patientpay), hdnDecimal.Value), Format(Double.Parse(balance), hdnDecimal.Value), IIf(strModuleError = "", "Y", "N"), strModuleError, modid, Insslno, refundval, utype, vipval, eicdcode, hremark, ptype, admitdate, vitalVisitNo, vitalvisitDate, scode)
                         Else
-                            dt.Rows.Add(Moduleslno, BillNo + 1, "IPC", Moduleslno1, Format(dtIpc.Rows(Z).Item("BillDate"), "dd/MM/yyyy"), Moduleslno3, Pname, Format(Double.Parse(grosss), hdnDecimal.Value), Format(Double.Parse(balance), hdnDecimal.Value), Format(Double.Parse(patientpay), hdnDecimal.Value), Format(Double.Parse(balance), hdnDecimal.Value), Format(Double.Parse(patientpay), hdnDecimal.Value), IIf(strModuleError = "", "Y", "N"), strModuleError, modid, Insslno, refundval, utype, vipval, eicdcode, hremark, ptype, admitdate, vitalVisitNo, vitalvisitDate, scode)
+                            dt.Rows.Add(Moduleslno, bncnt + 1, "IPC", Moduleslno1, Format(dtIpc.Rows(Z).Item("BillDate"), "dd/MM/yyyy"), Moduleslno3, Pname, Format(Double.Parse(grosss), hdnDecimal.Value), Format(Double.Parse(balance), hdnDecimal.Value), Format(Double.Parse(patientpay), hdnDecimal.Value), Format(Double.Parse(balance), hdnDecimal.Value), Format(Double.Parse(patientpay), hdnDecimal.Value), IIf(strModuleError = "", "Y", "N"), strModuleError, modid, Insslno, refundval, utype, vipval, eicdcode, hremark, ptype, admitdate, vitalVisitNo, vitalvisitDate, scode)
                         End If
-                        BillNo = BillNo + 1
+                        bncnt = bncnt + 1
                         gross = 0
                         grossbalance = 0
                         balance = 0
@@ -1255,12 +1255,12 @@ Partial Class Insurance_EClaimHome
                             errorcnt = errorcnt + 1
                         End If
                         If Not ChkTop.Checked Then
-                            dt.Rows.Add(Moduleslno, BillNo + 1, "OPC", Moduleslno1, Format(dtOPC.Rows(Z).Item("BillDate"), "dd/MM/yyyy"), Moduleslno3, Pname, Format(Double.Parse(grosss), hdnDecimal.Value), Format(Double.Parse(patientpay), hdnDecimal.Value), Format(Double.Parse(balance), hdnDecimal.Value), Format(Double.Parse(patientpay), hdnDecimal.Value), Format(Double.Parse(balance), hdnDecimal.Value), IIf(strModuleError = "", "Y", "N"), strModuleError, modid, Insslno, refundval, utype, vsc, eicdcode, hremark, ptype, admitdate, vitalVisitNo, vitalvisitDate, scode)
+                            dt.Rows.Add(Moduleslno, bncnt + 1, "OPC", Moduleslno1, Format(dtOPC.Rows(Z).Item("BillDate"), "dd/MM/yyyy"), Moduleslno3, Pname, Format(Double.Parse(grosss), hdnDecimal.Value), Format(Double.Parse(patientpay), hdnDecimal.Value), Format(Double.Parse(balance), hdnDecimal.Value), Format(Double.Parse(patientpay), hdnDecimal.Value), Format(Double.Parse(balance), hdnDecimal.Value), IIf(strModuleError = "", "Y", "N"), strModuleError, modid, Insslno, refundval, utype, vsc, eicdcode, hremark, ptype, admitdate, vitalVisitNo, vitalvisitDate, scode)
                         Else
-                            dt.Rows.Add(Moduleslno, BillNo + 1, "OPC", Moduleslno1, Format(dtOPC.Rows(Z).Item("BillDate"), "dd/MM/yyyy"), Moduleslno3, Pname, Format(Double.Parse(grosss), hdnDecimal.Value), Format(Double.Parse(balance), hdnDecimal.Value), Format(Double.Parse(patientpay), hdnDecimal.Value), Format(Double.Parse(balance), hdnDecimal.Value), Format(Double.Parse(patientpay), hdnDecimal.Value), IIf(strModuleError = "", "Y", "N"), strModuleError, modid, Insslno, refundval, utype, vsc, eicdcode, hremark, ptype, admitdate, vitalVisitNo, vitalvisitDate, scode)
+                            dt.Rows.Add(Moduleslno, bncnt + 1, "OPC", Moduleslno1, Format(dtOPC.Rows(Z).Item("BillDate"), "dd/MM/yyyy"), Moduleslno3, Pname, Format(Double.Parse(grosss), hdnDecimal.Value), Format(Double.Parse(balance), hdnDecimal.Value), Format(Double.Parse(patientpay), hdnDecimal.Value), Format(Double.Parse(balance), hdnDecimal.Value), Format(Double.Parse(patientpay), hdnDecimal.Value), IIf(strModuleError = "", "Y", "N"), strModuleError, modid, Insslno, refundval, utype, vsc, eicdcode, hremark, ptype, admitdate, vitalVisitNo, vitalvisitDate, scode)
                         End If
 
-                        BillNo = BillNo + 1
+                        bncnt = bncnt + 1
                         gross = 0
                         grossbalance = 0
                         balance = 0
@@ -1584,8 +1584,8 @@ Partial Class Insurance_EClaimHome
                             If Not strModuleError = "" Then
                                 errorcnt = errorcnt + 1
                             End If
-                            dt.Rows.Add(Moduleslno, BillNo + 1, "OPR", Moduleslno1, Format(dtOPR.Rows(Z).Item("BillDate"), "dd/MM/yyyy"), Moduleslno3, Pname, Format(Double.Parse(grosss), hdnDecimal.Value), Format(Double.Parse(patientpay), hdnDecimal.Value), Format(Double.Parse(balance), hdnDecimal.Value), Format(Double.Parse(patientpay), hdnDecimal.Value), Format(Double.Parse(balance), hdnDecimal.Value), IIf(strModuleError = "", "Y", "N"), strModuleError, modid, Insslno, refundval, utype, vsc, eicdcode, hremark, ptype, admitdate, vitalVisitNo, vitalvisitDate, scode)
-                            BillNo = BillNo + 1
+                            dt.Rows.Add(Moduleslno, bncnt + 1, "OPR", Moduleslno1, Format(dtOPR.Rows(Z).Item("BillDate"), "dd/MM/yyyy"), Moduleslno3, Pname, Format(Double.Parse(grosss), hdnDecimal.Value), Format(Double.Parse(patientpay), hdnDecimal.Value), Format(Double.Parse(balance), hdnDecimal.Value), Format(Double.Parse(patientpay), hdnDecimal.Value), Format(Double.Parse(balance), hdnDecimal.Value), IIf(strModuleError = "", "Y", "N"), strModuleError, modid, Insslno, refundval, utype, vsc, eicdcode, hremark, ptype, admitdate, vitalVisitNo, vitalvisitDate, scode)
+                            bncnt = bncnt + 1
                             gross = 0
                             grossbalance = 0
                             balance = 0
@@ -1913,8 +1913,8 @@ Partial Class Insurance_EClaimHome
                             If Not strModuleError = "" Then
                                 errorcnt = errorcnt + 1
                             End If
-                            dt.Rows.Add(Moduleslno, BillNo + 1, "BIL", Moduleslno1, Format(dtBil.Rows(Z).Item("BillDate"), "dd/MM/yyyy"), Moduleslno3, Pname, Format(Double.Parse(grosss), hdnDecimal.Value), Format(Double.Parse(patientpay), hdnDecimal.Value), Format(Double.Parse(balance), hdnDecimal.Value), Format(Double.Parse(patientpay), hdnDecimal.Value), Format(Double.Parse(balance), hdnDecimal.Value), IIf(strModuleError = "", "Y", "N"), strModuleError, modid, Insslno, refundval, utype, vsc, eicdcode, hremark, ptype, admitdate, vitalVisitNo, vitalvisitDate, scode)
-                            BillNo = BillNo + 1
+                            dt.Rows.Add(Moduleslno, bncnt + 1, "BIL", Moduleslno1, Format(dtBil.Rows(Z).Item("BillDate"), "dd/MM/yyyy"), Moduleslno3, Pname, Format(Double.Parse(grosss), hdnDecimal.Value), Format(Double.Parse(patientpay), hdnDecimal.Value), Format(Double.Parse(balance), hdnDecimal.Value), Format(Double.Parse(patientpay), hdnDecimal.Value), Format(Double.Parse(balance), hdnDecimal.Value), IIf(strModuleError = "", "Y", "N"), strModuleError, modid, Insslno, refundval, utype, vsc, eicdcode, hremark, ptype, admitdate, vitalVisitNo, vitalvisitDate, scode)
+                            bncnt = bncnt + 1
                             gross = 0
                             grossbalance = 0
                             balance = 0
@@ -2250,12 +2250,12 @@ Partial Class Insurance_EClaimHome
                             errorcnt = errorcnt + 1
                         End If
                         If Not ChkTop.Checked Then
-                            dt.Rows.Add(Moduleslno, BillNo + 1, "PBL", Moduleslno1, Format(dtPbl.Rows(Z).Item("BillDate"), "dd/MM/yyyy"), Moduleslno3, Pname, Format(Double.Parse(grosss), hdnDecimal.Value), Format(Double.Parse(patientpay), hdnDecimal.Value), Format(Double.Parse(balance), hdnDecimal.Value), Format(Double.Parse(patientpay), hdnDecimal.Value), Format(Double.Parse(balance), hdnDecimal.Value), IIf(strModuleError = "", "Y", "N"), strModuleError, modid, Insslno, refundval, utype, vsc, eicdcode, hremark, ptype, admitdate, vitalVisitNo, vitalvisitDate, scode)
+                            dt.Rows.Add(Moduleslno, bncnt + 1, "PBL", Moduleslno1, Format(dtPbl.Rows(Z).Item("BillDate"), "dd/MM/yyyy"), Moduleslno3, Pname, Format(Double.Parse(grosss), hdnDecimal.Value), Format(Double.Parse(patientpay), hdnDecimal.Value), Format(Double.Parse(balance), hdnDecimal.Value), Format(Double.Parse(patientpay), hdnDecimal.Value), Format(Double.Parse(balance), hdnDecimal.Value), IIf(strModuleError = "", "Y", "N"), strModuleError, modid, Insslno, refundval, utype, vsc, eicdcode, hremark, ptype, admitdate, vitalVisitNo, vitalvisitDate, scode)
                         Else
-                            dt.Rows.Add(Moduleslno, BillNo + 1, "PBL", Moduleslno1, Format(dtPbl.Rows(Z).Item("BillDate"), "dd/MM/yyyy"), Moduleslno3, Pname, Format(Double.Parse(grosss), hdnDecimal.Value), Format(Double.Parse(balance), hdnDecimal.Value), Format(Double.Parse(patientpay), hdnDecimal.Value), Format(Double.Parse(balance), hdnDecimal.Value), Format(Double.Parse(patientpay), hdnDecimal.Value), IIf(strModuleError = "", "Y", "N"), strModuleError, modid, Insslno, refundval, utype, vsc, eicdcode, hremark, ptype, admitdate, vitalVisitNo, vitalvisitDate, scode)
+                            dt.Rows.Add(Moduleslno, bncnt + 1, "PBL", Moduleslno1, Format(dtPbl.Rows(Z).Item("BillDate"), "dd/MM/yyyy"), Moduleslno3, Pname, Format(Double.Parse(grosss), hdnDecimal.Value), Format(Double.Parse(balance), hdnDecimal.Value), Format(Double.Parse(patientpay), hdnDecimal.Value), Format(Double.Parse(balance), hdnDecimal.Value), Format(Double.Parse(patientpay), hdnDecimal.Value), IIf(strModuleError = "", "Y", "N"), strModuleError, modid, Insslno, refundval, utype, vsc, eicdcode, hremark, ptype, admitdate, vitalVisitNo, vitalvisitDate, scode)
                         End If
 
-                        BillNo = BillNo + 1
+                        bncnt = bncnt + 1
                         gross = 0
                         grossbalance = 0
                         balance = 0
