@@ -31,7 +31,7 @@ Partial Class Insurance_EClaimHome
         Dim dtIpc As DataTable
         Dim dtOPR As DataTable
         Dim dtOPRDetl As DataTable
-        Dim empLst As Cylaza.Mediware.CAS.Core.EClaimGetinvoiceDto
+        Dim objdto As Cylaza.Mediware.CAS.Core.EClaimGetinvoiceDto
         Dim z As Integer
         Dim j As Integer
         Dim k As Integer
@@ -249,50 +249,50 @@ Partial Class Insurance_EClaimHome
         dsInv = New DataSet
         errorcnt = 0
 
-        empLst = New Cylaza.Mediware.CAS.Core.EClaimGetinvoiceDto
+        objdto = New Cylaza.Mediware.CAS.Core.EClaimGetinvoiceDto
 
         If ChkTop.Checked Then
-            empLst.ChkTop = True
+            objdto.ChkTop = True
         Else
-            empLst.ChkTop = False
+            objdto.ChkTop = False
         End If
         If chkIncPendBills.Checked Then
-            empLst.Chkpendbills = True
+            objdto.Chkpendbills = True
         Else
-            empLst.Chkpendbills = False
+            objdto.Chkpendbills = False
         End If
         If chkNetwork.Checked Then
-            empLst.ChkNetwork = True
+            objdto.ChkNetwork = True
         Else
-            empLst.ChkNetwork = False
+            objdto.ChkNetwork = False
         End If
         If rdobtnInclude.Checked Then
-            empLst.ChkInclude = True
+            objdto.ChkInclude = True
         Else
-            empLst.ChkInclude = False
+            objdto.ChkInclude = False
         End If
         If rdobtnExclude.Checked Then
-            empLst.ChkExclude = True
+            objdto.ChkExclude = True
         Else
-            empLst.ChkExclude = False
+            objdto.ChkExclude = False
         End If
         If chkPharmacy.Checked Then
-            empLst.ChkPharm = True
+            objdto.ChkPharm = True
         Else
-            empLst.ChkPharm = False
+            objdto.ChkPharm = False
         End If
 
-        empLst.subrefno = txtSubRefNo.Value
+        objdto.subrefno = txtSubRefNo.Value
 
-        empLst.Ttextn = Ttextn
-        empLst.sSelected = pocond
-        empLst.TPAval = hidTPACode.Value
-        empLst.Insval = HidInsCode.Value
-        empLst.Fdate = Fdte
-        empLst.Tdate = Tdte
-        empLst.SplitVal = hidSplit.Value
-        empLst.MHCode = Trim(Session("HoCode"))
-        empLst.Hospmulti = hdnhosMulti.Value
+        objdto.Ttextn = Ttextn
+        objdto.sSelected = pocond
+        objdto.TPAval = hidTPACode.Value
+        objdto.Insval = HidInsCode.Value
+        objdto.Fdate = Fdte
+        objdto.Tdate = Tdte
+        objdto.SplitVal = hidSplit.Value
+        objdto.MHCode = Trim(Session("HoCode"))
+        objdto.Hospmulti = hdnhosMulti.Value
 
         multi = ConfigurationManager.AppSettings("Multi")
         If IsNothing(multi) Then
@@ -301,7 +301,7 @@ Partial Class Insurance_EClaimHome
 
         If chkPharmOnly.Checked = False Or hidSplit.Value = "N" Then
             If chkIP.Checked Then
-                dtIpc = bpl.GetInvoiceIPdetails(empLst)
+                dtIpc = bpl.GetInvoiceIPdetails(objdto)
                 SaveTextToFile("IP Bills Query Exection start. Method: GetInvoiceIPdetails", "", "")
                 ssql = "Select 'O' Type,Ipadmiss.Ip_No,Disbillmast.Dmc_Slno Slno,Dm_No BillNo,Disbillmast.Dmc_Cacr BillMode,(Nvl(Dmn_Netamt,0)+(nvl(DMN_SALESTAXCH,0)+nvl(DMN_SALESTAXCR,0))) Net, " + _
                 "Nvl(Dmn_Ptpayable,0) Ptpay,Nvl(Dmn_Credit,0) Credit,Disbillmast.Pt_No,Ipadmiss.Ipd_Date StartDate,Ipadmiss.Ipd_Disc EndDate, " + _
@@ -312,7 +312,7 @@ Partial Class Insurance_EClaimHome
                 "And Patinsurance.Po_Code = Policymaster.Po_Code "
 
                 If hdnhosMulti.Value = "Y" Then
-                    ssql = ssql & "And Disbillmast.MH_Code='" & empLst.MHCode.Replace("'", "''") & "'"
+                    ssql = ssql & "And Disbillmast.MH_Code='" & objdto.MHCode.Replace("'", "''") & "'"
                 End If
                 If ChkTop.Checked Then
                     ssql = ssql & "And Disbillmast.dmc_copayded_insslno = Patinsurance.Ins_Slno "
@@ -467,7 +467,7 @@ Partial Class Insurance_EClaimHome
                 End If
                 ssqloppart = ssqloppart & "AND NVL(OPBILLMAST.OPC_AUDIT,'N')= 'Y' "
 
-                dtOPC = bpl.GetInvoiceOPbilldetails(empLst)
+                dtOPC = bpl.GetInvoiceOPbilldetails(objdto)
                 SaveTextToFile("OP Bills Query Exection . Method: GetInvoiceOPbillDetails", "", "")
                 dsOpFullDetl = bpl.GetInvoiceDetails("OP", ssqlop + ssqloppart, "", "", "")
                 SaveTextToFile("OP Bills Query Exection . Method: GetInvoiceDetails", "", "")
@@ -475,18 +475,18 @@ Partial Class Insurance_EClaimHome
             End If
 
             If ((chkBilling.Checked = True) AndAlso (ChkTop.Checked = False)) Then
-                dtBil = bpl.GetInvoiceBILdetails(empLst)
+                dtBil = bpl.GetInvoiceBILdetails(objdto)
                 SaveTextToFile("BIL Bills Query Exection . Method: GetInvoiceBILDetails", "", "")
             End If
 
             If ((chkOPR.Checked = True) AndAlso (ChkTop.Checked = False)) Then
-                dtOPR = bpl.GetInvoiceOPRdetails(empLst)
+                dtOPR = bpl.GetInvoiceOPRdetails(objdto)
                 SaveTextToFile("OPR Bills Query Exection . Method: GetInvoiceOPRDetails", "", "")
             End If
 
         End If
         If chkPharmOnly.Checked = True Or hidSplit.Value = "N" Then
-            dtPbl = bpl.GetInvoicePBLdetails(empLst)
+            dtPbl = bpl.GetInvoicePBLdetails(objdto)
             SaveTextToFile("PBL Bills Query Exection . Method: GetInvoicePBLDetails", "", "")
         End If
         dt = New DataTable
