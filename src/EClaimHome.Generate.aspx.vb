@@ -47,16 +47,16 @@ Partial Public Class Insurance_EClaimHome
         Dim status As Integer
         Dim dtOverCharge As DataTable
         Dim cc As Integer
-        Dim Refno As String
-        Dim subrefno As String
+        Dim strFromDate As String
+        Dim strToDate As String
         Dim ceedfile As String
         Dim Incs As String = ""
         gen = New GenFunction
         dtOverCharge = New DataTable
         divSelForm.Style.Item("display") = "block"
         objEbi = New EClaimBLL
-        Refno = txtFrom.Value
-        subrefno = txtTo.Value
+        strFromDate = txtFrom.Value
+        strToDate = txtTo.Value
         If txtFrom.Value = "" Then
             RunScript("ShowError('Warning','Enter from date');", True)
             txtFrom.Focus()
@@ -90,15 +90,15 @@ Partial Public Class Insurance_EClaimHome
         If rdobtnInclude.Checked = True Then
             Incs = "T"
         End If
-        If Refno <> "" Then
-            valid = gen.ConvertToDate(Refno, Fdte, "dd/MM/yyyy")
+        If strFromDate <> "" Then
+            valid = gen.ConvertToDate(strFromDate, Fdte, "dd/MM/yyyy")
             If valid = False Then
                 gen.RunScript(Me, "ShowError('Warning','Invalid from date');", False)
                 Exit Sub
             End If
         End If
-        If subrefno <> "" Then
-            valid = gen.ConvertToDate(subrefno, Tdte, "dd/MM/yyyy")
+        If strToDate <> "" Then
+            valid = gen.ConvertToDate(strToDate, Tdte, "dd/MM/yyyy")
             If valid = False Then
                 gen.RunScript(Me, "ShowError('Warning','Invalid to date');", False)
                 Exit Sub
