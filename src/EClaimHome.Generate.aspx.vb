@@ -42,8 +42,8 @@ Partial Public Class Insurance_EClaimHome
         Dim decsplitamt As Double
         Dim decbillamt As Double
         Dim objEbi As EClaimBLL
-        Dim strclinid As String
-        Dim refSubno As String
+        Dim strmoduleslno As String
+        Dim strmodule As String
         Dim status As Integer
         Dim dtOverCharge As DataTable
         Dim cc As Integer
@@ -176,8 +176,8 @@ Partial Public Class Insurance_EClaimHome
             For i = 0 To dgEclaim.Items.Count - 1
                 sts = CType(dgEclaim.Items(i).FindControl("chkSelect"), CheckBox).Checked
                 Remarkstext = CType(dgEclaim.Items(i).FindControl("txtremarks"), HtmlControls.HtmlTextArea)
-                refSubno = IIf(IsDBNull(dgEclaim.Items(i).Cells(1).Text), "", dgEclaim.Items(i).Cells(1).Text)
-                strclinid = IIf(IsDBNull(dgEclaim.Items(i).Cells(12).Text), "", dgEclaim.Items(i).Cells(12).Text)
+                strmodule = IIf(IsDBNull(dgEclaim.Items(i).Cells(1).Text), "", dgEclaim.Items(i).Cells(1).Text)
+                strmoduleslno = IIf(IsDBNull(dgEclaim.Items(i).Cells(12).Text), "", dgEclaim.Items(i).Cells(12).Text)
                 decsplitamt = CDbl(IIf(IsDBNull(dgEclaim.Items(i).Cells(6).Text), "", dgEclaim.Items(i).Cells(6).Text))
                 decinsamt = CDbl(IIf(IsDBNull(dgEclaim.Items(i).Cells(7).Text), "", dgEclaim.Items(i).Cells(7).Text))
                 decbillamt = CDbl(IIf(IsDBNull(dgEclaim.Items(i).Cells(8).Text), "", dgEclaim.Items(i).Cells(8).Text))
@@ -195,9 +195,9 @@ Partial Public Class Insurance_EClaimHome
                         SaveTextToFile("Download file end from ftp", "", "")
                     End If
                     SaveTextToFile(" File " & i + 1 & " Filename : " & Filedatapath, "", "")
-                    GenerateXmlFile(refSubno, strclinid, Writer, decsplitamt, decbillamt, decinsamt, dtOverCharge, Incs, Filedatapath)
+                    GenerateXmlFile(strmodule, strmoduleslno, Writer, decsplitamt, decbillamt, decinsamt, dtOverCharge, Incs, Filedatapath)
                 Else
-                    objEbi.updateremarks(refSubno, strclinid, Remarkstext.Value)
+                    objEbi.updateremarks(strmodule, strmoduleslno, Remarkstext.Value)
                 End If
                 If errflg = False Then
                     Writer.Flush()
