@@ -38,9 +38,9 @@ Partial Public Class Insurance_EClaimHome
         Dim sts As Boolean
         Dim downloadsts As Boolean
         Dim strbilltype As String
-        Dim decinsamt As Double
-        Dim decsplitamt As Double
-        Dim decbillamt As Double
+        Dim decptpayamt As Double
+        Dim decgrossamt As Double
+        Dim deccreditamt As Double
         Dim objEbi As EClaimBLL
         Dim strmoduleslno As String
         Dim strmodule As String
@@ -178,9 +178,9 @@ Partial Public Class Insurance_EClaimHome
                 Remarkstext = CType(dgEclaim.Items(i).FindControl("txtremarks"), HtmlControls.HtmlTextArea)
                 strmodule = IIf(IsDBNull(dgEclaim.Items(i).Cells(1).Text), "", dgEclaim.Items(i).Cells(1).Text)
                 strmoduleslno = IIf(IsDBNull(dgEclaim.Items(i).Cells(12).Text), "", dgEclaim.Items(i).Cells(12).Text)
-                decsplitamt = CDbl(IIf(IsDBNull(dgEclaim.Items(i).Cells(6).Text), "", dgEclaim.Items(i).Cells(6).Text))
-                decinsamt = CDbl(IIf(IsDBNull(dgEclaim.Items(i).Cells(7).Text), "", dgEclaim.Items(i).Cells(7).Text))
-                decbillamt = CDbl(IIf(IsDBNull(dgEclaim.Items(i).Cells(8).Text), "", dgEclaim.Items(i).Cells(8).Text))
+                decgrossamt = CDbl(IIf(IsDBNull(dgEclaim.Items(i).Cells(6).Text), "", dgEclaim.Items(i).Cells(6).Text))
+                decptpayamt = CDbl(IIf(IsDBNull(dgEclaim.Items(i).Cells(7).Text), "", dgEclaim.Items(i).Cells(7).Text))
+                deccreditamt = CDbl(IIf(IsDBNull(dgEclaim.Items(i).Cells(8).Text), "", dgEclaim.Items(i).Cells(8).Text))
                 Filedatapath = Trim(CType(dgEclaim.Items(i).FindControl("hdnfiledata"), HtmlInputHidden).Value)
                 If sts = True Then
                     intCount = intCount + 1
@@ -195,7 +195,7 @@ Partial Public Class Insurance_EClaimHome
                         SaveTextToFile("Download file end from ftp", "", "")
                     End If
                     SaveTextToFile(" File " & i + 1 & " Filename : " & Filedatapath, "", "")
-                    GenerateXmlFile(strmodule, strmoduleslno, Writer, decsplitamt, decbillamt, decinsamt, dtOverCharge, Incs, Filedatapath)
+                    GenerateXmlFile(strmodule, strmoduleslno, Writer, decgrossamt, deccreditamt, decptpayamt, dtOverCharge, Incs, Filedatapath)
                 Else
                     objEbi.updateremarks(strmodule, strmoduleslno, Remarkstext.Value)
                 End If
