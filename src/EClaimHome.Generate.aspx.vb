@@ -31,7 +31,7 @@ Partial Public Class Insurance_EClaimHome
         Dim valid As Boolean
         Dim chkbox As CheckBox
         Dim Filename As String
-        Dim Transeriface As Integer
+        Dim Uploadresult As Integer
         Dim Filedatapath As String
         Dim Remarkstext As HtmlControls.HtmlTextArea
         Dim strstatus As String
@@ -575,7 +575,7 @@ Partial Public Class Insurance_EClaimHome
                     Exit Sub
                 End If
                 Dim xmlContentsToAttach As Byte() = File.ReadAllBytes(filepath)
-                Transeriface = Transervice.UploadTransaction(dhalogin, dhapassword, xmlContentsToAttach, Filename, ConentType, ResponseVal)
+                Uploadresult = Transervice.UploadTransaction(dhalogin, dhapassword, xmlContentsToAttach, Filename, ConentType, ResponseVal)
                 Dim ftplogpath As String = System.Web.HttpContext.Current.Server.MapPath("~") & "/DHALog/" & txtFile.Value.Trim() & ".txt"
                 If ConentType <> "" Then
                     SaveTextToFile("File Upload Failed....UpError :  " & ConentType, ftplogpath, "")
@@ -583,7 +583,7 @@ Partial Public Class Insurance_EClaimHome
                         Dim strResponse As String = System.Text.Encoding.ASCII.GetString(ResponseVal)
                         SaveTextToFile("Error Report :  " & strResponse, ftplogpath, "")
                     End If
-                    If Transeriface <> 0 Then '0 = Success Code
+                    If Uploadresult <> 0 Then '0 = Success Code
                         Dim FInfo As New IO.FileInfo(ftplogpath)
                         If FInfo.Exists Then
                             ftplogpath = "../DHALog/" & txtFile.Value.Trim() & ".txt"
@@ -595,9 +595,9 @@ Partial Public Class Insurance_EClaimHome
                     SaveTextToFile("UpError :  " & ConentType, ftplogpath, "")
                 End If
             ElseIf product = "Y" Then
-                Transeriface = 0
+                Uploadresult = 0
             End If
-            If Transeriface <> 0 Then
+            If Uploadresult <> 0 Then
                 ConentType = ConentType.Replace("<", "")
                 ConentType = ConentType.Replace(">", "")
                 ConentType = ConentType.Replace("'", "")
