@@ -545,7 +545,7 @@ Partial Public Class Insurance_EClaimHome
                 End If
             End If
         ElseIf Directupload = "Y" Or product = "Y" Then
-            Dim ConentType As String = ""
+            Dim UploadErrmsg As String = ""
             Dim ResponseVal As Byte() = Nothing
             Dim subgendirect As String
             If ChkTop.Checked = True Then
@@ -575,10 +575,10 @@ Partial Public Class Insurance_EClaimHome
                     Exit Sub
                 End If
                 Dim xmlContentsToAttach As Byte() = File.ReadAllBytes(filepath)
-                Uploadresult = Transervice.UploadTransaction(dhalogin, dhapassword, xmlContentsToAttach, Filename, ConentType, ResponseVal)
+                Uploadresult = Transervice.UploadTransaction(dhalogin, dhapassword, xmlContentsToAttach, Filename, UploadErrmsg, ResponseVal)
                 Dim ftplogpath As String = System.Web.HttpContext.Current.Server.MapPath("~") & "/DHALog/" & txtFile.Value.Trim() & ".txt"
-                If ConentType <> "" Then
-                    SaveTextToFile("File Upload Failed....UpError :  " & ConentType, ftplogpath, "")
+                If UploadErrmsg <> "" Then
+                    SaveTextToFile("File Upload Failed....UpError :  " & UploadErrmsg, ftplogpath, "")
                     If Not ResponseVal Is Nothing Then
                         Dim strResponse As String = System.Text.Encoding.ASCII.GetString(ResponseVal)
                         SaveTextToFile("Error Report :  " & strResponse, ftplogpath, "")
@@ -592,18 +592,18 @@ Partial Public Class Insurance_EClaimHome
                         End If
                     End If
                 Else
-                    SaveTextToFile("UpError :  " & ConentType, ftplogpath, "")
+                    SaveTextToFile("UpError :  " & UploadErrmsg, ftplogpath, "")
                 End If
             ElseIf product = "Y" Then
                 Uploadresult = 0
             End If
             If Uploadresult <> 0 Then
-                ConentType = ConentType.Replace("<", "")
-                ConentType = ConentType.Replace(">", "")
-                ConentType = ConentType.Replace("'", "")
-                ConentType = ConentType.Replace(",", "")
-                ConentType = "File Upload Failed.... "
-                ScriptManager.RegisterClientScriptBlock(Me, Me.GetType(), "setalert", "<script language='javascript'>" & "alert('" & ConentType & "');" & "</script>", False)
+                UploadErrmsg = UploadErrmsg.Replace("<", "")
+                UploadErrmsg = UploadErrmsg.Replace(">", "")
+                UploadErrmsg = UploadErrmsg.Replace("'", "")
+                UploadErrmsg = UploadErrmsg.Replace(",", "")
+                UploadErrmsg = "File Upload Failed.... "
+                ScriptManager.RegisterClientScriptBlock(Me, Me.GetType(), "setalert", "<script language='javascript'>" & "alert('" & UploadErrmsg & "');" & "</script>", False)
                 Exit Sub
             End If
             Try
