@@ -44,7 +44,7 @@ Partial Public Class Insurance_EClaimHome
         Dim objEbi As EClaimBLL
         Dim strmoduleslno As String
         Dim strmodule As String
-        Dim status As Integer
+        Dim intSubRefNo As Integer
         Dim dtOverCharge As DataTable
         Dim cc As Integer
         Dim strFromDate As String
@@ -724,10 +724,10 @@ Partial Public Class Insurance_EClaimHome
                     Dim hicode As String = Trim(Session("HoCode"))
                     dtsubref = objEbi.GetSubrefno(mlthp, hicode)
                     If dtsubref.Rows.Count > 0 Then
-                        status = IIf(IsDBNull(dtsubref.Rows(0)("SubRef")), 0, dtsubref.Rows(0)("SubRef"))
+                        intSubRefNo = IIf(IsDBNull(dtsubref.Rows(0)("SubRef")), 0, dtsubref.Rows(0)("SubRef"))
                     End If
                 Else
-                    status = CInt(Val(txtSubRefNo.Value))
+                    intSubRefNo = CInt(Val(txtSubRefNo.Value))
                 End If
             Catch ex As Exception
                 erstring = ex.Message
