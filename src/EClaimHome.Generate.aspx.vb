@@ -471,14 +471,14 @@ Partial Public Class Insurance_EClaimHome
                             stbCeedresponse.AppendLine("<tr>")
                             For Each lineNodeActEdit In custXmlDoc.SelectNodes("//Edit/ActivityEdit")
                                 If lineNodeActEdit("EditId").InnerXml = EditId Then
-                                    stbCeedresponse.AppendLine("<td>" & doctid.ToString() & "</td>")
+                                    stbCeedresponse.AppendLine("<td>" & doctid & "</td>")
                                     stbCeedresponse.AppendLine("<td>" & Server.HtmlEncode(Patid) & "</td>")
                                     stbCeedresponse.AppendLine("<td>" & Server.HtmlEncode(patname) & "</td>")
                                     stbCeedresponse.AppendLine("<td>" & Server.HtmlEncode(docname) & "</td>")
                                     savetable = savetable & "Activity ID : " & lineNodeActEdit("ID").InnerXml & vbCrLf
-                                    stbCeedresponse.AppendLine("<td>" & lineNodeActEdit("ID").InnerXml.ToString() & "</td>")
+                                    stbCeedresponse.AppendLine("<td>" & lineNodeActEdit("ID").InnerXml & "</td>")
                                     savetable = savetable & "Type : " & Rank & vbCrLf
-                                    stbCeedresponse.AppendLine("<td>" & Rank.ToString() & "</td>")
+                                    stbCeedresponse.AppendLine("<td>" & Rank & "</td>")
                                     Dim dtCPTCode As New DataTable
                                     dtCPTCode = objCEEDBLL.LoadSuggestedCPT(lineNodeActEdit("Code").InnerXml)
                                     If dtCPTCode.Rows.Count > 0 Then
@@ -486,7 +486,7 @@ Partial Public Class Insurance_EClaimHome
                                         stbCeedresponse.AppendLine("<td style='white-space: pre-wrap;max-width: 300px;'>CPT Code : " & Server.HtmlEncode(dtCPTCode.Rows(0)("Description").ToString) & "</td>")
                                     Else
                                         savetable = savetable & "CPT Code : " & lineNodeActEdit("Code").InnerXml & vbCrLf
-                                        stbCeedresponse.AppendLine("<td style='white-space: pre-wrap;max-width: 300px;'>CPT Code : " & lineNodeActEdit("Code").InnerXml.ToString & "</td>")
+                                        stbCeedresponse.AppendLine("<td style='white-space: pre-wrap;max-width: 300px;'>CPT Code : " & lineNodeActEdit("Code").InnerXml & "</td>")
                                     End If
                                     Dim stbComment As String = ""
                                     Dim Diagnosiscode As String = Right(lineNodeEdit("Comment").InnerXml, Len(lineNodeEdit("Comment").InnerXml) - InStr(lineNodeEdit("Comment").InnerXml, ":")).Replace(",", "','")
@@ -508,7 +508,7 @@ Partial Public Class Insurance_EClaimHome
                                         savetable = savetable & lineNodeEdit("Comment").InnerXml & vbCrLf
                                         stbComment += lineNodeEdit("Comment").InnerXml
                                     End If
-                                    stbCeedresponse.AppendLine("<td style='white-space: pre-wrap;max-width: 300px;'>" & stbComment.ToString() & "</td>")
+                                    stbCeedresponse.AppendLine("<td style='white-space: pre-wrap;max-width: 300px;'>" & stbComment & "</td>")
                                     stbCeedresponse.AppendLine("</tr>")
                                 End If
                             Next
