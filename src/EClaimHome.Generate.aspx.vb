@@ -488,27 +488,27 @@ Partial Public Class Insurance_EClaimHome
                                         savetable = savetable & "CPT Code : " & lineNodeActEdit("Code").InnerXml & vbCrLf
                                         stbCeedresponse.AppendLine("<td style='white-space: pre-wrap;max-width: 300px;'>CPT Code : " & lineNodeActEdit("Code").InnerXml & "</td>")
                                     End If
-                                    Dim stbComment As String = ""
+                                    Dim strComment As String = ""
                                     Dim Diagnosiscode As String = Right(lineNodeEdit("Comment").InnerXml, Len(lineNodeEdit("Comment").InnerXml) - InStr(lineNodeEdit("Comment").InnerXml, ":")).Replace(",", "','")
                                     Dim justification As String = Left(lineNodeEdit("Comment").InnerXml, InStr(lineNodeEdit("Comment").InnerXml, ":")).Replace(",", "','")
                                     Diagnosiscode = Diagnosiscode.Replace(" ", "")
                                     savetable = savetable & justification
-                                    stbComment = stbComment & justification
+                                    strComment = strComment & justification
                                     If Diagnosiscode <> "" Then
                                         Dim dtDiagCode As DataTable = New DataTable
                                         dtDiagCode = objCEEDBLL.LoadSuggestedDiagnosis(Diagnosiscode)
                                         If dtDiagCode.Rows.Count > 0 Then
                                             savetable = savetable & dtDiagCode.Rows(0)("CodeDesc") & vbCrLf
-                                            stbComment = stbComment & Server.HtmlEncode(dtDiagCode.Rows(0)("CodeDesc").ToString)
+                                            strComment = strComment & Server.HtmlEncode(dtDiagCode.Rows(0)("CodeDesc").ToString)
                                         Else
                                             savetable = savetable & lineNodeEdit("Comment").InnerXml & vbCrLf
-                                            stbComment += lineNodeEdit("Comment").InnerXml
+                                            strComment += lineNodeEdit("Comment").InnerXml
                                         End If
                                     Else
                                         savetable = savetable & lineNodeEdit("Comment").InnerXml & vbCrLf
-                                        stbComment += lineNodeEdit("Comment").InnerXml
+                                        strComment += lineNodeEdit("Comment").InnerXml
                                     End If
-                                    stbCeedresponse.AppendLine("<td style='white-space: pre-wrap;max-width: 300px;'>" & stbComment & "</td>")
+                                    stbCeedresponse.AppendLine("<td style='white-space: pre-wrap;max-width: 300px;'>" & strComment & "</td>")
                                     stbCeedresponse.AppendLine("</tr>")
                                 End If
                             Next
