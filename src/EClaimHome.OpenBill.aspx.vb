@@ -325,11 +325,11 @@ Partial Class Insurance_EClaimHome
 
             ' Get row Count
 
-            Dim strmodule As String
+            Dim strdocode As String
             Dim CRowIndex As Integer = e.Item.ItemIndex
             Dim RowIndex As Integer = CInt(Val(CRowIndex))
             Dim stvscslno As String = CType(dgEclaim.Items(RowIndex).FindControl("hdnvistno"), HtmlInputHidden).Value
-            strmodule = CType(dgEclaim.Items(RowIndex).FindControl("hdndocode"), HtmlInputHidden).Value
+            strdocode = CType(dgEclaim.Items(RowIndex).FindControl("hdndocode"), HtmlInputHidden).Value
             Dim vsitdate As String = CType(dgEclaim.Items(RowIndex).FindControl("hdnvisitdate"), HtmlInputHidden).Value
             Dim cvslno As String = ""
             Dim stbdate As String = CType(dgEclaim.Items(RowIndex).FindControl("hdnbilldate"), HtmlInputHidden).Value
@@ -346,7 +346,7 @@ Partial Class Insurance_EClaimHome
 
                 ' Each value is URL-encoded so characters such as & or spaces in the values cannot
                 ' split the query string.
-                URL = "../EMR/DischargeDiagnosis.aspx?Pt_No=" & HttpUtility.UrlEncode(hidptno.Value) & "&DoCode=" & HttpUtility.UrlEncode(strmodule) & "&cvslno=" & HttpUtility.UrlEncode(cvslno) & "&Module=" & HttpUtility.UrlEncode(module1) & "&ModuleNo=" & HttpUtility.UrlEncode(index) & "&BillNo=" & HttpUtility.UrlEncode(stBillno) & "&CallFrom=" & HttpUtility.UrlEncode(StCallFrom) & "&BillType=" & HttpUtility.UrlEncode(stbilltype) & "&IPNO=" & HttpUtility.UrlEncode(stipno) & "&Admitdate=" & HttpUtility.UrlEncode(stadate)
+                URL = "../EMR/DischargeDiagnosis.aspx?Pt_No=" & HttpUtility.UrlEncode(hidptno.Value) & "&DoCode=" & HttpUtility.UrlEncode(strdocode) & "&cvslno=" & HttpUtility.UrlEncode(cvslno) & "&Module=" & HttpUtility.UrlEncode(module1) & "&ModuleNo=" & HttpUtility.UrlEncode(index) & "&BillNo=" & HttpUtility.UrlEncode(stBillno) & "&CallFrom=" & HttpUtility.UrlEncode(StCallFrom) & "&BillType=" & HttpUtility.UrlEncode(stbilltype) & "&IPNO=" & HttpUtility.UrlEncode(stipno) & "&Admitdate=" & HttpUtility.UrlEncode(stadate)
 
             Else
 
@@ -355,7 +355,7 @@ Partial Class Insurance_EClaimHome
                     stbilltype = "Direct"
                 End If
 
-                URL = "../EMR/Diagnosis.aspx?Pt_No=" & HttpUtility.UrlEncode(hidptno.Value) & "&DoCode=" & HttpUtility.UrlEncode(strmodule) & "&Module=" & HttpUtility.UrlEncode(module1) & "&ModuleNo=" & HttpUtility.UrlEncode(index) & "&BillNo=" & HttpUtility.UrlEncode(stBillno) & "&CallFrom=" & HttpUtility.UrlEncode(StCallFrom) & "&BillType=" & HttpUtility.UrlEncode(stbilltype) & "&VisitDate=" & HttpUtility.UrlEncode(vsitdate) & "&VisitNo=" & HttpUtility.UrlEncode(stvscslno) & "&BillDate=" & HttpUtility.UrlEncode(stbdate)
+                URL = "../EMR/Diagnosis.aspx?Pt_No=" & HttpUtility.UrlEncode(hidptno.Value) & "&DoCode=" & HttpUtility.UrlEncode(strdocode) & "&Module=" & HttpUtility.UrlEncode(module1) & "&ModuleNo=" & HttpUtility.UrlEncode(index) & "&BillNo=" & HttpUtility.UrlEncode(stBillno) & "&CallFrom=" & HttpUtility.UrlEncode(StCallFrom) & "&BillType=" & HttpUtility.UrlEncode(stbilltype) & "&VisitDate=" & HttpUtility.UrlEncode(vsitdate) & "&VisitNo=" & HttpUtility.UrlEncode(stvscslno) & "&BillDate=" & HttpUtility.UrlEncode(stbdate)
 
 
             End If
