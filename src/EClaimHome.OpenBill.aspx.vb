@@ -326,8 +326,7 @@ Partial Class Insurance_EClaimHome
             ' Get row Count
 
             Dim strdocode As String
-            Dim CRowIndex As Integer = e.Item.ItemIndex
-            Dim RowIndex As Integer = CInt(Val(CRowIndex))
+            Dim RowIndex As Integer = e.Item.ItemIndex
             Dim stvscslno As String = CType(dgEclaim.Items(RowIndex).FindControl("hdnvistno"), HtmlInputHidden).Value
             strdocode = CType(dgEclaim.Items(RowIndex).FindControl("hdndocode"), HtmlInputHidden).Value
             Dim vsitdate As String = CType(dgEclaim.Items(RowIndex).FindControl("hdnvisitdate"), HtmlInputHidden).Value
