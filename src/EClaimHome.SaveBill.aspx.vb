@@ -229,7 +229,6 @@ Partial Class Insurance_EClaimHome
         Dim aryString() As String
         Dim k As Integer
 
-        Dim admno As String
         Dim p As Integer = 0
         Dim Excludelist As New EclaimResubmissionBLL
         Dim exitcludeDTO As New EclaimResubmissionDto
@@ -245,7 +244,7 @@ Partial Class Insurance_EClaimHome
 
         ' ViewState("RowCount") must hold the grid index of the bill being edited. The same index
         ' selects the single row updated in the loop below.
-        admno = CType(dgEclaim.Items(ViewState("RowCount")).FindControl("hdnbillno"), HtmlInputHidden).Value
+        billno = CType(dgEclaim.Items(ViewState("RowCount")).FindControl("hdnbillno"), HtmlInputHidden).Value
         Dim billlist As String = Me.hdnerrorlogbill.Value
 
         Dim rownew As Integer
@@ -258,7 +257,7 @@ Partial Class Insurance_EClaimHome
             End If
         Next
 
-        exitcludeDTO.sBillno = admno
+        exitcludeDTO.sBillno = billno
         exitcludeDTO.Modules = hidModule.Value
 
         exitcludeDTO.Diaslno = hidSlno.Value
