@@ -334,10 +334,10 @@ Partial Class Insurance_EClaimHome
                             ' as the letter removals, or the log and the status will drift apart.
                             If ((textlines(i).Contains("MemberID not found for " & dgEclaim.Items(p).Cells(14).Text) = True And txtPolicyno.Value.Trim() <> "") Or (textlines(i).Contains("Gross should be Greater than or Equal to Net + Patient Share for " & dgEclaim.Items(p).Cells(14).Text) = True) Or (textlines(i).Contains("ICD Details not found for " & dgEclaim.Items(p).Cells(14).Text) = True) Or (textlines(i).Contains("More than one principal diagnosis found against " & dgEclaim.Items(p).Cells(14).Text) = True) Or (textlines(i).Contains("Claim Amount is not tallied with Activity amount for " & dgEclaim.Items(p).Cells(14).Text) = True)) Then
                             Else
-                                sw.WriteLine(textlines(i).ToString())
+                                sw.WriteLine(textlines(i))
                             End If
                         Else
-                            sw.WriteLine(textlines(i).ToString())
+                            sw.WriteLine(textlines(i))
                         End If
                     Next
                     sw.Close()
