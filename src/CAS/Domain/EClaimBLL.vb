@@ -78,7 +78,7 @@ Namespace Cylaza.Mediware.CAS.Domain
         End Function
 
         Public Function Btngeneratefn(dto As EClaimbtngenerateDto) As String
-            ' Records the submission (again under its number when hidrefno is S) with its companies and
+            ' Records the submission (a number already recorded, as a resubmission's is, is recorded again) with its companies and
             ' networks, and marks each ticked bill as claimed under it (a top-up submission marks the top-up).
             Try
                 Dim ticked = dto.RequestedComponents.Where(Function(bill) bill.chkflg).ToList()
