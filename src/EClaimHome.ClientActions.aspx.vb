@@ -232,7 +232,7 @@ Partial Class Insurance_EClaimHome
                                 Stextn = Stextn & IIf(Stextn <> "", ",", "") & "" & Trim(dr("PO_CODE").ToString) & ""
                                 Ttextn = Ttextn & IIf(Ttextn <> "", ",", "") & "" & Trim(dr("IN_CODE").ToString) & ""
                                 cnt = cnt + 1
-                                htmlString = htmlString & "<li data-Nscode=" & AttrValue(dr("Po_Code")) & " data-incname=" & AttrValue(dr("Poc_Name")) & " data-pocpayerid=" & AttrValue(dr("POC_payerid")) & " data-INcode=" & AttrValue(dr("IN_Code")) & "><a href='#' " & dvsbXmlclass & ">" & Server.HtmlEncode(Trim(StrConv(Trim(dr("Poc_Name")), vbProperCase)) & "-" & Trim(StrConv(Trim(IIf(IsDBNull(dr("INC_DESC")) = True, "", dr("INC_DESC"))), vbProperCase))) & "<input type='checkbox' " & dvsbXmlchecked & " id=chkProcedure" & cnt.ToString & " checked='checked' style='float: right;margin-right: 19px;top: 3px;'/>" & "</a></li>"
+                                htmlString = htmlString & "<li data-Nscode=" & HtmlAttr(dr("Po_Code")) & " data-incname=" & HtmlAttr(dr("Poc_Name")) & " data-pocpayerid=" & HtmlAttr(dr("POC_payerid")) & " data-INcode=" & HtmlAttr(dr("IN_Code")) & "><a href='#' " & dvsbXmlclass & ">" & Server.HtmlEncode(Trim(StrConv(Trim(dr("Poc_Name")), vbProperCase)) & "-" & Trim(StrConv(Trim(IIf(IsDBNull(dr("INC_DESC")) = True, "", dr("INC_DESC"))), vbProperCase))) & "<input type='checkbox' " & dvsbXmlchecked & " id=chkProcedure" & cnt.ToString & " checked='checked' style='float: right;margin-right: 19px;top: 3px;'/>" & "</a></li>"
                                 hdn_concat.Value = hdn_concat.Value & "||" & dr("Po_Code") & "#" & dr("Poc_Name") & "#" & dr("Poc_payerid")
                             Next
                             htmlString = htmlString & "</ul>"
@@ -298,7 +298,7 @@ Partial Class Insurance_EClaimHome
 
                                 Stextn = Stextn & IIf(Stextn <> "", ",", "") & "" & Trim(dr("IN_CODE").ToString) & ""
                                 idx = idx + 1
-                                htmlString = htmlString & "<li data-Nscode=" & AttrValue(dr("IN_CODE")) & " data-incname=" & AttrValue(dr("INC_DESC")) & " data-pocpayerid=" & AttrValue(dr("InC_payerid")) & "><a href='#' " & dvsbXmlclass & ">" & Server.HtmlEncode(Trim(StrConv(Trim(dr("INC_DESC")), vbProperCase))) & "<input type='checkbox' " & dvsbXmlchecked & " id=chkProcedure" & idx.ToString & " checked='checked' style='float: right;margin-right: 19px;top: 3px;'/>" & "</a></li>"
+                                htmlString = htmlString & "<li data-Nscode=" & HtmlAttr(dr("IN_CODE")) & " data-incname=" & HtmlAttr(dr("INC_DESC")) & " data-pocpayerid=" & HtmlAttr(dr("InC_payerid")) & "><a href='#' " & dvsbXmlclass & ">" & Server.HtmlEncode(Trim(StrConv(Trim(dr("INC_DESC")), vbProperCase))) & "<input type='checkbox' " & dvsbXmlchecked & " id=chkProcedure" & idx.ToString & " checked='checked' style='float: right;margin-right: 19px;top: 3px;'/>" & "</a></li>"
                                 hdn_concat.Value = hdn_concat.Value & "||" & dr("IN_CODE") & "#" & dr("InC_payerid") & "#" & dr("INC_DESC")
 
                             Next
@@ -370,7 +370,7 @@ Partial Class Insurance_EClaimHome
                                 End If
 
                                 cnt = cnt + 1
-                                htmlString = htmlString & "<li data-Nscode=" & AttrValue(dr("Po_Code")) & " data-incname=" & AttrValue(dr("Poc_Name")) & " data-pocpayerid=" & AttrValue(dr("Poc_payerid")) & "><a href='#' " & dvsbXmlclass & ">" & Server.HtmlEncode(Trim(StrConv(Trim(dr("Poc_Name")), vbProperCase))) & "<input type='checkbox' " & dvsbXmlchecked & " id=chkProcedure" & cnt.ToString & " style='float: right;margin-right: 19px;top: 3px;'/>" & "</a></li>"
+                                htmlString = htmlString & "<li data-Nscode=" & HtmlAttr(dr("Po_Code")) & " data-incname=" & HtmlAttr(dr("Poc_Name")) & " data-pocpayerid=" & HtmlAttr(dr("Poc_payerid")) & "><a href='#' " & dvsbXmlclass & ">" & Server.HtmlEncode(Trim(StrConv(Trim(dr("Poc_Name")), vbProperCase))) & "<input type='checkbox' " & dvsbXmlchecked & " id=chkProcedure" & cnt.ToString & " style='float: right;margin-right: 19px;top: 3px;'/>" & "</a></li>"
                                 hdn_concat.Value = hdn_concat.Value & "||" & dr("Po_Code") & "#" & dr("Poc_Name") & "#" & dr("Poc_payerid")
                             Next
                             htmlString = htmlString & "</ul>"

@@ -91,7 +91,7 @@ Partial Class Insurance_EClaimHome
                                         End If
                                     Next
                                     cnt = cnt + 1
-                                    Itext = Itext & "<li data-nscode=" & AttrValue(dr("IN_CODE")) & " data-incname=" & AttrValue(dr("INC_DESC")) & " data-pocpayerid=" & AttrValue(dr("InC_payerid")) & "><a href='#' " & clsActive & ">" & Server.HtmlEncode(Trim(StrConv(Trim(dr("INC_DESC")), VbStrConv.ProperCase))) & "<input type='checkbox' " & chkd & " id=chkProcedure" & cnt.ToString & " style='float: right;margin-right: 19px;top: 3px;'/></a></li>"
+                                    Itext = Itext & "<li data-nscode=" & HtmlAttr(dr("IN_CODE")) & " data-incname=" & HtmlAttr(dr("INC_DESC")) & " data-pocpayerid=" & HtmlAttr(dr("InC_payerid")) & "><a href='#' " & clsActive & ">" & Server.HtmlEncode(Trim(StrConv(Trim(dr("INC_DESC")), VbStrConv.ProperCase))) & "<input type='checkbox' " & chkd & " id=chkProcedure" & cnt.ToString & " style='float: right;margin-right: 19px;top: 3px;'/></a></li>"
                                     If clsActive = " class='Active' " Then
                                         If hdn_concat.Value = "" Then
                                             ' Each ticked entry is stored as code#name#payerid,
@@ -164,7 +164,7 @@ Partial Class Insurance_EClaimHome
                                     End If
                                 Next
                                 cnt = cnt + 1
-                                menu = menu & "<li data-nscode=" & AttrValue(dr("Po_Code")) & " data-incname=" & AttrValue(dr("Poc_Name")) & " data-pocpayerid=" & AttrValue(dr("POC_payerid")) & " data-INcode=" & AttrValue(dr("IN_Code")) & "><a href='#' " & clsActive & ">" & Server.HtmlEncode(Trim(StrConv(Trim(dr("Poc_Name")), VbStrConv.ProperCase))) & "-" & Server.HtmlEncode(Trim(StrConv(Trim(dr("INC_DESC")), VbStrConv.ProperCase))) & "<input type='checkbox' " & chkd & " id=chkProcedure" & cnt.ToString & " style='float: right;margin-right: 19px;top: 3px;'/></a></li>"
+                                menu = menu & "<li data-nscode=" & HtmlAttr(dr("Po_Code")) & " data-incname=" & HtmlAttr(dr("Poc_Name")) & " data-pocpayerid=" & HtmlAttr(dr("POC_payerid")) & " data-INcode=" & HtmlAttr(dr("IN_Code")) & "><a href='#' " & clsActive & ">" & Server.HtmlEncode(Trim(StrConv(Trim(dr("Poc_Name")), VbStrConv.ProperCase))) & "-" & Server.HtmlEncode(Trim(StrConv(Trim(dr("INC_DESC")), VbStrConv.ProperCase))) & "<input type='checkbox' " & chkd & " id=chkProcedure" & cnt.ToString & " style='float: right;margin-right: 19px;top: 3px;'/></a></li>"
                                 If clsActive = " class='Active' " Then
                                     If hdn_concat.Value = "" Then
                                         hdn_concat.Value = dr("Po_Code") & "#" & dr("Poc_Name") & "#" & IIf(IsDBNull(dr("POC_payerid")), "''", dr("POC_payerid"))
@@ -228,7 +228,7 @@ Partial Class Insurance_EClaimHome
                                     End If
                                 Next
                                 cnt = cnt + 1
-                                menu = menu & "<li data-nscode=" & AttrValue(dr("Po_Code")) & " data-incname=" & AttrValue(dr("Poc_Name")) & " data-pocpayerid=" & AttrValue(dr("Poc_payerid")) & "><a href='#' " & clsActive & ">" & Server.HtmlEncode(Trim(StrConv(Trim(dr("Poc_Name")), VbStrConv.ProperCase))) & "<input type='checkbox' " & chkd & " id=chkProcedure" & cnt.ToString & " style='float: right;margin-right: 19px;top: 3px;'/></a></li>"
+                                menu = menu & "<li data-nscode=" & HtmlAttr(dr("Po_Code")) & " data-incname=" & HtmlAttr(dr("Poc_Name")) & " data-pocpayerid=" & HtmlAttr(dr("Poc_payerid")) & "><a href='#' " & clsActive & ">" & Server.HtmlEncode(Trim(StrConv(Trim(dr("Poc_Name")), VbStrConv.ProperCase))) & "<input type='checkbox' " & chkd & " id=chkProcedure" & cnt.ToString & " style='float: right;margin-right: 19px;top: 3px;'/></a></li>"
                                 If clsActive = " class='Active' " Then
                                     If hdn_concat.Value = "" Then
                                         hdn_concat.Value = dr("Po_Code") & "#" & dr("Poc_Name") & "#" & IIf(IsDBNull(dr("POC_payerid")), "''", dr("POC_payerid"))
@@ -299,15 +299,4 @@ Partial Class Insurance_EClaimHome
             GetInvoiceDetailsWithRefno()
         End If
     End Sub
-
-    Private Function AttrValue(ByVal value As Object) As String
-        If value Is Nothing OrElse IsDBNull(value) Then
-            ' A null or DBNull value gives an empty quoted attribute, so the markup stays well
-            ' formed.
-            Return """"""
-        End If
-        ' The value is quoted and HTML-encoded so a name with quotes, spaces or & cannot break the
-        ' li tag. For example, A&B becomes "A&amp;B".
-        Return """" & Server.HtmlEncode(value.ToString()) & """"
-    End Function
 End Class
