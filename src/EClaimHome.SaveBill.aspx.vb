@@ -167,7 +167,6 @@ Partial Class Insurance_EClaimHome
 
             Dim listBill As New List(Of EclaimSaveDETAILSDto)
             Dim BillBussniess As New EClaimBLL
-            Dim i As Integer
             Dim updatenetstatus As Boolean
             billingDTO.smodule = hidModule.Value
             ' Original amounts come from hidden fields and current amounts from the labels, so the
@@ -235,19 +234,16 @@ Partial Class Insurance_EClaimHome
         Dim rmksdesc As String
         Dim dt As New DataTable
         Dim rmkswid As String
-        Dim rmksremarks As String
         Dim rowcount As Integer = 0
         Dim excludebilllist As Integer
 
         Dim Newstatus As String
-        Dim sourceText As String
 
         ' ViewState("RowCount") must hold the grid index of the bill being edited. The same index
         ' selects the single row updated in the loop below.
         billno = CType(dgEclaim.Items(ViewState("RowCount")).FindControl("hdnbillno"), HtmlInputHidden).Value
         Dim billlist As String = Me.hdnerrorlogbill.Value
 
-        Dim rownew As Integer
         ' If the open bill appears in the comma-separated list in hdnerrorlogbill, the handler
         ' stops here. Nothing is excluded, written to the log or reset, and the panel stays open.
         aryString = billlist.Split(New Char() {CChar(",")})
