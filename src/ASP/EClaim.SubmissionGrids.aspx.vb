@@ -28,15 +28,15 @@ Partial Class insurance_eclaim_aspx
 
         __parser.AddParsedSubObject(New System.Web.UI.LiteralControl(vbCrLf & "                                                        "))
 
-        Dim __ctrl_Button1 As System.Web.UI.WebControls.Button
-        __ctrl_Button1 = Me.__BuildControl__control224()
-        __parser.AddParsedSubObject(__ctrl_Button1)
+        Dim __ctrl_lbSubNo As System.Web.UI.WebControls.Button
+        __ctrl_lbSubNo = Me.__BuildControl__control224()
+        __parser.AddParsedSubObject(__ctrl_lbSubNo)
 
         __parser.AddParsedSubObject(New System.Web.UI.LiteralControl(vbCrLf & "                                                        "))
 
-        Dim __ctrl_Label1 As System.Web.UI.WebControls.Label
-        __ctrl_Label1 = Me.__BuildControl__control225()
-        __parser.AddParsedSubObject(__ctrl_Label1)
+        Dim __ctrl_lblsubno As System.Web.UI.WebControls.Label
+        __ctrl_lblsubno = Me.__BuildControl__control225()
+        __parser.AddParsedSubObject(__ctrl_lblsubno)
 
         __parser.AddParsedSubObject(New System.Web.UI.LiteralControl(vbCrLf & "                                                    "))
 
@@ -261,9 +261,9 @@ Partial Class insurance_eclaim_aspx
 
         __parser.AddParsedSubObject(New System.Web.UI.LiteralControl(vbCrLf & "                                                        "))
 
-        Dim __ctrl_TextBox1 As System.Web.UI.WebControls.TextBox
-        __ctrl_TextBox1 = Me.__BuildControl__control248()
-        __parser.AddParsedSubObject(__ctrl_TextBox1)
+        Dim __ctrl_txtuniqid As System.Web.UI.WebControls.TextBox
+        __ctrl_txtuniqid = Me.__BuildControl__control248()
+        __parser.AddParsedSubObject(__ctrl_txtuniqid)
 
         __parser.AddParsedSubObject(New System.Web.UI.LiteralControl(vbCrLf & "                                                    "))
 
@@ -399,15 +399,15 @@ Partial Class insurance_eclaim_aspx
 
         __parser.AddParsedSubObject(New System.Web.UI.LiteralControl(vbCrLf & "                                                        " & vbCrLf & "                                                        " & vbCrLf & "                                                        "))
 
-        Dim __ctrl_HyperLink As System.Web.UI.WebControls.HyperLink
-        __ctrl_HyperLink = Me.__BuildControl__control257()
-        __parser.AddParsedSubObject(__ctrl_HyperLink)
+        Dim __ctrl_lblFileName As System.Web.UI.WebControls.HyperLink
+        __ctrl_lblFileName = Me.__BuildControl__control257()
+        __parser.AddParsedSubObject(__ctrl_lblFileName)
 
         __parser.AddParsedSubObject(New System.Web.UI.LiteralControl(vbCrLf & "                                                        "))
 
-        Dim __ctrl_lblhiddenxml As System.Web.UI.HtmlControls.HtmlInputHidden
-        __ctrl_lblhiddenxml = Me.__BuildControl__control258()
-        __parser.AddParsedSubObject(__ctrl_lblhiddenxml)
+        Dim __ctrl_hdnxmlfile As System.Web.UI.HtmlControls.HtmlInputHidden
+        __ctrl_hdnxmlfile = Me.__BuildControl__control258()
+        __parser.AddParsedSubObject(__ctrl_hdnxmlfile)
 
         __parser.AddParsedSubObject(New System.Web.UI.LiteralControl(vbCrLf & "                                                    "))
 
@@ -688,9 +688,9 @@ Partial Class insurance_eclaim_aspx
 
         __parser.AddParsedSubObject(New System.Web.UI.LiteralControl(vbCrLf & "                                                        "))
 
-        Dim __ctrl_btnCeedSubNoBTN_COL As System.Web.UI.WebControls.Button
-        __ctrl_btnCeedSubNoBTN_COL = Me.__BuildControl__control277()
-        __parser.AddParsedSubObject(__ctrl_btnCeedSubNoBTN_COL)
+        Dim __ctrl_btnCeedSubNo As System.Web.UI.WebControls.Button
+        __ctrl_btnCeedSubNo = Me.__BuildControl__control277()
+        __parser.AddParsedSubObject(__ctrl_btnCeedSubNo)
 
         __parser.AddParsedSubObject(New System.Web.UI.LiteralControl(vbCrLf & "                                                        "))
 
