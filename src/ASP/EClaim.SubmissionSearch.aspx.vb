@@ -10,30 +10,6 @@ Namespace ASP
 Partial Public Class insurance_eclaim_aspx
     Inherits Global.Insurance_EClaimHome
 
-    '''<summary>
-    '''dgCeedSearch control.
-    '''</summary>
-    '''<remarks>
-    '''Auto-generated field.
-    '''To modify move field declaration from designer file to code-behind file.
-    '''</remarks>
-
-    '''<summary>
-    '''divSearch control.
-    '''</summary>
-    '''<remarks>
-    '''Auto-generated field.
-    '''To modify move field declaration from designer file to code-behind file.
-    '''</remarks>
-
-    '''<summary>
-    '''IPOtherItems control.
-    '''</summary>
-    '''<remarks>
-    '''Auto-generated field.
-    '''To modify move field declaration from designer file to code-behind file.
-    '''</remarks>
-
     <DebuggerNonUserCode()>
     Private Sub __BuildControl__control279(ByVal ctrl As TableItemStyle)
         ctrl.BackColor = System.Drawing.Color.Gainsboro
