@@ -589,10 +589,10 @@ Partial Class Insurance_EClaimHome
                         Dim refundval As String = ""
                         Dim eicdcode As String = ""
                         Dim Moduleslno As String = IIf(IsDBNull(dtIpc.Rows(Z).Item("Slno")), "", dtIpc.Rows(Z).Item("Slno"))
-                        Dim Moduleslno1 As String = IIf(IsDBNull(dtIpc.Rows(Z).Item("BillNo")), "", dtIpc.Rows(Z).Item("BillNo"))
-                        Dim Moduleslno2 As String = IIf(IsDBNull(dtIpc.Rows(Z).Item("BillMode")), "", dtIpc.Rows(Z).Item("BillMode"))
+                        Dim billno As String = IIf(IsDBNull(dtIpc.Rows(Z).Item("BillNo")), "", dtIpc.Rows(Z).Item("BillNo"))
+                        Dim billmode As String = IIf(IsDBNull(dtIpc.Rows(Z).Item("BillMode")), "", dtIpc.Rows(Z).Item("BillMode"))
                         Dim vipval As String = IIf(IsDBNull(dtIpc.Rows(Z).Item("Ip_No")), "", dtIpc.Rows(Z).Item("Ip_No"))
-                        Dim Moduleslno3 As String = IIf(IsDBNull(dtIpc.Rows(Z).Item("Pt_No")), "", dtIpc.Rows(Z).Item("Pt_No"))
+                        Dim ptno As String = IIf(IsDBNull(dtIpc.Rows(Z).Item("Pt_No")), "", dtIpc.Rows(Z).Item("Pt_No"))
                         ptype = IIf(IsDBNull(dtIpc.Rows(Z).Item("ptype")), "", dtIpc.Rows(Z).Item("ptype"))
                         Dim MemId As String = IIf(IsDBNull(dtIpc.Rows(Z).Item("Inc_Memberid")), "", dtIpc.Rows(Z).Item("Inc_Memberid"))
                         Dim CCardno As String = IIf(IsDBNull(dtIpc.Rows(Z).Item("Ptc_Civilcardno")), "", dtIpc.Rows(Z).Item("Ptc_Civilcardno"))
@@ -611,7 +611,7 @@ Partial Class Insurance_EClaimHome
                         Dim crd As Double = IIf(IsDBNull(dtIpc.Rows(Z).Item("Credit")), 0, dtIpc.Rows(Z).Item("Credit"))
                         Dim pp As Double = IIf(IsDBNull(dtIpc.Rows(Z).Item("PtPay")), 0, dtIpc.Rows(Z).Item("PtPay"))
                         Dim ptmp As String = Moduleslno.Substring(0, 4)
-                        modid = "IPC-" + Moduleslno2 + "-" + ptmp + "-" + Moduleslno1
+                        modid = "IPC-" + billmode + "-" + ptmp + "-" + billno
 
                         Dim Pname As String = IIf(IsDBNull(dtIpc.Rows(Z).Item("Ptname")), "", dtIpc.Rows(Z).Item("Ptname"))
                         Dim Insslno As String = IIf(IsDBNull(dtIpc.Rows(Z).Item("Ins_Slno")), "", dtIpc.Rows(Z).Item("Ins_Slno"))
@@ -628,11 +628,11 @@ Partial Class Insurance_EClaimHome
                         vitalvisitDate = ""
 
                         If Trim(MemId) = "" Then
-                            strnetwork.AppendLine("MemberID not found  #" + Moduleslno1 + "#IPC$")
+                            strnetwork.AppendLine("MemberID not found  #" + billno + "#IPC$")
                             strModuleError = "A"
                         End If
-                        If Trim(Moduleslno3) = "" Then
-                            strnetwork.AppendLine("PatientID not found  #" + Moduleslno1 + "#IPC$")
+                        If Trim(ptno) = "" Then
+                            strnetwork.AppendLine("PatientID not found  #" + billno + "#IPC$")
                             strModuleError = strModuleError + "B"
                         End If
 
@@ -683,7 +683,7 @@ Partial Class Insurance_EClaimHome
                         gross = Val(Format(grosss, hdnDecimal.Value))
                         grossbalance = Val(Format(crd + pp, hdnDecimal.Value))
                         If gross < grossbalance Then
-                            strnetwork.AppendLine("Gross should be Greater than or Equal to Net + Patient Share for #" + Moduleslno1 + "#IPC$")
+                            strnetwork.AppendLine("Gross should be Greater than or Equal to Net + Patient Share for #" + billno + "#IPC$")
                             strModuleError = strModuleError + "C"
                         End If
 
@@ -718,7 +718,7 @@ Partial Class Insurance_EClaimHome
                         Dim dtDiagnosis As New DataTable
                         dtDiagnosis = bpl.Getipicdcode(vipval, hdnhosMulti.Value, Trim(Session("HoCode")))
                         If dtDiagnosis.Rows.Count = 0 Then
-                            strnetwork.AppendLine("ICD Details not found for #" + Moduleslno1 + "#IPC$")
+                            strnetwork.AppendLine("ICD Details not found for #" + billno + "#IPC$")
                             strModuleError = strModuleError + "D"
                         End If
                         Dim iropCnt As Integer = 0
@@ -732,7 +732,7 @@ Partial Class Insurance_EClaimHome
                             End If
                             If daignosisprimary = 1 Then
                                 If flag1 Then
-                                    strnetwork.AppendLine("More than one principal diagnosis found against #" + Moduleslno1 + "#IPC$")
+                                    strnetwork.AppendLine("More than one principal diagnosis found against #" + billno + "#IPC$")
                                     strModuleError = strModuleError + "E"
                                 End If
                                 flag1 = True
@@ -748,7 +748,7 @@ Partial Class Insurance_EClaimHome
                         End If
                         Dim labresult As String = GetLabResult(Moduleslno, "IPC")
                         If Not labresult = "" Then
-                            strnetwork.AppendLine(labresult + " #" + Moduleslno1 + "#IPC$")
+                            strnetwork.AppendLine(labresult + " #" + billno + "#IPC$")
                             strModuleError = strModuleError + "I"
                         End If
 
@@ -815,20 +815,20 @@ Partial Class Insurance_EClaimHome
                                 patientpay = patientpay + patientPayipc
 
                                 If ItemPrescptvalue = "" Then
-                                    strnetwork.AppendLine("Code not found  in Activity " & i & "(" & dedesc & ")#" & Moduleslno1 & "#IPC$")
+                                    strnetwork.AppendLine("Code not found  in Activity " & i & "(" & dedesc & ")#" & billno & "#IPC$")
                                     If Not strModuleError.Contains("F") Then
                                         strModuleError = strModuleError & "F"
                                     End If
                                 End If
                                 If Trim(ClinicianIdvalue) = "" Then
-                                    strnetwork.AppendLine("Clinician not found against in Activity " & i & "(" & Clinicianname & ")#" & Moduleslno1 & "#IPC$")
+                                    strnetwork.AppendLine("Clinician not found against in Activity " & i & "(" & Clinicianname & ")#" & billno & "#IPC$")
                                     If Not strModuleError.Contains("G") Then
                                         strModuleError = strModuleError & "G"
                                     End If
                                 End If
                                 If Not claimReq = "" Then
                                     If claimNum = "" Then
-                                        strnetwork.AppendLine("Claim Form Number not found against in Activity " & i & "(" & Clinicianname & ")#" & Moduleslno1 & "#IPC$")
+                                        strnetwork.AppendLine("Claim Form Number not found against in Activity " & i & "(" & Clinicianname & ")#" & billno & "#IPC$")
                                         If Not strModuleError.Contains("G") Then
                                             strModuleError = strModuleError & "G"
                                         End If
@@ -874,9 +874,9 @@ Partial Class Insurance_EClaimHome
                             errorcnt = errorcnt + 1
                         End If
                         If Not ChkTop.Checked Then
-                            dt.Rows.Add(Moduleslno, bncnt + 1, "IPC", Moduleslno1, Format(dtIpc.Rows(Z).Item("BillDate"), "dd/MM/yyyy"), Moduleslno3, Pname, Format(Double.Parse(grosss), hdnDecimal.Value), Format(Double.Parse(patientpay), hdnDecimal.Value), Format(Double.Parse(balance), hdnDecimal.Value), Format(Double.Parse(patientpay), hdnDecimal.Value), Format(Double.Parse(balance), hdnDecimal.Value), IIf(strModuleError = "", "Y", "N"), strModuleError, modid, Insslno, refundval, utype, vipval, eicdcode, hremark, ptype, admitdate, vitalVisitNo, vitalvisitDate, scode)
+                            dt.Rows.Add(Moduleslno, bncnt + 1, "IPC", billno, Format(dtIpc.Rows(Z).Item("BillDate"), "dd/MM/yyyy"), ptno, Pname, Format(Double.Parse(grosss), hdnDecimal.Value), Format(Double.Parse(patientpay), hdnDecimal.Value), Format(Double.Parse(balance), hdnDecimal.Value), Format(Double.Parse(patientpay), hdnDecimal.Value), Format(Double.Parse(balance), hdnDecimal.Value), IIf(strModuleError = "", "Y", "N"), strModuleError, modid, Insslno, refundval, utype, vipval, eicdcode, hremark, ptype, admitdate, vitalVisitNo, vitalvisitDate, scode)
                         Else
-                            dt.Rows.Add(Moduleslno, bncnt + 1, "IPC", Moduleslno1, Format(dtIpc.Rows(Z).Item("BillDate"), "dd/MM/yyyy"), Moduleslno3, Pname, Format(Double.Parse(grosss), hdnDecimal.Value), Format(Double.Parse(balance), hdnDecimal.Value), Format(Double.Parse(patientpay), hdnDecimal.Value), Format(Double.Parse(balance), hdnDecimal.Value), Format(Double.Parse(patientpay), hdnDecimal.Value), IIf(strModuleError = "", "Y", "N"), strModuleError, modid, Insslno, refundval, utype, vipval, eicdcode, hremark, ptype, admitdate, vitalVisitNo, vitalvisitDate, scode)
+                            dt.Rows.Add(Moduleslno, bncnt + 1, "IPC", billno, Format(dtIpc.Rows(Z).Item("BillDate"), "dd/MM/yyyy"), ptno, Pname, Format(Double.Parse(grosss), hdnDecimal.Value), Format(Double.Parse(balance), hdnDecimal.Value), Format(Double.Parse(patientpay), hdnDecimal.Value), Format(Double.Parse(balance), hdnDecimal.Value), Format(Double.Parse(patientpay), hdnDecimal.Value), IIf(strModuleError = "", "Y", "N"), strModuleError, modid, Insslno, refundval, utype, vipval, eicdcode, hremark, ptype, admitdate, vitalVisitNo, vitalvisitDate, scode)
                         End If
                         bncnt = bncnt + 1
                         gross = 0
@@ -896,10 +896,10 @@ Partial Class Insurance_EClaimHome
                         Dim eicdcode As String = ""
 
                         Dim Moduleslno As String = IIf(IsDBNull(dtOPC.Rows(Z).Item("Slno")), "", dtOPC.Rows(Z).Item("Slno"))
-                        Dim Moduleslno1 As String = IIf(IsDBNull(dtOPC.Rows(Z).Item("BillNo")), "", dtOPC.Rows(Z).Item("BillNo"))
-                        Dim Moduleslno2 As String = IIf(IsDBNull(dtOPC.Rows(Z).Item("BillMode")), "", dtOPC.Rows(Z).Item("BillMode"))
+                        Dim billno As String = IIf(IsDBNull(dtOPC.Rows(Z).Item("BillNo")), "", dtOPC.Rows(Z).Item("BillNo"))
+                        Dim billmode As String = IIf(IsDBNull(dtOPC.Rows(Z).Item("BillMode")), "", dtOPC.Rows(Z).Item("BillMode"))
                         Dim vsc As String = IIf(IsDBNull(dtOPC.Rows(Z).Item("Vsc_Slno")), "", dtOPC.Rows(Z).Item("Vsc_Slno"))
-                        Dim Moduleslno3 As String = IIf(IsDBNull(dtOPC.Rows(Z).Item("Pt_No")), "", dtOPC.Rows(Z).Item("Pt_No"))
+                        Dim ptno As String = IIf(IsDBNull(dtOPC.Rows(Z).Item("Pt_No")), "", dtOPC.Rows(Z).Item("Pt_No"))
                         ptype = IIf(IsDBNull(dtOPC.Rows(Z).Item("ptype")), "", dtOPC.Rows(Z).Item("ptype"))
                         Dim MemId As String = IIf(IsDBNull(dtOPC.Rows(Z).Item("Inc_Memberid")), "", dtOPC.Rows(Z).Item("Inc_Memberid"))
                         Dim CCardno As String = IIf(IsDBNull(dtOPC.Rows(Z).Item("Ptc_Civilcardno")), "", dtOPC.Rows(Z).Item("Ptc_Civilcardno"))
@@ -958,14 +958,14 @@ Partial Class Insurance_EClaimHome
                         Dim Insslno As String = IIf(IsDBNull(dtOPC.Rows(Z).Item("Ins_Slno")), "", dtOPC.Rows(Z).Item("Ins_Slno"))
                         Dim utype As String = IIf(IsDBNull(dtOPC.Rows(Z).Item("Type")), "", dtOPC.Rows(Z).Item("Type"))
 
-                        modid = "OPC-" + Moduleslno2 + "-" + ptmp + "-" + Moduleslno1
+                        modid = "OPC-" + billmode + "-" + ptmp + "-" + billno
 
                         If Trim(MemId) = "" Then
-                            strnetwork.AppendLine("MemberID not found #" + Moduleslno1 + "#OPC$")
+                            strnetwork.AppendLine("MemberID not found #" + billno + "#OPC$")
                             strModuleError = strModuleError + "A"
                         End If
-                        If Trim(Moduleslno3) = "" Then
-                            strnetwork.AppendLine("PatientID not found #" + Moduleslno1 + "#OPC$")
+                        If Trim(ptno) = "" Then
+                            strnetwork.AppendLine("PatientID not found #" + billno + "#OPC$")
                             strModuleError = strModuleError + "B"
                         End If
                         Dim RdtRefunddt As New DataTable
@@ -1020,7 +1020,7 @@ Partial Class Insurance_EClaimHome
                             If Math.Abs(grossbalance - gross) < 1 Then
                                 pp = Val(Format(grosss - crd, hdnDecimal.Value))
                             Else
-                                strnetwork.AppendLine("Gross should be Greater than or Equal to Net + Patient Share#" + Moduleslno1 + "#OPC$")
+                                strnetwork.AppendLine("Gross should be Greater than or Equal to Net + Patient Share#" + billno + "#OPC$")
                                 strModuleError = strModuleError + "C"
                             End If
                         End If
@@ -1033,7 +1033,7 @@ Partial Class Insurance_EClaimHome
                             dtOpicd = bpl.GetOPIcdCode(vsc, scode, hdnhosMulti.Value, Trim(Session("HoCode")))
 
                             If dtOpicd.Rows.Count = 0 Then
-                                strnetwork.AppendLine("ICD Details not found# " + Moduleslno1 + "#OPC$")
+                                strnetwork.AppendLine("ICD Details not found# " + billno + "#OPC$")
                                 strModuleError = strModuleError + "D"
                             End If
 
@@ -1048,7 +1048,7 @@ Partial Class Insurance_EClaimHome
                                 End If
                                 If daignosisprimary = 1 Then
                                     If flag1 Then
-                                        strnetwork.AppendLine("More than one principal diagnosis found against #" + Moduleslno1 + "#OPC$")
+                                        strnetwork.AppendLine("More than one principal diagnosis found against #" + billno + "#OPC$")
                                         strModuleError = strModuleError + "E"
                                     End If
                                     flag1 = True
@@ -1068,7 +1068,7 @@ Partial Class Insurance_EClaimHome
                             dt_diag = New DataTable
                             dt_diag = bpl.GetOPbilldiagnosisICD(Moduleslno, "OPC")
                             If dt_diag.Rows.Count = 0 Then
-                                strnetwork.AppendLine("ICD Details not found # " + Moduleslno1 + "#OPC$")
+                                strnetwork.AppendLine("ICD Details not found # " + billno + "#OPC$")
                                 strModuleError = strModuleError + "D"
                             End If
 
@@ -1083,7 +1083,7 @@ Partial Class Insurance_EClaimHome
                                 End If
                                 If daignosisprimary = 1 Then
                                     If flag1 Then
-                                        strnetwork.AppendLine("More than one principal diagnosis found against #" + Moduleslno1 + "#OPC$")
+                                        strnetwork.AppendLine("More than one principal diagnosis found against #" + billno + "#OPC$")
                                         strModuleError = strModuleError + "E"
                                     End If
                                     flag1 = True
@@ -1101,7 +1101,7 @@ Partial Class Insurance_EClaimHome
                         Dim labresult As String = GetLabResult(Moduleslno, "OPC")
 
                         If Not labresult = "" Then
-                            strnetwork.AppendLine(labresult + " #" + Moduleslno1 + "#OPC$")
+                            strnetwork.AppendLine(labresult + " #" + billno + "#OPC$")
                             strModuleError = strModuleError + "I"
                         End If
 
@@ -1116,18 +1116,18 @@ Partial Class Insurance_EClaimHome
 
                             strModuleError = strModuleError + "I"
                             btnError.Style("display") = "normal"
-                            hdnerrorlogbill.Value = hdnerrorlogbill.Value & Moduleslno1 & ","
+                            hdnerrorlogbill.Value = hdnerrorlogbill.Value & billno & ","
                             errcnt = errcnt + 1
                             strvitals = strvitals + "<tr title='ItemClass' >"
                             strvitals = strvitals + "<td Style='text-align: left !important;width:2%' >" & errcnt & "</td>"
                             strvitals = strvitals + "<td Style='text-align: left !important;width:2%;' ><span>OPC</span>  </td>"
-                            strvitals = strvitals + "<td Style='text-align: left !important;width:2%' >" + Moduleslno1 + "</td>"
+                            strvitals = strvitals + "<td Style='text-align: left !important;width:2%' >" + billno + "</td>"
                             strvitals = strvitals + "<td Style='text-align: left !important;width:40%' >" + labresult + "</td>"
 
                             strvitals = strvitals + "<td Style='text-align: left !important;width:10%' ><input type='text' id='txtbps' title='BPS' runat='server' style='width:80%;' maxlength='5'/></td>"
                             strvitals = strvitals + "<td Style='text-align: left !important;width:10%' ><input type='text' id='txtbpd' title='BPD' runat='server' style='width:80%' maxlength='5' /></td>"
                             strvitals = strvitals + "<td Style='text-align: center !important;width:2%' ><input type='button' id='btnprevious' title='Previous Vitals' value='Previous'  runat='server' /></td>"
-                            strvitals = strvitals + "<td Style='text-align: center !important;width:2%' ><input type='button' id='btnsave' title='Save Vitals' value='Save' runat='server' /><input type='hidden' id='hdndocode' value='" & scode & "' /><input type='hidden' id='hdnptno' value='" & Moduleslno3 & "' /><input type='hidden' id='hdnvscslno' value='" & vsc & "' /></td>"
+                            strvitals = strvitals + "<td Style='text-align: center !important;width:2%' ><input type='button' id='btnsave' title='Save Vitals' value='Save' runat='server' /><input type='hidden' id='hdndocode' value='" & scode & "' /><input type='hidden' id='hdnptno' value='" & ptno & "' /><input type='hidden' id='hdnvscslno' value='" & vsc & "' /></td>"
                             strvitals = strvitals + "</tr>"
                         End If
 
@@ -1198,20 +1198,20 @@ Partial Class Insurance_EClaimHome
                                 End If
                                 patientpay = patientpay + patientPayopc
                                 If ItemPrescptvalue = "" Then
-                                    strnetwork.AppendLine("Code not found  in Activity " & i & "(" & dedesc & ")#" & Moduleslno1 & "#OPC$")
+                                    strnetwork.AppendLine("Code not found  in Activity " & i & "(" & dedesc & ")#" & billno & "#OPC$")
                                     If Not strModuleError.Contains("F") Then
                                         strModuleError = strModuleError & "F"
                                     End If
                                 End If
                                 If Trim(ClinicianIdvalue) = "" Then
-                                    strnetwork.AppendLine("Clinician not found against in Activity " & i & "(" & Clinicianname & ")#" & Moduleslno1 & "#OPC$")
+                                    strnetwork.AppendLine("Clinician not found against in Activity " & i & "(" & Clinicianname & ")#" & billno & "#OPC$")
                                     If Not strModuleError.Contains("G") Then
                                         strModuleError = strModuleError & "G"
                                     End If
                                 End If
                                 If Not claimReq = "" Then
                                     If claimNum = "" Then
-                                        strnetwork.AppendLine("Claim Form Number not found against in Activity " & i & "(" & Clinicianname & ")#" & Moduleslno1 & "#OPC$")
+                                        strnetwork.AppendLine("Claim Form Number not found against in Activity " & i & "(" & Clinicianname & ")#" & billno & "#OPC$")
                                         If Not strModuleError.Contains("G") Then
                                             strModuleError = strModuleError & "G"
                                         End If
@@ -1255,9 +1255,9 @@ Partial Class Insurance_EClaimHome
                             errorcnt = errorcnt + 1
                         End If
                         If Not ChkTop.Checked Then
-                            dt.Rows.Add(Moduleslno, bncnt + 1, "OPC", Moduleslno1, Format(dtOPC.Rows(Z).Item("BillDate"), "dd/MM/yyyy"), Moduleslno3, Pname, Format(Double.Parse(grosss), hdnDecimal.Value), Format(Double.Parse(patientpay), hdnDecimal.Value), Format(Double.Parse(balance), hdnDecimal.Value), Format(Double.Parse(patientpay), hdnDecimal.Value), Format(Double.Parse(balance), hdnDecimal.Value), IIf(strModuleError = "", "Y", "N"), strModuleError, modid, Insslno, refundval, utype, vsc, eicdcode, hremark, ptype, admitdate, vitalVisitNo, vitalvisitDate, scode)
+                            dt.Rows.Add(Moduleslno, bncnt + 1, "OPC", billno, Format(dtOPC.Rows(Z).Item("BillDate"), "dd/MM/yyyy"), ptno, Pname, Format(Double.Parse(grosss), hdnDecimal.Value), Format(Double.Parse(patientpay), hdnDecimal.Value), Format(Double.Parse(balance), hdnDecimal.Value), Format(Double.Parse(patientpay), hdnDecimal.Value), Format(Double.Parse(balance), hdnDecimal.Value), IIf(strModuleError = "", "Y", "N"), strModuleError, modid, Insslno, refundval, utype, vsc, eicdcode, hremark, ptype, admitdate, vitalVisitNo, vitalvisitDate, scode)
                         Else
-                            dt.Rows.Add(Moduleslno, bncnt + 1, "OPC", Moduleslno1, Format(dtOPC.Rows(Z).Item("BillDate"), "dd/MM/yyyy"), Moduleslno3, Pname, Format(Double.Parse(grosss), hdnDecimal.Value), Format(Double.Parse(balance), hdnDecimal.Value), Format(Double.Parse(patientpay), hdnDecimal.Value), Format(Double.Parse(balance), hdnDecimal.Value), Format(Double.Parse(patientpay), hdnDecimal.Value), IIf(strModuleError = "", "Y", "N"), strModuleError, modid, Insslno, refundval, utype, vsc, eicdcode, hremark, ptype, admitdate, vitalVisitNo, vitalvisitDate, scode)
+                            dt.Rows.Add(Moduleslno, bncnt + 1, "OPC", billno, Format(dtOPC.Rows(Z).Item("BillDate"), "dd/MM/yyyy"), ptno, Pname, Format(Double.Parse(grosss), hdnDecimal.Value), Format(Double.Parse(balance), hdnDecimal.Value), Format(Double.Parse(patientpay), hdnDecimal.Value), Format(Double.Parse(balance), hdnDecimal.Value), Format(Double.Parse(patientpay), hdnDecimal.Value), IIf(strModuleError = "", "Y", "N"), strModuleError, modid, Insslno, refundval, utype, vsc, eicdcode, hremark, ptype, admitdate, vitalVisitNo, vitalvisitDate, scode)
                         End If
 
                         bncnt = bncnt + 1
@@ -1280,10 +1280,10 @@ Partial Class Insurance_EClaimHome
                             Dim refundval As String = ""
                             Dim eicdcode As String = ""
                             Dim Moduleslno As String = IIf(IsDBNull(dtOPR.Rows(Z).Item("Slno")), "", dtOPR.Rows(Z).Item("Slno"))
-                            Dim Moduleslno1 As String = IIf(IsDBNull(dtOPR.Rows(Z).Item("BillNo")), "", dtOPR.Rows(Z).Item("BillNo"))
-                            Dim Moduleslno2 As String = IIf(IsDBNull(dtOPR.Rows(Z).Item("BillMode")), "", dtOPR.Rows(Z).Item("BillMode"))
+                            Dim billno As String = IIf(IsDBNull(dtOPR.Rows(Z).Item("BillNo")), "", dtOPR.Rows(Z).Item("BillNo"))
+                            Dim billmode As String = IIf(IsDBNull(dtOPR.Rows(Z).Item("BillMode")), "", dtOPR.Rows(Z).Item("BillMode"))
                             Dim vsc As String = IIf(IsDBNull(dtOPR.Rows(Z).Item("Vsc_Slno")), "", dtOPR.Rows(Z).Item("Vsc_Slno"))
-                            Dim Moduleslno3 As String = IIf(IsDBNull(dtOPR.Rows(Z).Item("Pt_No")), "", dtOPR.Rows(Z).Item("Pt_No"))
+                            Dim ptno As String = IIf(IsDBNull(dtOPR.Rows(Z).Item("Pt_No")), "", dtOPR.Rows(Z).Item("Pt_No"))
                             ptype = IIf(IsDBNull(dtOPR.Rows(Z).Item("ptype")), "", dtOPR.Rows(Z).Item("ptype"))
                             Dim MemId As String = IIf(IsDBNull(dtOPR.Rows(Z).Item("Inc_Memberid")), "", dtOPR.Rows(Z).Item("Inc_Memberid"))
                             Dim CCardno As String = IIf(IsDBNull(dtOPR.Rows(Z).Item("Ptc_Civilcardno")), "", dtOPR.Rows(Z).Item("Ptc_Civilcardno"))
@@ -1340,14 +1340,14 @@ Partial Class Insurance_EClaimHome
                             Dim Insslno As String = IIf(IsDBNull(dtOPR.Rows(Z).Item("Ins_Slno")), "", dtOPR.Rows(Z).Item("Ins_Slno"))
                             Dim utype As String = IIf(IsDBNull(dtOPR.Rows(Z).Item("Type")), "", dtOPR.Rows(Z).Item("Type"))
 
-                            modid = "OPR-" + Moduleslno2 + "-" + ptmp + "-" + Moduleslno1
+                            modid = "OPR-" + billmode + "-" + ptmp + "-" + billno
 
                             If Trim(MemId) = "" Then
-                                strnetwork.AppendLine("MemberID not found # " + Moduleslno1 + "#OPR$")
+                                strnetwork.AppendLine("MemberID not found # " + billno + "#OPR$")
                                 strModuleError = strModuleError + "A"
                             End If
-                            If Trim(Moduleslno3) = "" Then
-                                strnetwork.AppendLine("PatientID not found # " + Moduleslno1 + "#OPR$")
+                            If Trim(ptno) = "" Then
+                                strnetwork.AppendLine("PatientID not found # " + billno + "#OPR$")
                                 strModuleError = strModuleError + "B"
                             End If
 
@@ -1401,7 +1401,7 @@ Partial Class Insurance_EClaimHome
 
                                     pp = Val(Format(grosss - crd, hdnDecimal.Value))
                                 Else
-                                    strnetwork.AppendLine("Gross should be Greater than or Equal to Net + Patient Share # " + Moduleslno1 + "#OPR$")
+                                    strnetwork.AppendLine("Gross should be Greater than or Equal to Net + Patient Share # " + billno + "#OPR$")
                                     strModuleError = strModuleError + "C"
                                 End If
                             End If
@@ -1412,7 +1412,7 @@ Partial Class Insurance_EClaimHome
                                 Dim dtOpricd As New DataTable
                                 dtOpricd = bpl.GetOPIcdCode(vsc, scode, hdnhosMulti.Value, Trim(Session("HoCode")))
                                 If dtOpricd.Rows.Count = 0 Then
-                                    strnetwork.AppendLine("ICD Details not found # " + Moduleslno1 + "#OPR$")
+                                    strnetwork.AppendLine("ICD Details not found # " + billno + "#OPR$")
                                     strModuleError = strModuleError + "D"
                                 End If
                                 Dim iropCnt As Integer = 0
@@ -1426,7 +1426,7 @@ Partial Class Insurance_EClaimHome
                                     End If
                                     If daignosisprimary = 1 Then
                                         If flag1 Then
-                                            strnetwork.AppendLine("More than one principal diagnosis found against #" + Moduleslno1 + "#OPR$")
+                                            strnetwork.AppendLine("More than one principal diagnosis found against #" + billno + "#OPR$")
                                             strModuleError = strModuleError + "E"
                                         End If
                                         flag1 = True
@@ -1446,7 +1446,7 @@ Partial Class Insurance_EClaimHome
                                 dt_diag = New DataTable
                                 dt_diag = bpl.GetOPbilldiagnosisICD(Moduleslno, "OPR")
                                 If dt_diag.Rows.Count = 0 Then
-                                    strnetwork.AppendLine("ICD Details not found # " + Moduleslno1 + "#OPR$")
+                                    strnetwork.AppendLine("ICD Details not found # " + billno + "#OPR$")
                                     strModuleError = strModuleError + "D"
                                 End If
 
@@ -1461,7 +1461,7 @@ Partial Class Insurance_EClaimHome
                                     End If
                                     If daignosisprimary = 1 Then
                                         If flag1 Then
-                                            strnetwork.AppendLine("More than one principal diagnosis found against #" + Moduleslno1 + "#OPR$")
+                                            strnetwork.AppendLine("More than one principal diagnosis found against #" + billno + "#OPR$")
                                             strModuleError = strModuleError + "E"
                                         End If
                                         flag1 = True
@@ -1480,7 +1480,7 @@ Partial Class Insurance_EClaimHome
                             Dim labresult As String = GetLabResult(Moduleslno, "OPR")
 
                             If Not labresult = "" Then
-                                strnetwork.AppendLine(labresult + " #" + Moduleslno1 + "#OPR$")
+                                strnetwork.AppendLine(labresult + " #" + billno + "#OPR$")
                                 strModuleError = strModuleError + "I"
                             End If
 
@@ -1536,13 +1536,13 @@ Partial Class Insurance_EClaimHome
                                     End If
                                     patientpay = patientpay + patientPayopr
                                     If ItemPrescptvalue = "" Then
-                                        strnetwork.AppendLine("Code not found in Activity " & i & "(" & DeDesc & ")#" & Moduleslno1 & "#OPR$")
+                                        strnetwork.AppendLine("Code not found in Activity " & i & "(" & DeDesc & ")#" & billno & "#OPR$")
                                         If Not strModuleError.Contains("F") Then
                                             strModuleError = strModuleError & "F"
                                         End If
                                     End If
                                     If Trim(ClinicianIdvalue) = "" Then
-                                        strnetwork.AppendLine("Clinician not found against in Activity " & i & "(" & ClinicianName & ")#" & Moduleslno1 & "#OPR$")
+                                        strnetwork.AppendLine("Clinician not found against in Activity " & i & "(" & ClinicianName & ")#" & billno & "#OPR$")
                                         If Not strModuleError.Contains("G") Then
                                             strModuleError = strModuleError & "G"
                                         End If
@@ -1584,7 +1584,7 @@ Partial Class Insurance_EClaimHome
                             If Not strModuleError = "" Then
                                 errorcnt = errorcnt + 1
                             End If
-                            dt.Rows.Add(Moduleslno, bncnt + 1, "OPR", Moduleslno1, Format(dtOPR.Rows(Z).Item("BillDate"), "dd/MM/yyyy"), Moduleslno3, Pname, Format(Double.Parse(grosss), hdnDecimal.Value), Format(Double.Parse(patientpay), hdnDecimal.Value), Format(Double.Parse(balance), hdnDecimal.Value), Format(Double.Parse(patientpay), hdnDecimal.Value), Format(Double.Parse(balance), hdnDecimal.Value), IIf(strModuleError = "", "Y", "N"), strModuleError, modid, Insslno, refundval, utype, vsc, eicdcode, hremark, ptype, admitdate, vitalVisitNo, vitalvisitDate, scode)
+                            dt.Rows.Add(Moduleslno, bncnt + 1, "OPR", billno, Format(dtOPR.Rows(Z).Item("BillDate"), "dd/MM/yyyy"), ptno, Pname, Format(Double.Parse(grosss), hdnDecimal.Value), Format(Double.Parse(patientpay), hdnDecimal.Value), Format(Double.Parse(balance), hdnDecimal.Value), Format(Double.Parse(patientpay), hdnDecimal.Value), Format(Double.Parse(balance), hdnDecimal.Value), IIf(strModuleError = "", "Y", "N"), strModuleError, modid, Insslno, refundval, utype, vsc, eicdcode, hremark, ptype, admitdate, vitalVisitNo, vitalvisitDate, scode)
                             bncnt = bncnt + 1
                             gross = 0
                             grossbalance = 0
@@ -1607,10 +1607,10 @@ Partial Class Insurance_EClaimHome
                             Dim eicdcode As String = ""
 
                             Dim Moduleslno As String = IIf(IsDBNull(dtBil.Rows(Z).Item("Slno")), "", dtBil.Rows(Z).Item("Slno"))
-                            Dim Moduleslno1 As String = IIf(IsDBNull(dtBil.Rows(Z).Item("BillNo")), "", dtBil.Rows(Z).Item("BillNo"))
-                            Dim Moduleslno2 As String = IIf(IsDBNull(dtBil.Rows(Z).Item("BillMode")), "", dtBil.Rows(Z).Item("BillMode"))
+                            Dim billno As String = IIf(IsDBNull(dtBil.Rows(Z).Item("BillNo")), "", dtBil.Rows(Z).Item("BillNo"))
+                            Dim billmode As String = IIf(IsDBNull(dtBil.Rows(Z).Item("BillMode")), "", dtBil.Rows(Z).Item("BillMode"))
                             Dim vsc As String = IIf(IsDBNull(dtBil.Rows(Z).Item("Vsc_Slno")), "", dtBil.Rows(Z).Item("Vsc_Slno"))
-                            Dim Moduleslno3 As String = IIf(IsDBNull(dtBil.Rows(Z).Item("Pt_No")), "", dtBil.Rows(Z).Item("Pt_No"))
+                            Dim ptno As String = IIf(IsDBNull(dtBil.Rows(Z).Item("Pt_No")), "", dtBil.Rows(Z).Item("Pt_No"))
                             ptype = IIf(IsDBNull(dtBil.Rows(Z).Item("ptype")), "", dtBil.Rows(Z).Item("ptype"))
                             Dim MemId As String = IIf(IsDBNull(dtBil.Rows(Z).Item("Inc_Memberid")), "", dtBil.Rows(Z).Item("Inc_Memberid"))
                             Dim CCardno As String = IIf(IsDBNull(dtBil.Rows(Z).Item("Ptc_Civilcardno")), "", dtBil.Rows(Z).Item("Ptc_Civilcardno"))
@@ -1668,14 +1668,14 @@ Partial Class Insurance_EClaimHome
                             Dim Insslno As String = IIf(IsDBNull(dtBil.Rows(Z).Item("Ins_Slno")), "", dtBil.Rows(Z).Item("Ins_Slno"))
                             Dim utype As String = IIf(IsDBNull(dtBil.Rows(Z).Item("Type")), "", dtBil.Rows(Z).Item("Type"))
 
-                            modid = "BIL-" + Moduleslno2 + "-" + ptmp + "-" + Moduleslno1
+                            modid = "BIL-" + billmode + "-" + ptmp + "-" + billno
 
                             If Trim(MemId) = "" Then
-                                strnetwork.AppendLine("MemberID not found # " + Moduleslno1 + "#BIL$")
+                                strnetwork.AppendLine("MemberID not found # " + billno + "#BIL$")
                                 strModuleError = strModuleError + "A"
                             End If
-                            If Trim(Moduleslno3) = "" Then
-                                strnetwork.AppendLine("PatientID not found # " + Moduleslno1 + "#BIL$")
+                            If Trim(ptno) = "" Then
+                                strnetwork.AppendLine("PatientID not found # " + billno + "#BIL$")
                                 strModuleError = strModuleError + "B"
                             End If
                             Dim BilrefundTbl As New DataTable
@@ -1731,7 +1731,7 @@ Partial Class Insurance_EClaimHome
 
                                     pp = Val(Format(grosss - crd, hdnDecimal.Value))
                                 Else
-                                    strnetwork.AppendLine("Gross should be Greater than or Equal to Net + Patient Share # " + Moduleslno1 + "#BIL$")
+                                    strnetwork.AppendLine("Gross should be Greater than or Equal to Net + Patient Share # " + billno + "#BIL$")
                                     strModuleError = strModuleError + "C"
                                 End If
                             End If
@@ -1742,7 +1742,7 @@ Partial Class Insurance_EClaimHome
                                 Dim dtOpricd As New DataTable
                                 dtOpricd = bpl.GetOPIcdCode(vsc, scode, hdnhosMulti.Value, Trim(Session("HoCode")))
                                 If dtOpricd.Rows.Count = 0 Then
-                                    strnetwork.AppendLine("ICD Details not found # " + Moduleslno1 + "#BIL$")
+                                    strnetwork.AppendLine("ICD Details not found # " + billno + "#BIL$")
                                     strModuleError = strModuleError + "D"
                                 End If
                                 Dim iropCnt As Integer = 0
@@ -1756,7 +1756,7 @@ Partial Class Insurance_EClaimHome
                                     End If
                                     If daignosisprimary = 1 Then
                                         If flag1 Then
-                                            strnetwork.AppendLine("More than one principal diagnosis found against #" + Moduleslno1 + "#BIL$")
+                                            strnetwork.AppendLine("More than one principal diagnosis found against #" + billno + "#BIL$")
                                             strModuleError = strModuleError + "E"
                                         End If
                                         flag1 = True
@@ -1776,7 +1776,7 @@ Partial Class Insurance_EClaimHome
                                 dt_diag = New DataTable
                                 dt_diag = bpl.GetOPbilldiagnosisICD(Moduleslno, "BIL")
                                 If dt_diag.Rows.Count = 0 Then
-                                    strnetwork.AppendLine("ICD Details not found # " + Moduleslno1 + "#BIL$")
+                                    strnetwork.AppendLine("ICD Details not found # " + billno + "#BIL$")
                                     strModuleError = strModuleError + "D"
                                 End If
 
@@ -1791,7 +1791,7 @@ Partial Class Insurance_EClaimHome
                                     End If
                                     If daignosisprimary = 1 Then
                                         If flag1 Then
-                                            strnetwork.AppendLine("More than one principal diagnosis found against #" + Moduleslno1 + "#BIL$")
+                                            strnetwork.AppendLine("More than one principal diagnosis found against #" + billno + "#BIL$")
                                             strModuleError = strModuleError + "E"
                                         End If
                                         flag1 = True
@@ -1810,7 +1810,7 @@ Partial Class Insurance_EClaimHome
                             Dim labresult As String = GetLabResult(Moduleslno, "BIL")
 
                             If Not labresult = "" Then
-                                strnetwork.AppendLine(labresult + "# " + Moduleslno1 + "#BIL$")
+                                strnetwork.AppendLine(labresult + "# " + billno + "#BIL$")
                                 strModuleError = strModuleError + "I"
                             End If
 
@@ -1862,13 +1862,13 @@ Partial Class Insurance_EClaimHome
                                     End If
                                     patientpay = patientpay + patientPayopr
                                     If ItemPrescptvalue = "" Then
-                                        strnetwork.AppendLine("Code not found in Activity " & i & "(" & dedesc & ")#" & Moduleslno1 & "#BIL$")
+                                        strnetwork.AppendLine("Code not found in Activity " & i & "(" & dedesc & ")#" & billno & "#BIL$")
                                         If Not strModuleError.Contains("F") Then
                                             strModuleError = strModuleError & "F"
                                         End If
                                     End If
                                     If Trim(ClinicianIdvalue) = "" Then
-                                        strnetwork.AppendLine("Clinician not found against in Activity " & i & "(" & Clinicianname & ")#" & Moduleslno1 & "#BIL$")
+                                        strnetwork.AppendLine("Clinician not found against in Activity " & i & "(" & Clinicianname & ")#" & billno & "#BIL$")
                                         If Not strModuleError.Contains("G") Then
                                             strModuleError = strModuleError & "G"
                                         End If
@@ -1913,7 +1913,7 @@ Partial Class Insurance_EClaimHome
                             If Not strModuleError = "" Then
                                 errorcnt = errorcnt + 1
                             End If
-                            dt.Rows.Add(Moduleslno, bncnt + 1, "BIL", Moduleslno1, Format(dtBil.Rows(Z).Item("BillDate"), "dd/MM/yyyy"), Moduleslno3, Pname, Format(Double.Parse(grosss), hdnDecimal.Value), Format(Double.Parse(patientpay), hdnDecimal.Value), Format(Double.Parse(balance), hdnDecimal.Value), Format(Double.Parse(patientpay), hdnDecimal.Value), Format(Double.Parse(balance), hdnDecimal.Value), IIf(strModuleError = "", "Y", "N"), strModuleError, modid, Insslno, refundval, utype, vsc, eicdcode, hremark, ptype, admitdate, vitalVisitNo, vitalvisitDate, scode)
+                            dt.Rows.Add(Moduleslno, bncnt + 1, "BIL", billno, Format(dtBil.Rows(Z).Item("BillDate"), "dd/MM/yyyy"), ptno, Pname, Format(Double.Parse(grosss), hdnDecimal.Value), Format(Double.Parse(patientpay), hdnDecimal.Value), Format(Double.Parse(balance), hdnDecimal.Value), Format(Double.Parse(patientpay), hdnDecimal.Value), Format(Double.Parse(balance), hdnDecimal.Value), IIf(strModuleError = "", "Y", "N"), strModuleError, modid, Insslno, refundval, utype, vsc, eicdcode, hremark, ptype, admitdate, vitalVisitNo, vitalvisitDate, scode)
                             bncnt = bncnt + 1
                             gross = 0
                             grossbalance = 0
@@ -1938,10 +1938,10 @@ Partial Class Insurance_EClaimHome
                         Dim refundval As String = ""
                         Dim eicdcode As String = ""
                         Dim Moduleslno As String = IIf(IsDBNull(dtPbl.Rows(Z).Item("Slno")), "", dtPbl.Rows(Z).Item("Slno"))
-                        Dim Moduleslno1 As String = IIf(IsDBNull(dtPbl.Rows(Z).Item("BillNo")), "", dtPbl.Rows(Z).Item("BillNo"))
-                        Dim Moduleslno2 As String = IIf(IsDBNull(dtPbl.Rows(Z).Item("BillMode")), "", dtPbl.Rows(Z).Item("BillMode"))
+                        Dim billno As String = IIf(IsDBNull(dtPbl.Rows(Z).Item("BillNo")), "", dtPbl.Rows(Z).Item("BillNo"))
+                        Dim billmode As String = IIf(IsDBNull(dtPbl.Rows(Z).Item("BillMode")), "", dtPbl.Rows(Z).Item("BillMode"))
                         Dim vsc As String = IIf(IsDBNull(dtPbl.Rows(Z).Item("Vsc_Slno")), "", dtPbl.Rows(Z).Item("Vsc_Slno"))
-                        Dim Moduleslno3 As String = IIf(IsDBNull(dtPbl.Rows(Z).Item("Pt_No")), "", dtPbl.Rows(Z).Item("Pt_No"))
+                        Dim ptno As String = IIf(IsDBNull(dtPbl.Rows(Z).Item("Pt_No")), "", dtPbl.Rows(Z).Item("Pt_No"))
                         Dim MemId As String = IIf(IsDBNull(dtPbl.Rows(Z).Item("Inc_Memberid")), "", dtPbl.Rows(Z).Item("Inc_Memberid"))
                         Dim CCardno As String = IIf(IsDBNull(dtPbl.Rows(Z).Item("Ptc_Civilcardno")), "", dtPbl.Rows(Z).Item("Ptc_Civilcardno"))
                         scode = IIf(IsDBNull(dtPbl.Rows(Z).Item("Do_Code")), "", dtPbl.Rows(Z).Item("Do_Code"))
@@ -1997,10 +1997,10 @@ Partial Class Insurance_EClaimHome
                         Dim Insslno As String = IIf(IsDBNull(dtPbl.Rows(Z).Item("Ins_Slno")), "", dtPbl.Rows(Z).Item("Ins_Slno"))
                         Dim utype As String = IIf(IsDBNull(dtPbl.Rows(Z).Item("Type")), "", dtPbl.Rows(Z).Item("Type"))
 
-                        modid = "PBL-" + Moduleslno2 + "-" + ptmp + "-" + Moduleslno1
+                        modid = "PBL-" + billmode + "-" + ptmp + "-" + billno
 
                         If Trim(MemId) = "" Then
-                            strnetwork.AppendLine("MemberID not found # " + Moduleslno1 + "#PBL$")
+                            strnetwork.AppendLine("MemberID not found # " + billno + "#PBL$")
                             strModuleError = strModuleError + "A"
                         End If
 
@@ -2055,7 +2055,7 @@ Partial Class Insurance_EClaimHome
 
                                 pp = Val(Format(grosss - crd, hdnDecimal.Value))
                             Else
-                                strnetwork.AppendLine("Gross should be Greater than or Equal to Net + Patient Share # " + Moduleslno1 + "#PBL$")
+                                strnetwork.AppendLine("Gross should be Greater than or Equal to Net + Patient Share # " + billno + "#PBL$")
                                 strModuleError = strModuleError + "C"
                             End If
                         End If
@@ -2066,7 +2066,7 @@ Partial Class Insurance_EClaimHome
                             Dim dtopicd As New DataTable
                             dtopicd = bpl.GetOPIcdCode(vsc, scode, hdnhosMulti.Value, Trim(Session("HoCode")))
                             If dtopicd.Rows.Count = 0 Then
-                                strnetwork.AppendLine("ICD Details not found # " + Moduleslno1 + "#PBL$")
+                                strnetwork.AppendLine("ICD Details not found # " + billno + "#PBL$")
                                 strModuleError = strModuleError + "D"
                             End If
                             Dim iropCnt As Integer = 0
@@ -2080,7 +2080,7 @@ Partial Class Insurance_EClaimHome
                                 End If
                                 If daignosisprimary = 1 Then
                                     If flag1 Then
-                                        strnetwork.AppendLine("More than one principal diagnosis found against #" + Moduleslno1 + "#PBL$")
+                                        strnetwork.AppendLine("More than one principal diagnosis found against #" + billno + "#PBL$")
                                         strModuleError = strModuleError + "E"
                                     End If
                                     flag1 = True
@@ -2100,7 +2100,7 @@ Partial Class Insurance_EClaimHome
                             dt_diag = New DataTable
                             dt_diag = bpl.GetOPbilldiagnosisICD(Moduleslno, "PBL")
                             If dt_diag.Rows.Count = 0 Then
-                                strnetwork.AppendLine("ICD Details not found # " + Moduleslno1 + "#PBL$")
+                                strnetwork.AppendLine("ICD Details not found # " + billno + "#PBL$")
                                 strModuleError = strModuleError + "D"
                             End If
 
@@ -2115,7 +2115,7 @@ Partial Class Insurance_EClaimHome
                                 End If
                                 If daignosisprimary = 1 Then
                                     If flag1 Then
-                                        strnetwork.AppendLine("More than one principal diagnosis found against #" + Moduleslno1 + "#PBL$")
+                                        strnetwork.AppendLine("More than one principal diagnosis found against #" + billno + "#PBL$")
                                         strModuleError = strModuleError + "E"
                                     End If
                                     flag1 = True
@@ -2132,7 +2132,7 @@ Partial Class Insurance_EClaimHome
                         End If
                         Dim labresult As String = GetLabResult(Moduleslno, "PBL")
                         If Not labresult = "" Then
-                            strnetwork.AppendLine(labresult + "# " + Moduleslno1 + "#PBL$")
+                            strnetwork.AppendLine(labresult + "# " + billno + "#PBL$")
                             strModuleError = strModuleError + "I"
                         End If
 
@@ -2190,20 +2190,20 @@ Partial Class Insurance_EClaimHome
                                 End If
                                 patientpay = patientpay + patientPayopr
                                 If ItemPrescptvalue = "" Then
-                                    strnetwork.AppendLine("Code not found in Activity " & i & "(" & dedesc & ")#" & Moduleslno1 & "#PBL$")
+                                    strnetwork.AppendLine("Code not found in Activity " & i & "(" & dedesc & ")#" & billno & "#PBL$")
                                     If Not strModuleError.Contains("F") Then
                                         strModuleError = strModuleError & "F"
                                     End If
                                 End If
                                 If Trim(ClinicianIdvalue) = "" Then
-                                    strnetwork.AppendLine("Clinician not found against in Activity " & i & "(" & Clinicianname & ")#" & Moduleslno1 & "#PBL$")
+                                    strnetwork.AppendLine("Clinician not found against in Activity " & i & "(" & Clinicianname & ")#" & billno & "#PBL$")
                                     If Not strModuleError.Contains("G") Then
                                         strModuleError = strModuleError & "G"
                                     End If
                                 End If
                                 If Not claimReq = "" Then
                                     If claimNum = "" Then
-                                        strnetwork.AppendLine("Claim Form Number not found against in Activity " & i & "(" & Clinicianname & ")#" & Moduleslno1 & "#PBL$")
+                                        strnetwork.AppendLine("Claim Form Number not found against in Activity " & i & "(" & Clinicianname & ")#" & billno & "#PBL$")
                                         If Not strModuleError.Contains("G") Then
                                             strModuleError = strModuleError & "G"
                                         End If
@@ -2250,9 +2250,9 @@ Partial Class Insurance_EClaimHome
                             errorcnt = errorcnt + 1
                         End If
                         If Not ChkTop.Checked Then
-                            dt.Rows.Add(Moduleslno, bncnt + 1, "PBL", Moduleslno1, Format(dtPbl.Rows(Z).Item("BillDate"), "dd/MM/yyyy"), Moduleslno3, Pname, Format(Double.Parse(grosss), hdnDecimal.Value), Format(Double.Parse(patientpay), hdnDecimal.Value), Format(Double.Parse(balance), hdnDecimal.Value), Format(Double.Parse(patientpay), hdnDecimal.Value), Format(Double.Parse(balance), hdnDecimal.Value), IIf(strModuleError = "", "Y", "N"), strModuleError, modid, Insslno, refundval, utype, vsc, eicdcode, hremark, ptype, admitdate, vitalVisitNo, vitalvisitDate, scode)
+                            dt.Rows.Add(Moduleslno, bncnt + 1, "PBL", billno, Format(dtPbl.Rows(Z).Item("BillDate"), "dd/MM/yyyy"), ptno, Pname, Format(Double.Parse(grosss), hdnDecimal.Value), Format(Double.Parse(patientpay), hdnDecimal.Value), Format(Double.Parse(balance), hdnDecimal.Value), Format(Double.Parse(patientpay), hdnDecimal.Value), Format(Double.Parse(balance), hdnDecimal.Value), IIf(strModuleError = "", "Y", "N"), strModuleError, modid, Insslno, refundval, utype, vsc, eicdcode, hremark, ptype, admitdate, vitalVisitNo, vitalvisitDate, scode)
                         Else
-                            dt.Rows.Add(Moduleslno, bncnt + 1, "PBL", Moduleslno1, Format(dtPbl.Rows(Z).Item("BillDate"), "dd/MM/yyyy"), Moduleslno3, Pname, Format(Double.Parse(grosss), hdnDecimal.Value), Format(Double.Parse(balance), hdnDecimal.Value), Format(Double.Parse(patientpay), hdnDecimal.Value), Format(Double.Parse(balance), hdnDecimal.Value), Format(Double.Parse(patientpay), hdnDecimal.Value), IIf(strModuleError = "", "Y", "N"), strModuleError, modid, Insslno, refundval, utype, vsc, eicdcode, hremark, ptype, admitdate, vitalVisitNo, vitalvisitDate, scode)
+                            dt.Rows.Add(Moduleslno, bncnt + 1, "PBL", billno, Format(dtPbl.Rows(Z).Item("BillDate"), "dd/MM/yyyy"), ptno, Pname, Format(Double.Parse(grosss), hdnDecimal.Value), Format(Double.Parse(balance), hdnDecimal.Value), Format(Double.Parse(patientpay), hdnDecimal.Value), Format(Double.Parse(balance), hdnDecimal.Value), Format(Double.Parse(patientpay), hdnDecimal.Value), IIf(strModuleError = "", "Y", "N"), strModuleError, modid, Insslno, refundval, utype, vsc, eicdcode, hremark, ptype, admitdate, vitalVisitNo, vitalvisitDate, scode)
                         End If
 
                         bncnt = bncnt + 1
